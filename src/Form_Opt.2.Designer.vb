@@ -1,0 +1,57 @@
+Partial Class Form_Opt
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents _RB_Ask As System.Windows.Forms.RadioButton
+    Friend WithEvents _RB_BaseWeekday_Task_Fri As System.Windows.Forms.RadioButton
+    Friend WithEvents _RB_BaseWeekday_Task_Mon As System.Windows.Forms.RadioButton
+    Friend WithEvents _RB_BaseWeekday_Task_Sat As System.Windows.Forms.RadioButton
+    Friend WithEvents _RB_BaseWeekday_Task_Sun As System.Windows.Forms.RadioButton
+    Friend WithEvents _RB_BaseWeekday_Task_Thu As System.Windows.Forms.RadioButton
+    Friend WithEvents _RB_BaseWeekday_Task_Tue As System.Windows.Forms.RadioButton
+    Friend WithEvents _RB_BaseWeekday_Task_Wed As System.Windows.Forms.RadioButton
+    Friend WithEvents _RB_Cal1P As System.Windows.Forms.RadioButton
+    Friend WithEvents _RB_Cal2P As System.Windows.Forms.RadioButton
+    Friend WithEvents _RB_Copy As System.Windows.Forms.RadioButton
+    Friend WithEvents _RB_E10 As System.Windows.Forms.RadioButton
+    Friend WithEvents _RB_E15 As System.Windows.Forms.RadioButton
+    Friend WithEvents _RB_E20 As System.Windows.Forms.RadioButton
+    Friend WithEvents _RB_E30 As System.Windows.Forms.RadioButton
+    Friend WithEvents _RB_E5 As System.Windows.Forms.RadioButton
+    Friend WithEvents _RB_Graf1P As System.Windows.Forms.RadioButton
+    Friend WithEvents _RB_Graf2P As System.Windows.Forms.RadioButton
+    Friend WithEvents _RB_Link As System.Windows.Forms.RadioButton
+    Friend WithEvents _RB_List1P As System.Windows.Forms.RadioButton
+    Friend WithEvents _RB_List2P As System.Windows.Forms.RadioButton
+    Friend WithEvents _RB_None As System.Windows.Forms.RadioButton
+    Friend WithEvents _RB_Opt1P As System.Windows.Forms.RadioButton
+    Friend WithEvents _RB_Opt2P As System.Windows.Forms.RadioButton
+    Friend WithEvents _SC_Cal As System.Windows.Forms.SplitContainer
+    Friend WithEvents _SC_Item As System.Windows.Forms.SplitContainer
+    Friend WithEvents _SC_Memo As System.Windows.Forms.SplitContainer
+    Friend WithEvents _SC_MTmp As System.Windows.Forms.SplitContainer
+    Friend WithEvents _SC_SplD As System.Windows.Forms.SplitContainer
+    Friend WithEvents _SC_STmp As System.Windows.Forms.SplitContainer
+    Friend WithEvents _SC_TmpBase As System.Windows.Forms.SplitContainer
+    Friend WithEvents _TB_BgnData_STmp As System.Windows.Forms.TextBox
+    Friend WithEvents _TB_Comment_STmp As System.Windows.Forms.TextBox
+    Friend WithEvents _TB_Data_Task As System.Windows.Forms.TextBox
+    Friend WithEvents _TB_DBPlace As System.Windows.Forms.TextBox
+    Friend WithEvents _TB_DftMemo As System.Windows.Forms.TextBox
+    Friend WithEvents _TB_EndData_STmp As System.Windows.Forms.TextBox
+    Friend WithEvents _TB_HoliD As System.Windows.Forms.TextBox
+    Friend WithEvents _TB_Holiday_Year As System.Windows.Forms.TextBox
+    Friend WithEvents _TB_Memo_MTmp As System.Windows.Forms.TextBox
+    Friend WithEvents _TB_MP3Folder As System.Windows.Forms.TextBox
+    Friend WithEvents _TB_Name_TMst As System.Windows.Forms.TextBox
+    Friend WithEvents _TB_No_STmp As System.Windows.Forms.TextBox
+    Friend WithEvents _TB_SplD As System.Windows.Forms.TextBox
+    Friend WithEvents _TB_Title_Task As System.Windows.Forms.TextBox
+    Friend WithEvents _TB_WeatherPlace As System.Windows.Forms.TextBox
+    Friend WithEvents _TC As System.Windows.Forms.TabControl
+    Friend WithEvents _TC_Tmplt As System.Windows.Forms.TabControl
+    Friend WithEvents _TP_Cal As System.Windows.Forms.TabPage
+    Friend WithEvents _TP_Gen As System.Windows.Forms.TabPage
+    Friend WithEvents _TP_Item As System.Windows.Forms.TabPage
+    Friend WithEvents _TP_Memo As System.Windows.Forms.TabPage
+    Friend WithEvents _TP_MTmp As System.Windows.Forms.TabPage
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class Form_Opt
+    Inherits System.Windows.Forms.Form
+
+End Class
