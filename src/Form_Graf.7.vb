@@ -353,6 +353,18 @@ Partial Public Class Form_Graf
             _LogOut(ex)
         End Try
     End Sub
+    Private Sub _HovMark(ByVal _X As Integer, ByVal _Y As Integer)
+        Try
+            ' A pointer that moves on starts the hover time again from where it now rests.
+            If _HovStartPnt.X <> _X OrElse _HovStartPnt.Y <> _Y Then
+                _HovStartPnt = New Point(_X, _Y)
+                _Tim_Hov.Stop()
+                _Tim_Hov.Start()
+            End If
+        Catch ex As Exception
+            _LogOut(ex)
+        End Try
+    End Sub
 #End Region
 
 End Class

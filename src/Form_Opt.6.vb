@@ -18,7 +18,7 @@ Partial Public Class Form_Opt
         Try
             ' A drop fills the data box only when the task action is Run and the drag effect is
             ' Copy.
-            If CType(_CbBx_Act_Task.SelectedValue, Integer) = _TActL.Run Then
+            If CType(_CbBx_Act_Task.SelectedValue, Integer) = _ActL.ファイル実行 Then
                 If e.Effect = DragDropEffects.Copy Then
                     If _DropURL Then
                         _TB_Data_Task.Text = e.Data.GetData(DataFormats.Text).ToString
@@ -166,26 +166,26 @@ Partial Public Class Form_Opt
                 _UD_Resume_Task.Enabled = False
             End If
             Select Case CType(_CbBx_Act_Task.SelectedValue, Integer)
-                Case _TActL.PlayList
+                Case _ActL.MP3再生
                     If _MP3List.Count = 0 Then
                         ' This is only a warning; the PlayList selection stays.
                         MsgBox("プレイリストがありません")
                     End If
-                Case _TActL.Run
+                Case _ActL.ファイル実行
                     _B_Folder_Act_Task.Enabled = True
                     _B_Folder_Act_Task.BackColor = Color.FromArgb(255, 255, 192)
                     _TB_Data_Task.Enabled = True
                     _TB_Data_Task.BackColor = Color.White
-                Case _TActL.TextIn
+                Case _ActL.メッセージ
                     _TB_Data_Task.Enabled = True
                     _TB_Data_Task.BackColor = Color.White
                     _TB_Data_Task.ImeMode = Windows.Forms.ImeMode.On
-                Case _TActL.StartTask
-                Case _TActL.StopTask
-                Case _TActL.NowTask
-                Case _TActL.Suspend
+                Case _ActL.アラーム
+                Case _ActL.スリープ
+                Case _ActL.再起動
+                Case _ActL.スリープ_復帰
                     _UD_Resume_Task.Enabled = True
-                Case _TActL.Event
+                Case _ActL.シャットダウン
             End Select
         Catch ex As Exception
             _LogOut(ex)
@@ -205,29 +205,29 @@ Partial Public Class Form_Opt
             End If
 
             Select Case CType(_CbBx_BgnAct_STmp.SelectedValue, Integer)
-                Case _ActL.None
-                Case _ActL.Play     'プレーリスト
+                Case _ActL.何もしない
+                Case _ActL.MP3再生     'プレーリスト
                     If _MP3List.Count = 0 Then
                         MsgBox("プレイリストがありません")
                     End If
-                Case _ActL.Run      '実行
+                Case _ActL.ファイル実行      '実行
                     If _C_Bx.Name = "_CbBx_BgnAct_STmp" Then
                         _TB_BgnData_STmp.Enabled = True
                     Else
                         _TB_EndData_STmp.Enabled = True
                     End If
-                Case _ActL.TxtIn    'テキスト入力
-                Case _ActL.StTask   'スタートタスク
-                Case _ActL.StpTask  'ストップタスク
-                Case _ActL.Notice   '表示
+                Case _ActL.メッセージ    'メッセージ
+                Case _ActL.アラーム   'アラーム音
+                Case _ActL.スリープ  'スリープ
+                Case _ActL.予告   '～分前に予告
                     _UD_Notice_STmp.Enabled = True
-                Case _ActL.Popup    'ポップアップ
-                Case _ActL.Suspend  'サスペンド
-                Case _ActL.Lock     'ロック
+                Case _ActL.再起動    '再起動
+                Case _ActL.スリープ_復帰  'スリープ(復帰)
+                Case _ActL.シャットダウン     'シャットダウン
             End Select
             ' The resume time is enabled when either the begin or the end action is Suspend.
-            If CType(_CbBx_BgnAct_STmp.SelectedValue, Integer) = _ActL.Suspend OrElse
-                CType(_CbBx_EndAct_STmp.SelectedValue, Integer) = _ActL.Suspend Then
+            If CType(_CbBx_BgnAct_STmp.SelectedValue, Integer) = _ActL.スリープ_復帰 OrElse
+                CType(_CbBx_EndAct_STmp.SelectedValue, Integer) = _ActL.スリープ_復帰 Then
                 _UD_Resume_STmp.Enabled = True
             Else
                 _UD_Resume_STmp.Enabled = False
@@ -353,19 +353,19 @@ Partial Public Class Form_Opt
                 _TB_Comment_STmp.Text = _LV_STmp.SelectedItems(0).SubItems(8).Text
                 _TB_No_STmp.Text = _LV_STmp.SelectedItems(0).SubItems(9).Text
 
-                If BgnAct = _ActL.Notice Then
+                If BgnAct = _ActL.予告 Then
                     _UD_Notice_STmp.Enabled = True
                 Else
                     _UD_Notice_STmp.Enabled = False
                 End If
 
-                If BgnAct = _ActL.Suspend OrElse EndAct = _ActL.Suspend Then
+                If BgnAct = _ActL.スリープ_復帰 OrElse EndAct = _ActL.スリープ_復帰 Then
                     _UD_Resume_STmp.Enabled = True
                     Dim _Resume As String
                     ' For Suspend, the data column holds the resume time. It is moved into the
                     ' resume control and the data box is emptied. If both sides are Suspend, only
                     ' the begin data is used.
-                    If BgnAct = _ActL.Suspend Then
+                    If BgnAct = _ActL.スリープ_復帰 Then
                         _Resume = _LV_STmp.SelectedItems(0).SubItems(2).Text
                         If _Resume <> "" Then
                             ' "09:30" becomes "0930", then 930, then 93000.

@@ -12,6 +12,7 @@ Public Class Form_Pic
 
 #Region "クラス変数"
     Private _FormDrag As Boolean ' フォームをドラッグ中かどうか
+    Private _DragPnt As Point ' ドラッグ開始位置
 #End Region
 
     ''' <summary>
@@ -26,6 +27,28 @@ Public Class Form_Pic
             _LogOut(ex)
         Finally
 
+        End Try
+    End Sub
+
+    Private Sub Me_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        Try
+            ' The left button starts dragging the borderless window from the point pressed.
+            If e.Button = MouseButtons.Left Then
+                _FormDrag = True
+                _DragPnt = e.Location
+            End If
+        Catch ex As Exception
+            _LogOut(ex)
+        End Try
+    End Sub
+
+    Private Sub Me_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        Try
+            If _FormDrag Then
+                Me.Location = New Point(Me.Left + e.X - _DragPnt.X, Me.Top + e.Y - _DragPnt.Y)
+            End If
+        Catch ex As Exception
+            _LogOut(ex)
         End Try
     End Sub
 

@@ -14,8 +14,6 @@ Imports System.Reflection
 Imports System.Runtime.InteropServices
 
 Partial Module Module1
-    Public Declare Function GetDeviceCaps Lib "gdi32.dll" (ByVal Phdc As IntPtr, ByVal cindex As Integer) As Integer
-    Public Const WM_SETREDRAW As Integer = 11
 
 
     Sub _PreView(ByVal _MakeList As Boolean, ByVal _LastImg As Boolean)

@@ -17,7 +17,6 @@ Partial Module Module1
     ''' Used below only as the number 20 (&amp;H14): the top y of the weekday band, whose bottom at
     ''' 30 is where the day grid starts.
     ''' </summary>
-    Public Const SPI_SETDESKWALLPAPER = &H14
 
     ''' <summary>
     ''' PrintPage handler. The first call draws the month grid and fills the tallies. Every later

@@ -16,9 +16,7 @@ Partial Module Module1
     ''' <summary>
     ''' In this file _EM_INVALID serves only as the 16-pixel row pitch of the legends.
     ''' </summary>
-    Public Const _EM_INVALID As Integer = 16
 
-    Public Const WM_SETREDRAW As Integer = 11
 
     ''' <summary>
     ''' Prints one page for _SelDt, portrait or landscape as chosen on _Form_Prt. Errors are logged

@@ -17,41 +17,17 @@ Imports System.Net
 Module Module1
 
     '-------------------------------------------------------------------------------
-    <DllImport("user32", EntryPoint:="SystemParametersInfo")>
-    Public Function SystemParametersInfo(ByVal uAction As Integer, ByVal uParam As Integer, ByVal lpvParam As System.Text.StringBuilder, ByVal fuWinIni As Integer) As Integer
-    End Function
-    Public Declare Function CreateWaitableTimer Lib "kernel32" Alias "CreateWaitableTimerW" _
-    (ByVal lpTimerAttributes As IntPtr, ByVal bManualReset As Boolean, ByVal lpTimerName As String) As IntPtr
-    ''' <summary>
-    ''' pDueTime is ByRef because the API takes a pointer to a 64-bit due time.
-    ''' </summary>
-    Public Declare Function SetWaitableTimer Lib "kernel32" _
-    (ByVal hTimer As IntPtr, ByRef pDueTime As Long, ByVal lPeriod As Integer, ByVal pfnCompletionRoutine As IntPtr, ByVal lpArgToCompletionRoutine As IntPtr, ByVal fResume As Boolean) As Boolean
-    Public Declare Function CancelWaitableTimer Lib "kernel32" _
-    (ByVal hTimer As IntPtr) As Boolean
-    Public Declare Function WaitForSingleObject Lib "kernel32" _
-    (ByVal Hobj As IntPtr, ByVal dwMilliseconds As Integer) As Integer
-    Public Declare Function CloseHandle Lib "kernel32" _
-    (ByVal hObject As IntPtr) As Integer
     '-------------------------------------------------------------------------------
     Public Const _EM_INVALID As Integer = &H10
     Public Const SPI_SETDESKWALLPAPER As Integer = 20
 
     '-------------------------------------------------------------------------------
-    Public _Form_Base As Form_Base
-    Public _Form_Graf As Form_Graf
-    Public _Form_Opt As Form_Opt
-    Public _Form_Down As Form_Down
     '-------------------------------------------------------------------------------
-    Public _ItemIcon() As System.Drawing.Bitmap
     '-------------------------------------------------------------------------------
-    Public _BrshL As List(Of SolidBrush)
     ''' <summary>
     ''' Foreground brushes, aligned the same way as _BrshL.
     ''' </summary>
-    Public _BrshL2 As List(Of SolidBrush)
     '-------------------------------------------------------------------------------
-    Public _Item As List(Of _ItemStrct)
     ''' <summary>
     ''' Starts at -1 in _InzItem, so it ends as the last row index, e.g. 20 rows gives 19, and -1
     ''' when the table is empty.
@@ -70,8 +46,6 @@ Module Module1
     Public _City As String
     Public _WPFile As String
     '-------------------------------------------------------------------------------
-    Public _LockSleep1 As Object
-    Public _LockSleep2 As Object
     '-------------------------------------------------------------------------------
     Public _SelDt As Date
     ''' <summary>

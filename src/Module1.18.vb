@@ -457,4 +457,12 @@ Partial Module Module1
 		End Try
 	End Sub
 
+	'予定データ読込み(DB Ver 6/7)
+	Public Sub _ReadScdNew()
+	End Sub
+
+	'予定データ読込み(DB Ver 5)
+	Public Sub _ReadScdOld()
+	End Sub
+
 End Module

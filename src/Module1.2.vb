@@ -431,4 +431,21 @@ Partial Module Module1
 
     End Sub
 
+    '印刷準備
+    Sub _MakePrt()
+        Try
+            ' One document serves every print; Form_Prt draws its pages and lists the printers,
+            ' starting on the default one.
+            _PD = New Printing.PrintDocument
+            AddHandler _PD.PrintPage, AddressOf _Form_Prt._PD_PrintPage
+            _Form_Prt._CbB_Prtr.Items.Clear()
+            For Each _Prtr As String In Printing.PrinterSettings.InstalledPrinters
+                _Form_Prt._CbB_Prtr.Items.Add(_Prtr)
+            Next
+            _Form_Prt._CbB_Prtr.SelectedItem = _PD.PrinterSettings.PrinterName
+        Catch ex As Exception
+            _LogOut(ex)
+        End Try
+    End Sub
+
 End Module

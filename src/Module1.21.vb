@@ -22,8 +22,6 @@ Partial Module Module1
 
 #Region "グローバル変数"
     'Constant定義
-    Public Const _EM_INVALID As Integer = 16
-    Public Const WM_SETREDRAW As Integer = 11
 
     'Global変数定義
 #End Region

@@ -8,7 +8,6 @@ Imports System.Runtime.InteropServices
 Imports System.Data.SQLite
 
 Partial Module Module1
-    Public Const SPI_SETDESKWALLPAPER As Integer = &H14
     Public Function _ChkScdNew(_DtTm1 As Date, _DtTm2 As Date) As Integer
 
         Try

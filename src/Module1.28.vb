@@ -5,8 +5,6 @@ Imports System.Text
 Imports System.Data.SQLite
 
 Partial Module Module1
-    Public Const _EM_INVALID As Integer = 16
-    Public Const WM_SETREDRAW As Integer = 11
 
     ''' <summary>
     ''' Copies the previous day's schedules, memos, special actions (version 5 only) and photo

@@ -336,68 +336,6 @@ Partial Module Module1
     Public _CS4 As DataGridColumnStyle
     Public _CS5 As DataGridColumnStyle
 
-    Public Structure _PntStrct
-        Dim _WkDtTmS As Date
-        Dim _WkDtTmE As Date
-        Dim _WkIdx As Integer
-        Dim _WkSdT As Integer
-        Dim _WkPc As Integer
-        Dim _SchZn As Integer
-        Dim _Yymm As Integer
-        Dim _DayCnt As Integer
-        Dim _WkVw As Integer
-        Dim _WkInIdx As Integer
-        Dim _WkInGrpIdx As Integer
-        Dim _WkCd As Integer
-        Dim _WkKd As Integer
-        Dim _WvIdxS As Integer
-        Dim _WvIdxE As Integer
-        Dim _WkMoIdxS As Integer
-        Dim _WkMoIdxE As Integer
-        Dim _WkScIdx As Integer
-        Dim _SchBlk As Integer
-        Dim _WkBgCd As Integer
-        Dim _WkFgCd As Integer
-        Dim _SelNum As Integer
-        Dim _WkIvl As Integer
-        Dim _OrgScIdx As Integer
-        Dim _ShdHgt As Integer
-        Dim _IsDirty As Boolean
-        Dim _CType As String
-        Dim _Vw As String
-        Dim _T As String
-        Dim _Fp As String
-        Dim _Fm As String
-        Dim _Fd As String
-        Dim _Fh As String
-        Dim _Fn As String
-        Dim _DtCD As String
-        Dim _Tp As String
-        Dim _Pp As String
-        Dim _Bp As String
-        Dim _Mt As String
-        Dim _St As String
-        Dim _Item As String
-        Dim _Val As String
-        Dim _Item1 As String
-        Dim _Val1 As String
-        Dim _Item2 As String
-        Dim _Val2 As String
-        Dim _Item3 As String
-        Dim _Val3 As String
-        Dim _Item4 As String
-        Dim _Val4 As String
-        Dim _Item5 As String
-        Dim _Val5 As String
-        Dim _Item6 As String
-        Dim _Val6 As String
-        Dim _Item7 As String
-        Dim _Val7 As String
-        Dim _Item8 As String
-        Dim _Val8 As String
-        Dim _Kikan As String
-        Dim _StPoint As Point
-    End Structure
 
     ''' <summary>
     ''' The items are structures, so reading _Pnt(i) gives a copy. Change a field on a local copy
@@ -406,83 +344,21 @@ Partial Module Module1
     ''' </summary>
     Public _Pnt As New List(Of _PntStrct)
 
-    Public Structure _ItemStrct
-        Dim _Idx As Integer
-        Dim _Cd As Integer
-        Dim _Img As Integer
-        Dim _Start As Date
-        Dim _End As Date
-        Dim _Vw As String
-        Dim _On As String
-        Dim _Off As String
-        Dim _RBrn As String
-        Dim _BDig As String
-        Dim _StpW As String
-        Dim _WpS As String
-        Dim _B12 As String
-        Dim _CHO As String
-        Dim _CHI As String
-        Dim _Call1 As String
-        Dim _Call2 As String
-        Dim _ssname As String
-    End Structure
 
     Public _Item As New List(Of _ItemStrct)
 
-    Public Structure _ScdStrct
-        Dim _Yymm As Integer
-        Dim _Dd As Integer
-        Dim _SdT As Integer
-        Dim _Wv As Integer
-        Dim _BkClr As Integer
-        Dim _FrClr As Integer
-        Dim _ItmClr As Integer
-        Dim _IvlClr As Integer
-        Dim _Idx As Integer
-        Dim _Kd As Integer
-        Dim _Data As String
-        Dim _Rsv As String
-        Dim _MemoIdx As Integer
-    End Structure
 
     Public _Scd As New List(Of _ScdStrct)
 
-    Public Structure _MemoStrct
-        Dim _MemoCd As Integer
-        Dim _MemoNm As String
-        Dim _MemoIdx As Integer
-        Dim _Yymm As String
-    End Structure
 
     Public _Memo As New List(Of _MemoStrct)
 
-    Public Structure _TaskStrct
-        Dim _KCd As Integer
-        Dim _KNm As String
-    End Structure
 
     Public _TaskList As New List(Of _TaskStrct)
 
-    Public Structure _TmpltStrct
-        Dim _TmpltCd As Integer
-        Dim _SdT As Integer
-        Dim _Mt As String
-        Dim _St As String
-        Dim _On As String
-        Dim _Off As String
-        Dim _RBrn As String
-        Dim _BDig As String
-        Dim _StpW As String
-        Dim _WpS As String
-        Dim _B12 As String
-    End Structure
 
     Public _Tmplt As New List(Of _TmpltStrct)
 
-    Public Structure _ShtDwnItemStrc
-        Dim _ShtDwnI As String
-        Dim _ShtDwnStr As String
-    End Structure
 
     Public _ShtDwnItems As New List(Of _ShtDwnItemStrc)
 

@@ -1,0 +1,229 @@
+' Stand-in for the maker's OzUD up/down input control, which can't be had. A text box with +/-
+' buttons for numbers, times (HHmmss) and dates (yyyyMMdd); for date and time types
+' Value = IntDate + IntTime / 1,000,000. Values outside Minimum..Maximum set by code are kept.
+Namespace OzUD
+    Public Class ValueChangedEventArgs
+        Inherits EventArgs
+    End Class
+
+    Public Class DateTimeChangedEventArgs
+        Inherits EventArgs
+    End Class
+
+    Public Class OzUD
+        Inherits UserControl
+
+        Public Enum EnumInputType
+            Normal
+            Numeric
+            Int
+            IntegerInput
+            SaveAllZero
+            HHMM
+            HourMinusSec
+            [Date]
+            DateTime
+            NUMBER
+        End Enum
+        Public Enum ENumCulletPosOnEnter
+            None
+            Start
+            All
+            FirstPos
+            [Default]
+            LeftMost
+            LEFT
+        End Enum
+        Public Enum ENumValueOnEnter
+            None
+            NoValueChange
+            NoChange
+            Save
+            FirstPos
+            [Default]
+        End Enum
+
+        Public Event ValueChanged(ByVal sender As Object, ByVal e As ValueChangedEventArgs)
+        Public Event DateTimeChanged(ByVal sender As Object, ByVal e As DateTimeChangedEventArgs)
+
+        Private ReadOnly _TB As New TextBox With {.Dock = DockStyle.Fill, .BorderStyle = BorderStyle.None}
+        Private ReadOnly _BAdd As New Button With {.Dock = DockStyle.Right, .Width = 16, .Text = "+", .FlatStyle = FlatStyle.Flat, .TabStop = False}
+        Private ReadOnly _BSub As New Button With {.Dock = DockStyle.Right, .Width = 16, .Text = "-", .FlatStyle = FlatStyle.Flat, .TabStop = False}
+        Private _Value As Decimal
+        Private _InputType As EnumInputType
+
+        Public Sub New()
+            Controls.Add(_TB)
+            Controls.Add(_BSub)
+            Controls.Add(_BAdd)
+            AddHandler _BAdd.Click, Sub() StepValue(1)
+            AddHandler _BSub.Click, Sub() StepValue(-1)
+            AddHandler _TB.Leave, Sub() ParseText()
+            AddHandler _TB.KeyDown, Sub(s, e)
+                                        If e.KeyCode = Keys.Up Then StepValue(1) : e.Handled = True
+                                        If e.KeyCode = Keys.Down Then StepValue(-1) : e.Handled = True
+                                    End Sub
+            ShowText()
+        End Sub
+
+        Public Property CulletPositionOnEnter As ENumCulletPosOnEnter
+        Public Property ValueOnEnter As ENumValueOnEnter
+        Public Property Maximum As Decimal = 100
+        Public Property Minimum As Decimal
+        Public Property Increment As Decimal = 1
+        Public Property Preset As Decimal
+        Public Property DecimalPlaces As Integer
+        Public Property PaddingZeroLength As Integer
+        Public Property AutoIncrement As Boolean
+        Public Property InsertMode As Boolean
+        Public Property ThousandsSeparator As Boolean
+        Public Property SelectionColor As Color
+
+        Public Property AllowKeyInput As Boolean
+            Get
+                Return Not _TB.ReadOnly
+            End Get
+            Set(value As Boolean)
+                _TB.ReadOnly = Not value
+            End Set
+        End Property
+        Public Property AddButtonColor As Color
+            Get
+                Return _BAdd.BackColor
+            End Get
+            Set(value As Color)
+                _BAdd.BackColor = value
+            End Set
+        End Property
+        Public Property SubButtonColor As Color
+            Get
+                Return _BSub.BackColor
+            End Get
+            Set(value As Color)
+                _BSub.BackColor = value
+            End Set
+        End Property
+        Public Property TextAlign As HorizontalAlignment
+            Get
+                Return _TB.TextAlign
+            End Get
+            Set(value As HorizontalAlignment)
+                _TB.TextAlign = value
+            End Set
+        End Property
+
+        Public Property InputType As EnumInputType
+            Get
+                Return _InputType
+            End Get
+            Set(value As EnumInputType)
+                _InputType = value
+                ShowText()
+            End Set
+        End Property
+
+        Public Property Value As Decimal
+            Get
+                Return _Value
+            End Get
+            Set(value As Decimal)
+                If value = _Value Then Exit Property
+                _Value = value
+                ShowText()
+                RaiseEvent ValueChanged(Me, New ValueChangedEventArgs)
+                If IsDateTime() Then RaiseEvent DateTimeChanged(Me, New DateTimeChangedEventArgs)
+            End Set
+        End Property
+
+        ''' <summary>yyyyMMdd, the whole part of Value.</summary>
+        Public Property IntDate As Integer
+            Get
+                Return CInt(Decimal.Truncate(_Value))
+            End Get
+            Set(value As Integer)
+                Me.Value = value + IntTime / 1000000D
+            End Set
+        End Property
+
+        ''' <summary>HHmmss, the six decimals of Value.</summary>
+        Public Property IntTime As Integer
+            Get
+                Return CInt(Decimal.Round((_Value - Decimal.Truncate(_Value)) * 1000000D))
+            End Get
+            Set(value As Integer)
+                Me.Value = IntDate + value / 1000000D
+            End Set
+        End Property
+
+        Public ReadOnly Property Hour As Integer
+            Get
+                Return IntTime \ 10000
+            End Get
+        End Property
+
+        Public ReadOnly Property Minute As Integer
+            Get
+                Return (IntTime \ 100) Mod 100
+            End Get
+        End Property
+
+        Private Function IsDateTime() As Boolean
+            Select Case _InputType
+                Case EnumInputType.SaveAllZero, EnumInputType.HHMM, EnumInputType.HourMinusSec, EnumInputType.Date, EnumInputType.DateTime
+                    Return True
+            End Select
+            Return False
+        End Function
+
+        Private Sub ShowText()
+            Dim t As String = (IntTime \ 100).ToString("00\:00")
+            Select Case _InputType
+                Case EnumInputType.Date : _TB.Text = IntDate.ToString("0000/00/00")
+                Case EnumInputType.DateTime : _TB.Text = IntDate.ToString("0000/00/00 ") & t
+                Case EnumInputType.SaveAllZero, EnumInputType.HHMM : _TB.Text = t
+                Case EnumInputType.HourMinusSec : _TB.Text = IntTime.ToString("00\:00\:00")
+                Case Else : _TB.Text = _Value.ToString("F" & DecimalPlaces)
+            End Select
+        End Sub
+
+        ''' <summary>The +/- buttons: a minute for times, a day for dates, Increment for numbers.</summary>
+        Private Sub StepValue(ByVal sign As Integer)
+            Dim dt As Date
+            Select Case _InputType
+                Case EnumInputType.Date, EnumInputType.DateTime, EnumInputType.SaveAllZero
+                    If Not Date.TryParseExact(IntDate.ToString("00000000") & IntTime.ToString("000000"), "yyyyMMddHHmmss", Nothing, Globalization.DateTimeStyles.None, dt) Then Exit Sub
+                    dt = If(_InputType = EnumInputType.Date, dt.AddDays(sign), dt.AddMinutes(sign * Increment))
+                    Value = CInt(dt.ToString("yyyyMMdd")) + CInt(dt.ToString("HHmmss")) / 1000000D
+                Case EnumInputType.HHMM, EnumInputType.HourMinusSec
+                    Dim sec As Integer = ((Hour * 60 + Minute + sign * CInt(Increment)) * 60 + IntTime Mod 100 + 86400) Mod 86400
+                    IntTime = (sec \ 3600) * 10000 + (sec \ 60 Mod 60) * 100 + sec Mod 60
+                Case Else
+                    Value = Math.Min(Maximum, Math.Max(Minimum, _Value + sign * Increment))
+            End Select
+        End Sub
+
+        ''' <summary>Typed text: digits of yyyyMMdd, HHmm(ss) or a number, as the input type reads.</summary>
+        Private Sub ParseText()
+            Dim d As String = New String(_TB.Text.Where(Function(c) Char.IsDigit(c)).ToArray())
+            Dim n As Decimal
+            Select Case _InputType
+                Case EnumInputType.Date
+                    If d.Length = 8 Then IntDate = CInt(d)
+                Case EnumInputType.DateTime
+                    If d.Length >= 12 Then Value = CInt(d.Substring(0, 8)) + CInt(d.Substring(8, 4)) / 10000D
+                Case EnumInputType.SaveAllZero, EnumInputType.HHMM
+                    If d.Length > 0 AndAlso d.Length <= 4 Then IntTime = CInt(d) * 100
+                Case EnumInputType.HourMinusSec
+                    If d.Length > 0 AndAlso d.Length <= 6 Then IntTime = CInt(d.PadRight(6, "0"c))
+                Case Else
+                    If Decimal.TryParse(_TB.Text, n) Then Value = Math.Min(Maximum, Math.Max(Minimum, n))
+            End Select
+            ShowText()
+        End Sub
+
+        Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
+            If keyData = Keys.Enter Then ParseText()
+            Return MyBase.ProcessCmdKey(msg, keyData)
+        End Function
+    End Class
+End Namespace

@@ -1,0 +1,130 @@
+' Stand-in for Windows Media Player (COM WMPLib), which Linux lacks. No sound is made: a media
+' file set as URL goes Ready, then Playing, and ends after its own length (WAV header), raising
+' StatusChange at each step on the thread that created the player, as the real control does.
+Imports System.Threading
+
+Namespace WMPLib
+    Public Enum WMPPlayState
+        wmppsUndefined = 0
+        wmppsStopped = 1
+        wmppsPaused = 2
+        wmppsPlaying = 3
+        wmppsScanForward = 4
+        wmppsScanReverse = 5
+        wmppsBuffering = 6
+        wmppsWaiting = 7
+        wmppsMediaEnded = 8
+        wmppsTransitioning = 9
+        wmppsReady = 10
+        wmppsReconnecting = 11
+        wmppsLast = 12
+    End Enum
+
+    Public Interface IWMPPlayer4
+        ReadOnly Property controls As IWMPControls
+    End Interface
+
+    Public Interface IWMPControls
+        Sub play()
+        Sub [stop]()
+    End Interface
+
+    Public Class IWMPSettings
+        Public Property volume As Integer = 50
+        Friend _Loop As Boolean
+        Public Sub setMode(ByVal bstrMode As String, ByVal varfMode As Boolean)
+            If bstrMode = "loop" Then _Loop = varfMode
+        End Sub
+    End Class
+
+    Public Class IWMPMedia
+        Public Property duration As Double
+        Public Property sourceURL As String
+    End Class
+
+    Public Class WindowsMediaPlayer
+        Implements IWMPPlayer4, IWMPControls
+
+        Public Event StatusChange()
+
+        Private ReadOnly _Ctx As SynchronizationContext = SynchronizationContext.Current
+        Private _Url As String = ""
+        Private _EndTimer As Timer
+        Private _Play As Integer
+
+        Public ReadOnly Property settings As New IWMPSettings
+        Public ReadOnly Property currentMedia As New IWMPMedia
+        Public ReadOnly Property playState As WMPPlayState = WMPPlayState.wmppsUndefined
+        ''' <summary>Every URL that was played, in order, with the volume it had.</summary>
+        Public ReadOnly Property History As New List(Of String)
+
+        Public ReadOnly Property controls As IWMPControls Implements IWMPPlayer4.controls
+            Get
+                Return Me
+            End Get
+        End Property
+
+        Public Property URL As String
+            Get
+                Return _Url
+            End Get
+            Set(value As String)
+                [stop]()
+                _Url = value
+                currentMedia.sourceURL = value
+                currentMedia.duration = WaveSeconds(value)
+                SetState(WMPPlayState.wmppsTransitioning)
+                SetState(WMPPlayState.wmppsReady)
+                play()
+            End Set
+        End Property
+
+        Public Sub play() Implements IWMPControls.play
+            If _Url = "" OrElse playState = WMPPlayState.wmppsPlaying Then Exit Sub
+            History.Add(_Url & "|" & settings.volume)
+            SetState(WMPPlayState.wmppsPlaying)
+            Dim n As Integer = Interlocked.Increment(_Play)
+            _EndTimer = New Timer(Sub() Post(Sub() Ended(n)), Nothing, CInt(Math.Max(1, currentMedia.duration * 1000)), Timeout.Infinite)
+        End Sub
+
+        Public Sub [stop]() Implements IWMPControls.stop
+            Interlocked.Increment(_Play)
+            If _EndTimer IsNot Nothing Then _EndTimer.Dispose() : _EndTimer = Nothing
+            If playState = WMPPlayState.wmppsPlaying Then SetState(WMPPlayState.wmppsStopped)
+        End Sub
+
+        Private Sub Ended(ByVal n As Integer)
+            If n <> _Play Then Exit Sub
+            SetState(WMPPlayState.wmppsMediaEnded)
+            If settings._Loop Then play()
+        End Sub
+
+        Private Sub SetState(ByVal st As WMPPlayState)
+            _playState = st
+            RaiseEvent StatusChange()
+        End Sub
+
+        Private Sub Post(ByVal a As Action)
+            If _Ctx Is Nothing Then a() Else _Ctx.Post(Sub(o) a(), Nothing)
+        End Sub
+
+        ''' <summary>Length in seconds of a PCM WAV file from its header; 0 when it can't be read.</summary>
+        Private Shared Function WaveSeconds(ByVal path As String) As Double
+            Try
+                Using br As New IO.BinaryReader(IO.File.OpenRead(path))
+                    br.BaseStream.Position = 28
+                    Dim bytesPerSec As Integer = br.ReadInt32()
+                    br.BaseStream.Position = 12
+                    Do While br.BaseStream.Position + 8 <= br.BaseStream.Length
+                        Dim id As String = New String(br.ReadChars(4))
+                        Dim size As Integer = br.ReadInt32()
+                        If id = "data" Then Return size / bytesPerSec
+                        br.BaseStream.Position += size
+                    Loop
+                End Using
+            Catch
+            End Try
+            Return 0
+        End Function
+    End Class
+End Namespace
