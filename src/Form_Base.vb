@@ -31,6 +31,7 @@ Public Class Form_Base
 
         ' この呼び出しは、Windows フォーム デザイナで必要です。
         InitializeComponent()
+        AddHandler SystemEvents.PowerModeChanged, AddressOf _SysResume
 
     End Sub
 

@@ -1,0 +1,71 @@
+Imports Microsoft.VisualBasic.ApplicationServices
+Imports WMPLib
+
+Namespace My
+
+    ''' <summary>
+    ''' The program's start: the settings and the data are loaded before the main window, the
+    ''' module's own Form_Base, is shown.
+    ''' </summary>
+    Partial Friend Class MyApplication
+
+        Public Sub New()
+            MyBase.New(AuthenticationMode.Windows)
+            IsSingleInstance = False
+            EnableVisualStyles = True
+            ShutdownStyle = ShutdownMode.AfterMainFormCloses
+        End Sub
+
+        Protected Overrides Sub OnCreateMainForm()
+            MainForm = _Form_Base
+        End Sub
+
+        Private Sub MyApplication_Startup(sender As Object, e As StartupEventArgs) Handles Me.Startup
+            _Start()
+        End Sub
+
+    End Class
+
+End Namespace
+
+Partial Module Module1
+
+    '起動時の初期設定
+    Public Sub _Start()
+        Try
+            ' Every data file hangs off the program's folder.
+            _MyPath = My.Application.Info.DirectoryPath
+            _VerStr = My.Application.Info.Title & " Ver " & My.Application.Info.Version.ToString(3)
+            _ExtList.AddRange({".bmp", ".jpg", ".jpeg", ".png", ".gif", ".tif", ".tiff"})
+            _AlwVoice = IO.File.Exists(_MyPath & "\AquesTalkDa.dll")
+
+            _WMP_MP3 = New WindowsMediaPlayer
+            _WMP_Notice = New WindowsMediaPlayer
+            _WMP_Alarm = New WindowsMediaPlayer
+            AddHandler _WMP_MP3.StatusChange, AddressOf _WMP_MP3_statusChange
+
+            ' The wallpaper in force now is put back at exit.
+            Try
+                Dim _SB As New System.Text.StringBuilder(260)
+                SystemParametersInfo(SPI_GETDESKWALLPAPER, _SB.Capacity, _SB, 0)
+                _WPFile = _SB.ToString
+                Dim _Key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Control Panel\Desktop")
+                _WPStyle = CInt(_Key.GetValue("WallpaperStyle", 0))
+                _WPTile = CInt(_Key.GetValue("TileWallpaper", 0))
+            Catch ex As Exception
+                _WPFile = ""
+            End Try
+
+            _ReadIni()
+
+            ' Items, calendar and templates, as a reload of all does; _ReadIni has read the
+            ' holidays, special days and tasks.
+            _InzItem()
+            _Make_Cal()
+            _ChkTmplt()
+        Catch ex As Exception
+            _LogOut(ex)
+        End Try
+    End Sub
+
+End Module
