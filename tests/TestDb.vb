@@ -2,6 +2,9 @@
 ' that stands for the program's folder (_MyPath).
 Imports System.IO
 
+' Module1's state and forms are shared, so tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Public Module TestDb
     Public Function Fresh() As String
         Dim dir As String = Path.Combine(Path.GetTempPath(), "ozs_" & Guid.NewGuid().ToString("N"))
@@ -13,4 +16,9 @@ Public Module TestDb
         _DBStr = "Version=3;Data Source=" & dir & "\OzScheduler7.sqlite;New=False;Compress=True;"
         Return dir
     End Function
+
+    ''' <summary>Calls a form's private handler as its event would.</summary>
+    Public Sub Raise(ByVal target As Object, ByVal handler As String, Optional ByVal e As EventArgs = Nothing)
+        target.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {target, If(e, EventArgs.Empty)})
+    End Sub
 End Module

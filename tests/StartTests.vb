@@ -1,0 +1,95 @@
+Imports System.IO
+Imports System.Text
+
+Public Class StartTests
+
+    Private Shared ReadOnly ProgramDir As String = AppDomain.CurrentDomain.BaseDirectory
+
+    <Fact>
+    Public Sub Start_FindsDatabaseEmbedsPanesAndLoadsItems()
+        Dim dir As String = TestDb.Fresh()
+        Dim ini As String = Path.Combine(ProgramDir, "OzScheduler.txt")
+        File.WriteAllText(ini, "DB Place=" & dir & vbCrLf & "2Pain=True" & vbCrLf, Encoding.GetEncoding(932))
+        Try
+            _Start()
+            Assert.Equal(ProgramDir.TrimEnd("/"c), _MyPath.TrimEnd("/"c))
+            Assert.Equal(7, _DBVer)
+            Assert.Contains(dir, _DBStr)
+            Assert.Same(_Form_Base._SC_Base, _Form_Graf.Parent.Parent)
+            Assert.Same(_Form_Base._SC_Base, _Form_Cal.Parent.Parent)
+            Assert.Equal(20, _Item.Count)
+            Assert.Equal("項目1", _Item(0)._ItemName)
+            Assert.NotNull(_WMP_MP3)
+            Assert.Contains(".png", _ExtList)
+        Finally
+            File.Delete(ini)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Views_SwitchPanesAndOnePaneMode()
+        TestDb.Fresh()
+        _ReadIni()
+        _Form_Base._TgrB_Opt.Checked = True
+        Assert.True(_RqOpt2P)
+        Assert.False(_RqGraf2P)
+        Raise(_Form_Base, "_B_2Pain_Click")
+        Assert.False(_Rq2Pain)
+        Assert.Equal(624, _Form_Base.Width)
+        Raise(_Form_Base, "_B_2Pain_Click")
+        Assert.False(_Form_Base._SC_Base.Panel2Collapsed)
+    End Sub
+
+    <Fact>
+    Public Sub Minimise_GoesToTrayAndBack()
+        TestDb.Fresh()
+        Raise(_Form_Base, "_B_Min_Click")
+        Assert.True(_Form_Base._NI.Visible)
+        Assert.False(_Form_Base.ShowInTaskbar)
+        _Form_Base.WindowState = FormWindowState.Normal
+        Assert.False(_Form_Base._NI.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub Exit_WritesSettings_NextStartReadsThemBack()
+        Dim dir As String = TestDb.Fresh()
+        _ReadIni()
+        _DBPlace = dir
+        _Form_Base.Location = New Point(321, 123)
+        _Rq2Pain = False
+        _PlayTime = 7
+        _WeekdayList.Clear()
+        _WeekdayList.AddRange({0, 6})
+        _WrtIni()
+        _Rq2Pain = True
+        _PlayTime = 0
+        _ReadIni()
+        Assert.Equal(321, _LocX)
+        Assert.Equal(123, _LocY)
+        Assert.False(_Rq2Pain)
+        Assert.Equal(7, _PlayTime)
+        Assert.Equal({0, 6}, _WeekdayList.ToArray())
+        Assert.Equal(7, _DBVer)
+    End Sub
+
+    <Fact>
+    Public Sub Error_LandsInErrLog()
+        Dim dir As String = TestDb.Fresh()
+        _DBStr = "Version=3;Data Source=" & dir & "\missing\none.sqlite;New=False;Compress=True;"
+        _InzItem()
+        Assert.True(File.Exists(Path.Combine(dir, "Err.log")))
+    End Sub
+
+    <Fact>
+    Public Sub NextAndPreviousDay_MoveTheSelectedDate()
+        TestDb.Fresh()
+        _SelDt = New Date(2026, 3, 31)
+        _PrvMon = 3
+        Raise(_Form_Graf, "_B_Next_Click")
+        Assert.Equal(New Date(2026, 4, 1), _SelDt)
+        Assert.Equal(202604, _Form_Cal._Cal.StartYM)
+        Raise(_Form_Graf, "_B_Prv_Click")
+        Assert.Equal(New Date(2026, 3, 31), _SelDt)
+    End Sub
+
+End Class
