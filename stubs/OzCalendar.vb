@@ -1,6 +1,9 @@
 ' Stand-in for the maker's OzCalendar month calendar control, which can't be had. A 6 x 7 grid
 ' of days from MinDate for the month StartYM, with per-day text, left/right marks, colours and a
 ' picture, its own previous/next month buttons (MonthChanged) and cell clicks and file drops.
+Imports System.Drawing.Imaging
+Imports System.Globalization
+
 Namespace OzCalendar
     Public Class OzCellEventArgs
         Inherits EventArgs
@@ -30,6 +33,7 @@ Namespace OzCalendar
             Public DateColor As Color = Color.Empty
             Public Fore As Color = Color.Empty
             Public ImageFile As String = ""
+            Public Image As Image
         End Class
 
         Private ReadOnly _Cells As New Dictionary(Of Date, DayCell)
@@ -147,11 +151,13 @@ Namespace OzCalendar
             Return Cell(d).Text
         End Function
 
-        ''' <summary>Clears the text of every day.</summary>
+        ''' <summary>Clears what was set on every day (text, marks, colours, pictures); the program
+        ''' passes 0 only, before it rebuilds the month.</summary>
         Public Sub ClearText(ByVal mode As Integer)
             For Each c As DayCell In _Cells.Values
-                c.Text = ""
+                If c.Image IsNot Nothing Then c.Image.Dispose()
             Next
+            _Cells.Clear()
             Invalidate()
         End Sub
 
@@ -194,8 +200,211 @@ Namespace OzCalendar
         End Sub
 
         Public Sub SetForeImage(ByVal d As Date, ByVal file As String)
-            Cell(d).ImageFile = file
+            Dim c As DayCell = Cell(d)
+            c.ImageFile = file
+            If c.Image IsNot Nothing Then c.Image.Dispose()
+            c.Image = Nothing
+            ' A small copy is kept, so the file is not held open. Read through IO.FileStream, which
+            ' honours MONO_IOMAP (Image.FromFile does not). A file that is no picture stays blank.
+            Try
+                If file <> "" Then
+                    Using fs As New IO.FileStream(file, IO.FileMode.Open, IO.FileAccess.Read), src As Image = Image.FromStream(fs)
+                        Dim k As Double = Math.Min(1.0, 256.0 / Math.Max(src.Width, src.Height))
+                        c.Image = New Bitmap(src, Math.Max(1, CInt(src.Width * k)), Math.Max(1, CInt(src.Height * k)))
+                    End Using
+                End If
+            Catch ex As Exception
+            End Try
             Invalidate()
+        End Sub
+
+        Public Sub New()
+            DoubleBuffered = True
+            ResizeRedraw = True
+        End Sub
+
+        Private Function FirstDay() As Date
+            Return New Date(_StartYM \ 100, _StartYM Mod 100, 1)
+        End Function
+
+        Private Function TitleHeight() As Integer
+            Return TitleFont.Height + 8
+        End Function
+
+        Private Function GridTop() As Integer
+            Return TitleHeight() + HeaderFont.Height + 4
+        End Function
+
+        Private Function CellRect(ByVal i As Integer) As RectangleF
+            Dim w As Single = ClientSize.Width / 7.0F, h As Single = (ClientSize.Height - GridTop()) / 6.0F
+            Return New RectangleF((i Mod 7) * w, GridTop() + (i \ 7) * h, w, h)
+        End Function
+
+        ''' <summary>The day under a point of the client area, or Nothing outside the grid.</summary>
+        Private Function HitDate(ByVal p As Point) As Date?
+            For i As Integer = 0 To 41
+                If CellRect(i).Contains(p) Then Return MinDate.AddDays(i)
+            Next
+            Return Nothing
+        End Function
+
+        Private Shared Function Format(ByVal a As ContentAlignment) As StringFormat
+            Dim v As Integer = CInt(a)
+            Dim f As New StringFormat
+            f.Alignment = If((v And &H111) <> 0, StringAlignment.Near, If((v And &H222) <> 0, StringAlignment.Center, StringAlignment.Far))
+            f.LineAlignment = If(v < &H10, StringAlignment.Near, If(v < &H100, StringAlignment.Center, StringAlignment.Far))
+            Return f
+        End Function
+
+        Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
+            Dim g As Graphics = e.Graphics
+            Dim th As Integer = TitleHeight(), ht As Integer = GridTop() - th, bw As Integer = th * 3 \ 2
+            Dim cw As Single = ClientSize.Width / 7.0F
+            Dim first As Date = FirstDay()
+            Dim center As StringFormat = Format(ContentAlignment.MiddleCenter)
+            g.Clear(BackColor)
+
+            ' Title: year and month (in the Japanese era if asked), and the previous / next buttons.
+            Dim ja As New CultureInfo("ja-JP")
+            If JapaneseCalendar Then ja.DateTimeFormat.Calendar = New Globalization.JapaneseCalendar()
+            Using b As New SolidBrush(TitleBackColor)
+                g.FillRectangle(b, 0, 0, ClientSize.Width, th)
+            End Using
+            Using b As New SolidBrush(TitleForeColor)
+                g.DrawString(first.ToString(If(JapaneseCalendar, "ggy年M月", "yyyy年M月"), ja), TitleFont, b, New RectangleF(0, 0, ClientSize.Width, th), center)
+                If ButtonVisible Then
+                    g.DrawString("◀", TitleFont, b, New RectangleF(0, 0, bw, th), center)
+                    g.DrawString("▶", TitleFont, b, New RectangleF(ClientSize.Width - bw, 0, bw, th), center)
+                End If
+            End Using
+
+            ' Weekday header.
+            Dim names() As String = If(JapaneseHeader, {"日", "月", "火", "水", "木", "金", "土"}, {"Sun", "Mon", "Tue", "Wed", "Thu", "Fri", "Sat"})
+            Using b As New SolidBrush(HeaderBackColor)
+                g.FillRectangle(b, 0, th, ClientSize.Width, ht)
+            End Using
+            Using b As New SolidBrush(HeaderForeColor)
+                For col As Integer = 0 To 6
+                    g.DrawString(names(If(SundayStart, col, (col + 1) Mod 7)), HeaderFont, b, New RectangleF(col * cw, th, cw, ht), center)
+                Next
+            End Using
+
+            ' The 42 days.
+            Using pen As New Pen(SeparatorColor, SeparatorWidth), ia As New ImageAttributes
+                Dim cm As New ColorMatrix
+                cm.Matrix33 = Math.Max(0, Math.Min(100, Opacity)) / 100.0F
+                ia.SetColorMatrix(cm)
+                For i As Integer = 0 To 41
+                    Dim d As Date = MinDate.AddDays(i)
+                    Dim r As RectangleF = CellRect(i)
+                    Dim c As DayCell = Nothing
+                    If Not _Cells.TryGetValue(d, c) Then c = New DayCell
+                    Dim inMonth As Boolean = d.Month = first.Month
+
+                    Dim back As Color = If(c.Back <> Color.Empty, c.Back, If(inMonth, ValidDateBackColor, InvalidDateBackColor))
+                    If EnableTodayBackColor AndAlso d = Today Then back = TodayBackColor
+                    If EnableActiveDateBackColor AndAlso d = _ActiveDate.Date Then back = ActiveDateBackColor
+                    g.SetClip(r)
+                    Using b As New SolidBrush(back)
+                        g.FillRectangle(b, r)
+                    End Using
+
+                    If c.Image IsNot Nothing Then
+                        Dim iw As Integer = c.Image.Width, ih As Integer = c.Image.Height
+                        Dim k As Single = If(CellImageOuterFit, Math.Max(r.Width / iw, r.Height / ih), Math.Min(r.Width / iw, r.Height / ih))
+                        Dim dest As New RectangleF(r.X + (r.Width - iw * k) / 2, r.Y + (r.Height - ih * k) / 2, iw * k, ih * k)
+                        g.DrawImage(c.Image, Rectangle.Round(dest), 0, 0, iw, ih, GraphicsUnit.Pixel, ia)
+                    End If
+
+                    ' Top line: left mark, day number, right mark.
+                    Dim top As New RectangleF(r.X + 2, r.Y + 1, r.Width - 4, Math.Max(DateFont.GetHeight(g), MarkFont.GetHeight(g)))
+                    Dim dc As Color = c.DateColor
+                    If dc = Color.Empty Then
+                        If d.DayOfWeek = DayOfWeek.Sunday Then
+                            dc = If(inMonth, SundayForeColor, InvalidSundayForeColor)
+                        ElseIf d.DayOfWeek = DayOfWeek.Saturday Then
+                            dc = If(inMonth, SaturdayForeColor, InvalidSaturdayForeColor)
+                        Else
+                            dc = If(inMonth, DateForeColor, InvalidDateForeColor)
+                        End If
+                    End If
+                    If DateShadowEnabled Then
+                        Using b As New SolidBrush(DateShadowColor)
+                            g.DrawString(d.Day.ToString(), DateFont, b, New RectangleF(top.X + 1, top.Y + 1, top.Width, top.Height), Format(ContentAlignment.TopCenter))
+                        End Using
+                    End If
+                    Using b As New SolidBrush(dc)
+                        g.DrawString(d.Day.ToString(), DateFont, b, top, Format(ContentAlignment.TopCenter))
+                    End Using
+                    Using b As New SolidBrush(ForeColor)
+                        If c.LeftMark <> "" Then g.DrawString(c.LeftMark, MarkFont, b, top, Format(ContentAlignment.TopLeft))
+                        If c.RightMark <> "" Then
+                            Dim sz As SizeF = g.MeasureString(c.RightMark, MarkFont)
+                            If c.RightMarkBack <> Color.Empty Then
+                                Using rb As New SolidBrush(c.RightMarkBack)
+                                    g.FillRectangle(rb, top.Right - sz.Width, top.Y, sz.Width, sz.Height)
+                                End Using
+                            End If
+                            g.DrawString(c.RightMark, MarkFont, b, top, Format(ContentAlignment.TopRight))
+                        End If
+                    End Using
+
+                    ' The day's text below the top line.
+                    If c.Text <> "" Then
+                        Using b As New SolidBrush(If(c.Fore <> Color.Empty, c.Fore, ForeColor))
+                            g.DrawString(c.Text, TextFont, b, New RectangleF(r.X + 1, top.Bottom, r.Width - 2, r.Bottom - top.Bottom), Format(TextAlign))
+                        End Using
+                    End If
+                    g.ResetClip()
+                    g.DrawRectangle(pen, r.X, r.Y, r.Width, r.Height)
+                Next
+            End Using
+            MyBase.OnPaint(e)
+        End Sub
+
+        ' The title buttons change the month and raise MonthChanged; a day raises CellClick or
+        ' CellRightClick.
+        Protected Overrides Sub OnMouseClick(ByVal e As MouseEventArgs)
+            MyBase.OnMouseClick(e)
+            Dim bw As Integer = TitleHeight() * 3 \ 2
+            If e.Y < TitleHeight() Then
+                If Not ButtonVisible OrElse e.Button <> MouseButtons.Left Then Return
+                Dim n As Integer = If(e.X < bw, -1, If(e.X >= ClientSize.Width - bw, 1, 0))
+                If n = 0 Then Return
+                StartYM = CInt(FirstDay().AddMonths(n).ToString("yyyyMM"))
+                RaiseEvent MonthChanged(Me, New OzCalendarEventArgs With {.CalendarYM = _StartYM})
+                Return
+            End If
+            Dim d As Date? = HitDate(e.Location)
+            If Not d.HasValue Then Return
+            If e.Button = MouseButtons.Left Then
+                RaiseEvent CellClick(Me, New OzCellEventArgs With {.CellDate = d.Value})
+            ElseIf e.Button = MouseButtons.Right Then
+                RaiseEvent CellRightClick(Me, New OzCellEventArgs With {.CellDate = d.Value})
+            End If
+        End Sub
+
+        ' Copy is offered for files before the DragEnter / DragOver events run, so their handlers
+        ' (Form_Cal handles DragEnter) have the last say.
+        Protected Overrides Sub OnDragEnter(ByVal e As DragEventArgs)
+            If AllowImageDrop AndAlso e.Data.GetDataPresent(DataFormats.FileDrop) Then e.Effect = DragDropEffects.Copy
+            MyBase.OnDragEnter(e)
+        End Sub
+
+        Protected Overrides Sub OnDragOver(ByVal e As DragEventArgs)
+            If AllowImageDrop AndAlso e.Data.GetDataPresent(DataFormats.FileDrop) Then e.Effect = DragDropEffects.Copy
+            MyBase.OnDragOver(e)
+        End Sub
+
+        ' Each file dropped on a day raises CellDropFile.
+        Protected Overrides Sub OnDragDrop(ByVal e As DragEventArgs)
+            MyBase.OnDragDrop(e)
+            If Not AllowImageDrop OrElse Not e.Data.GetDataPresent(DataFormats.FileDrop) Then Return
+            Dim d As Date? = HitDate(PointToClient(New Point(e.X, e.Y)))
+            If Not d.HasValue Then Return
+            For Each f As String In DirectCast(e.Data.GetData(DataFormats.FileDrop), String())
+                RaiseEvent CellDropFile(Me, New OzCellEventArgs With {.CellDate = d.Value, .CellFile = f})
+            Next
         End Sub
     End Class
 End Namespace
