@@ -459,10 +459,133 @@ Partial Module Module1
 
 	'予定データ読込み(DB Ver 6/7)
 	Public Sub _ReadScdNew()
+		Try
+			Dim _Dt1 As Date, _Dt2 As Date
+			_ScdRange(_Dt1, _Dt2)
+			_Scd.Clear()
+			_ScdCnt = 0
+
+			Using _Con As New SQLiteConnection(_DBStr)
+				Using _Cmd As New SQLiteCommand
+					_Con.Open()
+					_Cmd.Connection = _Con
+					' Every block that overlaps the read range, in start order.
+					_Cmd.CommandText = "Select * From 予定データ Where 終了日時 > @_dt1 And 開始日時 < @_dt2 Order By 開始日時,終了日時"
+					_Cmd.Parameters.Add("@_dt1", DbType.DateTime).Value = _Dt1
+					_Cmd.Parameters.Add("@_dt2", DbType.DateTime).Value = _Dt2
+					Using _R As SQLiteDataReader = _Cmd.ExecuteReader()
+						Do While _R.Read
+							With _R
+								' アイテム補助データ exists from version 7 on.
+								_AddScdItem(_ChgInt(.Item("ID")), CDate(.Item("開始日時")), CDate(.Item("終了日時")),
+											_ChgInt(.Item("アイテムNo")), _ChgInt(.Item("開始時動作")), _ChgInt(.Item("終了時動作")),
+											_ChgStr(.Item("開始時動作データ")), _ChgStr(.Item("終了時動作データ")), _ChgInt(.Item("予告時間")),
+											_ChgStr(.Item("コメント")), If(_DBVer >= 7, _ChgStr(.Item("アイテム補助データ")), ""))
+							End With
+						Loop
+					End Using
+					_Con.Dispose()
+				End Using
+			End Using
+		Catch ex As Exception
+			_LogOut(ex)
+		End Try
 	End Sub
 
 	'予定データ読込み(DB Ver 5)
 	Public Sub _ReadScdOld()
+		Try
+			Dim _Dt1 As Date, _Dt2 As Date
+			Dim _Ymd As Date, _DtTm1 As Date, _DtTm2 As Date
+			_ScdRange(_Dt1, _Dt2)
+			_Scd.Clear()
+			_ScdCnt = 0
+
+			Using _Con As New SQLiteConnection(_DBStr)
+				Using _Cmd As New SQLiteCommand
+					_Con.Open()
+					_Cmd.Connection = _Con
+					' A ScheData row is one day's HHmm span (an end of 2400 is midnight). Its begin and
+					' end action data are the SpecialAction rows of the same YMD and Time1, kinds 1 and 2.
+					_Cmd.CommandText = "Select S.*,S.ROWID As _RowID," &
+									   "(Select ActData From SpecialAction A Where A.YMD = S.YMD And A.Time1 = S.Time1 And A.Begin_End = 1) As _Act1," &
+									   "(Select ActData From SpecialAction A Where A.YMD = S.YMD And A.Time1 = S.Time1 And A.Begin_End = 2) As _Act2 " &
+									   "From ScheData S Where S.YMD >= @_dt1 And S.YMD <= @_dt2 Order By S.YMD,S.Time1"
+					_Cmd.Parameters.Add("@_dt1", DbType.Date).Value = _Dt1.Date
+					_Cmd.Parameters.Add("@_dt2", DbType.Date).Value = _Dt2.Date
+					Using _R As SQLiteDataReader = _Cmd.ExecuteReader()
+						Do While _R.Read
+							With _R
+								_Ymd = CDate(.Item("YMD")).Date
+								_DtTm1 = _IntTimeL2Dt(_Ymd, _ChgInt(.Item("Time1")) * 100)
+								_DtTm2 = _IntTimeL2Dt(_Ymd, _ChgInt(.Item("Time2")) * 100)
+								' Whole days are read, so blocks outside the range are dropped here.
+								' Version 5 has no notice time or sub data; a notice preset is the
+								' begin action data.
+								If _DtTm2 > _Dt1 AndAlso _DtTm1 < _Dt2 Then
+									_AddScdItem(_ChgInt(.Item("_RowID")), _DtTm1, _DtTm2,
+												_ChgInt(.Item("ItemCd")), _ChgInt(.Item("BeginScd")), _ChgInt(.Item("EndScd")),
+												_ChgStr(.Item("_Act1")), _ChgStr(.Item("_Act2")), 0, _ChgStr(.Item("Remark")), "")
+								End If
+							End With
+						Loop
+					End Using
+					_Con.Dispose()
+				End Using
+			End Using
+		Catch ex As Exception
+			_LogOut(ex)
+		End Try
+	End Sub
+
+	' The range read for the selected day. It reaches back to yesterday noon and on to tomorrow noon
+	' when _BlockTimeMod can show that half: a shift to the previous or next day, the chase view, or
+	' an automatic next-day shift that _ShiftChk may still switch on today without a new read.
+	Private Sub _ScdRange(ByRef _Dt1 As Date, ByRef _Dt2 As Date)
+		_Dt1 = _SelDt
+		_Dt2 = _SelDt.AddDays(1)
+		If _RqChase OrElse _FrcShiftPrv OrElse _ShiftedPrv Then _Dt1 = _SelDt.AddHours(-12)
+		If _RqChase OrElse _FrcShiftNxt OrElse _ShiftedNxt OrElse (_AutoShift AndAlso _SelDt = Today AndAlso _MixTime > 0) Then
+			_Dt2 = _SelDt.AddHours(36)
+		End If
+	End Sub
+
+	' Adds one block read from the database to _Scd. _Rct is left empty for _Graf to fill.
+	Private Sub _AddScdItem(_ID As Integer, _DtTm1 As Date, _DtTm2 As Date, _ItemNo As Integer, _Bgn As Integer, _End As Integer,
+							_ActData1 As String, _ActData2 As String, _Notice As Integer, _Comment As String, _SubData As String)
+		Dim _Wk As New _ScdStrct
+		With _Wk
+			._ScdID = _ID
+			._DtTm1 = _DtTm1
+			._DtTm2 = _DtTm2
+			._Item = _ItemNo
+			._BgnScd = _Bgn
+			._EndScd = _End
+			._ActData1 = _ActData1
+			._ActData2 = _ActData2
+			._NoticeTime = _Notice
+			._Comment = _Comment
+			._SubData = _SubData
+			' HHmm of the real start and end, whatever their day; a block ending at midnight ends at 0.
+			._TimeS1 = _Dt2IntTimeL(_DtTm1) \ 100
+			._TimeS2 = _Dt2IntTimeL(_DtTm2) \ 100
+			' The start as seen from the selected day: 0 when the block began the day before, 9999
+			' when it lies outside the day, so _Time_Ope_Elapsed never runs another day's block.
+			If _DtTm2 <= _SelDt OrElse _DtTm1 >= _SelDt.AddDays(1) Then
+				._TimeS1Chk = 9999
+			ElseIf _DtTm1 < _SelDt Then
+				._TimeS1Chk = 0
+			Else
+				._TimeS1Chk = ._TimeS1
+			End If
+			' Pictures of a block are kept in its start day's folder as HHmm_nnn.*.
+			Dim _Dir As String = _MyPath & "\Photos\" & _DtTm1.ToString("yyMMdd")
+			._Img = Directory.Exists(_Dir) AndAlso Directory.GetFiles(_Dir, ._TimeS1.ToString("0000") & "_*.*").Length > 0
+			' Only today's blocks that have not ended yet are left for _Time_Ope_Elapsed to run.
+			._Done = _SelDt <> Today OrElse _DtTm2 <= Now
+		End With
+		_Scd.Add(_Wk)
+		_ScdCnt = _Scd.Count
 	End Sub
 
 End Module
