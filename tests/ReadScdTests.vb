@@ -22,7 +22,7 @@ Public Class ReadScdTests
         _AdScdNew(Day.AddHours(13), Day.AddHours(14), 1, 6, 0, "", "", "昼", 15, "")
         _AdScdNew(Day.AddHours(9), Day.AddHours(10.5), 2, 3, 2, "", "C:\x.exe", "会議", 0, "yes")
         _AdScdNew(Day.AddHours(-2), Day.AddHours(1), 3, 0, 0, "", "", "夜", 0, "")
-        _AdScdNew(Day.AddHours(-10), Day.AddHours(-9), 1, 0, 0, "", "", "前日", 0, "")
+        _AdScdNew(Day.AddHours(-14), Day.AddHours(-13), 1, 0, 0, "", "", "前日", 0, "")
         _AdScdNew(Day.AddHours(24.5), Day.AddHours(25), 1, 0, 0, "", "", "翌日", 0, "")
         Directory.CreateDirectory(dir & "/Photos/240510")
         File.WriteAllText(dir & "/Photos/240510/0900_001.jpg", "")
