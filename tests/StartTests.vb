@@ -44,9 +44,11 @@ Public Class StartTests
     Public Sub Minimise_GoesToTrayAndBack()
         TestDb.Fresh()
         Raise(_Form_Base, "_B_Min_Click")
+        Raise(_Form_Base, "Me_Resize")
         Assert.True(_Form_Base._NI.Visible)
         Assert.False(_Form_Base.ShowInTaskbar)
-        _Form_Base.WindowState = FormWindowState.Normal
+        Raise(_Form_Base, "_NI_MouseDown", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Assert.Equal(FormWindowState.Normal, _Form_Base.WindowState)
         Assert.False(_Form_Base._NI.Visible)
     End Sub
 
@@ -56,7 +58,7 @@ Public Class StartTests
         _ReadIni()
         _DBPlace = dir
         _Form_Base.Location = New Point(321, 123)
-        _Rq2Pain = False
+        _Form_Opt._RB_1P.Checked = True
         _PlayTime = 7
         _WeekdayList.Clear()
         _WeekdayList.AddRange({0, 6})
@@ -85,7 +87,7 @@ Public Class StartTests
         TestDb.Fresh()
         _SelDt = New Date(2026, 3, 31)
         _PrvMon = 3
-        Raise(_Form_Graf, "_B_Next_Click")
+        Raise(_Form_Graf, "_B_Nxt_Click")
         Assert.Equal(New Date(2026, 4, 1), _SelDt)
         Assert.Equal(202604, _Form_Cal._Cal.StartYM)
         Raise(_Form_Graf, "_B_Prv_Click")
