@@ -94,4 +94,30 @@ Public Class StartTests
         Assert.Equal(New Date(2026, 3, 31), _SelDt)
     End Sub
 
+    <Fact>
+    Public Sub Dial_DrawsTheDaysBlocksInTheirItemColours()
+        TestDb.Fresh()
+        _ReadIni()
+        _InzItem()
+        _SelDt = Today.AddDays(1)
+        _AdScdNew(_SelDt.AddHours(9), _SelDt.AddHours(12), 1, 0, 0, "", "", "朝", 0, "")
+        _ReadScd()
+        _Graf()
+        Dim bmp As Bitmap = CType(_Form_Graf._PB.BackgroundImage, Bitmap)
+        ' 10:30 is 157.5 degrees clockwise from midnight at the top; 3:00 stays empty.
+        Assert.True(HasColour(bmp, 157.5, Color.LightSkyBlue))
+        Assert.False(HasColour(bmp, 45, Color.LightSkyBlue))
+    End Sub
+
+    Private Shared Function HasColour(ByVal bmp As Bitmap, ByVal deg As Double, ByVal c As Color) As Boolean
+        Dim a As Double = (deg - 90) * Math.PI / 180
+        Dim x As Integer = CInt(_Gx + _R + Math.Cos(a) * 150), y As Integer = CInt(_GY + _R + Math.Sin(a) * 150)
+        For dx As Integer = 0 To 5
+            For dy As Integer = 0 To 5
+                If bmp.GetPixel(x + dx, y + dy).ToArgb() = c.ToArgb() Then Return True
+            Next
+        Next
+        Return False
+    End Function
+
 End Class
