@@ -339,7 +339,10 @@ Partial Module Module1
                             End Using
                             ' Overwrites the single background file; _BackBMP stays in memory as
                             ' the current background.
-                            _BackBMP.Save(_MyPath & "\Photos\BackImage.png", System.Drawing.Imaging.ImageFormat.Png)
+                            ' Saved through a FileStream: Bitmap.Save with a path ignores MONO_IOMAP.
+                            Using _FsB As New FileStream(_MyPath & "\Photos\BackImage.png", FileMode.Create)
+                                _BackBMP.Save(_FsB, System.Drawing.Imaging.ImageFormat.Png)
+                            End Using
                             _ModeReset()
                         End Using
                     End Using

@@ -298,6 +298,7 @@ Partial Module Module1
 					Continue For
 				End If
 				_A = Directory.GetFiles(_S1)
+				Array.Sort(_A)      ' name order, as Windows lists a folder (Mono lists it unsorted)
 				If _A.Length = 0 Then
 					Continue For
 				End If
