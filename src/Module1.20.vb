@@ -325,16 +325,17 @@ Partial Module Module1
                 For Each _oFl In _oFls
                     ' The question is asked once. Yes deletes this file and every later match
                     ' without asking again. No stops before any file is deleted. Files go to the
-                    ' Recycle Bin.
+                    ' Recycle Bin (through FileIO.FileSystem: Mono's My.Computer.FileSystem.DeleteFile
+                    ' takes the file for a folder).
                     If Not _Rslt Then
                         If MsgBox("画像データがあります｡削除しますか？", vbYesNo, "画像削除確認") = vbYes Then
-                            My.Computer.FileSystem.DeleteFile(_oFl, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+                            FileIO.FileSystem.DeleteFile(_oFl, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
                             _Rslt = True
                         Else
                             Exit For
                         End If
                     Else
-                        My.Computer.FileSystem.DeleteFile(_oFl, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+                        FileIO.FileSystem.DeleteFile(_oFl, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
                     End If
                 Next
             End If
@@ -439,13 +440,13 @@ Partial Module Module1
                 For Each _oFl In _oFls
                     If Not _Rslt Then
                         If MsgBox("画像データがあります｡削除しますか？", vbYesNo, "画像削除確認") = vbYes Then
-                            My.Computer.FileSystem.DeleteFile(_oFl, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+                            FileIO.FileSystem.DeleteFile(_oFl, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
                             _Rslt = True
                         Else
                             Exit For
                         End If
                     Else
-                        My.Computer.FileSystem.DeleteFile(_oFl, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+                        FileIO.FileSystem.DeleteFile(_oFl, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
                     End If
                 Next
             End If
