@@ -285,6 +285,7 @@ Partial Public Class Form_Graf
 
     Private Sub _MI_SelPic_Click(sender As System.Object, e As System.EventArgs) Handles _MI_SelPic.Click
         Try
+            _DayPreview = False     ' the block's pictures, even after a day's pictures were shown
             _Form_Base._P_PicSel.Visible = True
             _Form_Base._P_PicSel.BringToFront()
         Catch ex As Exception

@@ -56,12 +56,17 @@ Public Class PictureTests
         Return _Scd.FindIndex(Function(s) s._TimeS1 = time)
     End Function
 
-    ' P1: the tree picks the folder, the list shows its pictures, 選択 attaches the chosen ones to
-    ' the selected block; the block's preview then lists them and the block list counts them.
+    ' P1: 現在のブロックの画像を選択 (even after the day's pictures were shown), the tree picks the
+    ' folder, the list shows its pictures, 選択 attaches the chosen ones to the selected block; the
+    ' block's preview then lists them and the block list counts them.
     <Fact>
     Public Sub P1_PickedPicturesAttachToTheBlock()
         Dim dir As String = Nothing
         Dim src As String = Setup(dir)
+        _DayPreview = True
+        _Form_Graf._MI_SelPic.Enabled = True
+        _Form_Graf._MI_SelPic.PerformClick()
+        Assert.False(_DayPreview)
         _Form_Base._TV_PicSel.OzSelectedDirectory = src
         ' Mono keeps a list's selection only once the list has its window.
         Assert.NotEqual(IntPtr.Zero, _Form_Base._LV_PicSel.Handle)
