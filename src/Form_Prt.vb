@@ -129,6 +129,9 @@ Public Class Form_Prt
     Public Sub _PrtSub()
         Try
             _PD.PrinterSettings.PrinterName = _CbB_Prtr.Text
+            ' Mono's preview leaves its own controller on the document; _PD.Print goes to the
+            ' printer. The preview puts its controller back each time it draws.
+            _PD.PrintController = New Printing.StandardPrintController
             ' The designer limits copies to 1 to 999.
             _PD.PrinterSettings.Copies = _UD_Copy.Value
             _PD.DefaultPageSettings.PaperSize = _CbB_Ppr.SelectedItem

@@ -248,35 +248,12 @@ Partial Module Module1
             G.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
 
             G.PageUnit = GraphicsUnit.Millimeter
-            Dim _Wx As Single
-            Dim _Hy As Single
 
-            Dim _LTx As Integer
-            Dim _LTy As Integer
             Dim _WidLT As Integer '紙左上～印刷可能原点の幅
             Dim _VH As Integer
 
             Dim _wdtm As Integer
             Dim _hitm As Integer
-            '印刷用のデバイスコンテキストを取得
-            Dim _HDC As IntPtr = e.Graphics.GetHdc
-            '印刷可能領域の幅をミリ単位で取得
-            _WidMM = GetDeviceCaps(_HDC, 4)
-            '横解像度をドット単位で取得
-            _LTx = GetDeviceCaps(_HDC, 8)
-            '印刷可能領域の高さをミリ単位で取得
-            _HeiMM = GetDeviceCaps(_HDC, 6)
-            '縦解像度をドット単位で取得
-            _LTy = GetDeviceCaps(_HDC, VERTRES)
-
-            _Wx = CInt(_LTx / _WidMM)
-            _Hy = CInt(_LTy / _HeiMM)
-
-            _WidLT = CInt(GetDeviceCaps(_HDC, PHYSICALOFFSETX) / _Wx)
-            _VH = CInt(GetDeviceCaps(_HDC, PHYSICALOFFSETY) / _Hy)
-
-            'デバイスコンテキストを解放
-            G.ReleaseHdc(_HDC)
             Dim _PgSz As System.Drawing.Printing.PaperSize
 
             _PgSz = CType(_Form_Prt._CbB_Ppr.SelectedItem, System.Drawing.Printing.PaperSize)
@@ -287,6 +264,14 @@ Partial Module Module1
                 _PpSz.Width = CInt(_PgSz.Height * 0.254)
                 _PpSz.Height = CInt(_PgSz.Width * 0.254)
             End If
+            ' gdi32's GetDeviceCaps has no counterpart under Mono, whose HDC is a libgdiplus
+            ' graphics. The printer's physical offsets are its hard margins (1/100 inch), and the
+            ' printable area is the paper less them (all of it for the CUPS-PDF printer).
+            _WidLT = CInt(e.PageSettings.HardMarginX * 0.254)
+            _VH = CInt(e.PageSettings.HardMarginY * 0.254)
+            _WidMM = _PpSz.Width - _WidLT * 2
+            _HeiMM = _PpSz.Height - _VH * 2
+
             _wdtm = _PpSz.Width - _WidLT - _WidMM
             _hitm = _PpSz.Height - _VH - _HeiMM
 
