@@ -149,6 +149,51 @@ Partial Public Class Form_Graf
         End Try
     End Sub
 
+    Private Sub _PB_MouseDown(sender As Object, e As MouseEventArgs) Handles _PB.MouseDown ' クラス名.イベント名
+        Try
+            ' Only the left button works the dial; the right one opens the menu.
+            If e.Button <> MouseButtons.Left Then Exit Sub
+            ' A press ends the hover, so its timer cannot reset the add this press may begin.
+            _Tim_Hov.Stop()
+            _BtnDwnPnt = e.Location
+            _PntPut("D", e.Location)
+        Catch ex As Exception
+            _LogOut(ex)
+        End Try
+    End Sub
+
+    Private Sub _PB_MouseMove(sender As Object, e As MouseEventArgs) Handles _PB.MouseMove ' クラス名.イベント名
+        Try
+            ' Moves go on with no button too: they draw the add guide and start the hover.
+            _PntPut("M", e.Location)
+        Catch ex As Exception
+            _LogOut(ex)
+        End Try
+    End Sub
+
+    Private Sub _PB_MouseUp(sender As Object, e As MouseEventArgs) Handles _PB.MouseUp ' クラス名.イベント名
+        Try
+            If e.Button <> MouseButtons.Left Then Exit Sub
+            _PntPut("U", e.Location)
+        Catch ex As Exception
+            _LogOut(ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Queues one pointer event with the Ctrl state for _BGW_Pnt and wakes it.
+    ''' </summary>
+    Private Sub _PntPut(ByVal _Opt As String, ByVal _P As Point)
+        Dim _PS As _PntStrct
+        _PS._Opt = _Opt
+        _PS._Pnt = _P
+        _PS._Ctrl = My.Computer.Keyboard.CtrlKeyDown
+        SyncLock (_LockObj)
+            _Q_Pnt.Enqueue(_PS)
+            Threading.Monitor.Pulse(_LockObj)
+        End SyncLock
+    End Sub
+
     Private Sub _PB_MouseLeave(sender As Object, e As EventArgs) Handles _PB.MouseLeave ' クラス名.イベント名
         Try
             ' Stopping the timer keeps a hover selection from firing after the pointer has left

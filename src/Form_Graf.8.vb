@@ -298,8 +298,10 @@ Partial Public Class Form_Graf
                 Else
                     _BGW_Pnt.ReportProgress(6, New Point(_ModBlkIdx1, _ModBlkIdx2))
                 End If
-                _AlwDrag = False
             End If
+            ' Every release ends the press, so a later move with no button held cannot start a
+            ' block move.
+            _AlwDrag = False
         Catch ex As Exception : _LogOut(ex)
         End Try
     End Sub

@@ -634,7 +634,7 @@ Partial Module Module1
     ''' <remarks></remarks>
     Public Function _IntTimeS2Min(ByVal _IntTime As Integer) As Integer
         ' 1430 gives 870. Values of 2400 and above keep counting, e.g. 2530 gives 1530.
-        Return _IntTime \ 100 * 60 + _IntTime Mod 100
+        Return (_IntTime \ 100) * 60 + _IntTime Mod 100
     End Function
 
     ''' <summary>
@@ -645,7 +645,7 @@ Partial Module Module1
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function _Min2IntTimeS(ByVal _Min As Integer) As Integer
-        Return _Min \ 60 * 100 + _Min Mod 60
+        Return (_Min \ 60) * 100 + _Min Mod 60
     End Function
 
     ''' <summary>
