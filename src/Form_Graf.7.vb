@@ -326,14 +326,18 @@ Partial Public Class Form_Graf
 
                 SyncLock (_LockObj)
                     ' Wait releases _LockObj and blocks until another thread pulses it.
-                    ' Cancellation is only seen after such a wake-up.
-                    Threading.Monitor.Wait(_LockObj) ' オブジェクトの開放を待つ
+                    ' Cancellation is only seen after such a wake-up. Events queued while the
+                    ' worker was busy (their pulse found no waiter) are taken without waiting.
+                    If _Q_Pnt.Count = 0 Then Threading.Monitor.Wait(_LockObj) ' オブジェクトの開放を待つ
                 End SyncLock
 
                 ' The whole queue is drained on each wake-up, so several pointer events can be
                 ' handled per pulse.
                 While _Q_Pnt.Count > 0
-                    _WkStrct_Pnt = _Q_Pnt.Dequeue
+                    ' The mouse handlers enqueue on the UI thread, so taking an event holds the lock too.
+                    SyncLock (_LockObj)
+                        _WkStrct_Pnt = _Q_Pnt.Dequeue
+                    End SyncLock
                     _WkPnt = _WkStrct_Pnt._Pnt
                     CtrlOn = _WkStrct_Pnt._Ctrl
                     ' Below database version 6, the Ctrl modifier is always ignored.

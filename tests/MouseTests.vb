@@ -1,0 +1,204 @@
+' Mouse work on the dial (jobs D13, D14): the dial's MouseDown/MouseMove/MouseUp feed the pointer
+' worker _BGW_Pnt, whose results land in 予定データ; and the rules the gestures rest on.
+Imports System.Reflection
+Imports System.Threading
+Imports System.Data.SQLite
+
+Public Class MouseTests
+
+    Private Shared ReadOnly Day As New Date(2024, 5, 10)
+    Private Const Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+
+    ''' <summary>
+    ''' Stands for the UI thread's message loop: the worker's reports wait here, in order, until the
+    ''' test thread runs them.
+    ''' </summary>
+    Private Class LoopContext
+        Inherits SynchronizationContext
+        Public ReadOnly Posts As New Concurrent.ConcurrentQueue(Of KeyValuePair(Of SendOrPostCallback, Object))
+        Public Overrides Sub Post(d As SendOrPostCallback, state As Object)
+            Posts.Enqueue(New KeyValuePair(Of SendOrPostCallback, Object)(d, state))
+        End Sub
+    End Class
+    Private Shared ReadOnly Ctx As New LoopContext
+
+    Private Shared Sub Setup()
+        Fresh()
+        _ReadIni()
+        _InzItem()
+        _SelDt = Day
+        _AlwDft = False
+        _ResetMode()
+        _ReadScd()
+        ' The form's Load starts the worker; its reports go through the context it starts under.
+        If Not _Form_Graf._BGW_Pnt.IsBusy Then
+            Dim prev As SynchronizationContext = SynchronizationContext.Current
+            SynchronizationContext.SetSynchronizationContext(Ctx)
+            GetType(Form_Graf).GetMethod("Me_Load", Flags).Invoke(_Form_Graf, {_Form_Graf, EventArgs.Empty})
+            SynchronizationContext.SetSynchronizationContext(prev)
+        End If
+    End Sub
+
+    ''' <summary>The dial point at the given hour, 150 px out from the centre.</summary>
+    Private Shared Function Pt(ByVal hour As Double) As Point
+        Dim a As Double = hour * Math.PI / 12
+        Return New Point(_Gx + _R + CInt(150 * Math.Sin(a)), _GY + _R - CInt(150 * Math.Cos(a)))
+    End Function
+
+    ''' <summary>Raises MouseDown, MouseMove or MouseUp on the dial, as a real pointer would.</summary>
+    Private Shared Sub Mouse(ByVal kind As String, ByVal p As Point, Optional ByVal btn As MouseButtons = MouseButtons.Left)
+        GetType(Control).GetMethod("OnMouse" & kind, Flags).Invoke(_Form_Graf._PB, {New MouseEventArgs(btn, 1, p.X, p.Y, 0)})
+    End Sub
+
+    Private Shared Sub Click(ByVal hour As Double)
+        Mouse("Move", Pt(hour), MouseButtons.None)
+        Mouse("Down", Pt(hour))
+        Mouse("Up", Pt(hour))
+    End Sub
+
+    Private Shared Sub Drag(ByVal fromHour As Double, ByVal toHour As Double)
+        Mouse("Down", Pt(fromHour))
+        For i As Integer = 1 To 6
+            Mouse("Move", Pt(fromHour + (toHour - fromHour) * i / 6))
+        Next
+        Mouse("Up", Pt(toHour))
+    End Sub
+
+    ''' <summary>The day's rows of 予定データ as "dd HH:mm-dd HH:mm/item", in start order.</summary>
+    Private Shared Function Rows() As String
+        Dim l As New List(Of String)
+        Using con As New SQLiteConnection(_DBStr), cmd As New SQLiteCommand("Select 開始日時,終了日時,アイテムNo From 予定データ Order By 開始日時", con)
+            con.Open()
+            Using r As SQLiteDataReader = cmd.ExecuteReader()
+                While r.Read()
+                    l.Add(r.GetDateTime(0).ToString("dd HH:mm") & "-" & r.GetDateTime(1).ToString("dd HH:mm") & "/" & r.GetInt32(2).ToString)
+                End While
+            End Using
+        End Using
+        Return String.Join(" ", l)
+    End Function
+
+    ''' <summary>Runs the worker's reports until the check holds and the worker has nothing left.</summary>
+    Private Shared Sub WaitUntil(ByVal check As Func(Of Boolean))
+        Dim sw As Stopwatch = Stopwatch.StartNew()
+        Dim p As KeyValuePair(Of SendOrPostCallback, Object)
+        Dim idle As Integer = 0
+        Do While idle < 5 AndAlso sw.ElapsedMilliseconds < 10000
+            Thread.Sleep(20)
+            idle += 1
+            While Ctx.Posts.TryDequeue(p)
+                p.Key.Invoke(p.Value)
+                idle = 0
+            End While
+            If Not check() OrElse _Q_Pnt.Count > 0 Then idle = 0
+        Loop
+    End Sub
+
+    Private Shared Sub WaitRows(ByVal expected As String)
+        WaitUntil(Function() Rows() = expected)
+        Assert.Equal(expected, Rows())
+    End Sub
+
+    <Fact>
+    Public Sub D13_AddResizeMoveAndHoverWithTheMouseOnTheDial()
+        Setup()
+        ' Add: a press at the start and one at the end of an empty part of the dial.
+        Click(9) : Mouse("Move", Pt(10), MouseButtons.None) : Click(11)
+        WaitRows("10 09:00-10 11:00/1")
+        Click(12) : Click(15)
+        WaitRows("10 09:00-10 11:00/1 10 12:00-10 15:00/1")
+        ' An end edge dragged past the next block stops at its start.
+        Drag(11, 12.5)
+        WaitRows("10 09:00-10 12:00/1 10 12:00-10 15:00/1")
+        ' The shared edge of two touching blocks moves both.
+        Drag(12, 13)
+        WaitRows("10 09:00-10 13:00/1 10 13:00-10 15:00/1")
+        ' A press in a block that moves 4 px is a click; moving on with no button held only hovers.
+        Mouse("Down", Pt(14)) : Mouse("Move", Pt(14) + New Size(3, 3)) : Mouse("Up", Pt(14) + New Size(3, 3))
+        Mouse("Move", Pt(17), MouseButtons.None)
+        Dim hov As FieldInfo = GetType(Form_Graf).GetField("_HovStartPnt", Flags)
+        WaitUntil(Function() CType(hov.GetValue(_Form_Graf), Point) = Pt(17))
+        Assert.Equal(Pt(17), CType(hov.GetValue(_Form_Graf), Point))
+        Assert.False(_InTimeMove)
+        ' Beyond 6 px the whole block follows the pointer.
+        Drag(14, 16)
+        WaitRows("10 09:00-10 13:00/1 10 15:00-10 17:00/1")
+    End Sub
+
+    <Fact>
+    Public Sub MovesFasterThanTheWorker_AreEachHandledOnce()
+        Setup()
+        WaitUntil(Function() True)
+        For i As Integer = 1 To 50000
+            Mouse("Move", Pt(17), MouseButtons.None)
+        Next
+        Dim sw As Stopwatch = Stopwatch.StartNew()
+        Do While _Q_Pnt.Count > 0 AndAlso sw.ElapsedMilliseconds < 10000 : Thread.Sleep(10) : Loop
+        Thread.Sleep(200)
+        ' Each move with no gesture under way reports the hover and the guide redraw.
+        Assert.Equal(100000, Ctx.Posts.Count)
+        Dim p As KeyValuePair(Of SendOrPostCallback, Object)
+        While Ctx.Posts.TryDequeue(p) : End While
+    End Sub
+
+    <Fact>
+    Public Sub D14_ItemButtonDroppedOnTheDialSetsTheSelectedBlocksItem()
+        Setup()
+        _AdScd(Day.AddHours(7), Day.AddHours(10), 1, 0, 0, "", "", "", 0, "")
+        ' A click in the block selects it.
+        Click(8.5)
+        WaitUntil(Function() _SelIdx = 0)
+        Dim btn As RadioButton = _Form_Graf._TglB_03
+        Dim onMouse = Sub(kind As String) GetType(Control).GetMethod("OnMouse" & kind, Flags).Invoke(btn, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+        onMouse("Down")
+        onMouse("Move")
+        ' The hatched box of item 3 is drawn on the dial while the button is dragged.
+        Assert.True(_ItemDrag)
+        Assert.Equal(3, _SelItemCd)
+        onMouse("Up")
+        Assert.Equal("10 07:00-10 10:00/3", Rows())
+        Assert.False(_ItemDrag)
+    End Sub
+
+    <Theory>
+    <InlineData(2.0, 5, 200)>
+    <InlineData(9.2, 0, 912)>
+    <InlineData(13.5333, 15, 1330)>
+    <InlineData(23.4667, 30, 2300)>
+    Public Sub PointOnTheDial_GivesItsTime_SnappedToTheAdjustStep(ByVal hour As Double, ByVal align As Integer, ByVal expected As Integer)
+        Setup()
+        _AlignTime = align
+        Dim p As Point = Pt(hour)
+        Assert.Equal(expected, _Pnt2IntTimeS(p.X, p.Y))
+    End Sub
+
+    <Theory>
+    <InlineData(14, 15, "13:00-14:00")>
+    <InlineData(13, 18, "14:00-15:00")>
+    <InlineData(13, 7, "10:00-11:00")>
+    Public Sub MovedBlock_StopsAtItsNeighbours(ByVal fromHour As Double, ByVal toHour As Double, ByVal expected As String)
+        Setup()
+        _AdScd(Day.AddHours(8), Day.AddHours(10), 1, 0, 0, "", "", "", 0, "")
+        _AdScd(Day.AddHours(12), Day.AddHours(13), 1, 0, 0, "", "", "", 0, "")
+        _AdScd(Day.AddHours(15), Day.AddHours(17), 1, 0, 0, "", "", "", 0, "")
+        _SelIdx = 1 : _ModBlkIdx1 = 1 : _InTimeMove = True
+        _StartDeg = _Pnt2Deg(Pt(fromHour).X, Pt(fromHour).Y)
+        _TimeMove3(Pt(toHour).X, Pt(toHour).Y)
+        Assert.Equal(expected, _VStartDtTm1.ToString("HH:mm") & "-" & _VEndDtTm1.ToString("HH:mm"))
+    End Sub
+
+    <Theory>
+    <InlineData(False, "10 02:00-10 22:00/1")>
+    <InlineData(True, "10 22:00-11 02:00/1")>
+    Public Sub SecondPressWithCtrl_PutsTheEndOnTheOtherSideOfMidnight(ByVal ctrl As Boolean, ByVal expected As String)
+        Setup()
+        Dim dwn As MethodInfo = GetType(Form_Graf).GetMethod("_BtnDwn", Flags)
+        Dim up As MethodInfo = GetType(Form_Graf).GetMethod("_BtnUp", Flags)
+        dwn.Invoke(_Form_Graf, {Pt(22), False})
+        up.Invoke(_Form_Graf, {Pt(22), False})
+        dwn.Invoke(_Form_Graf, {Pt(2), ctrl})
+        up.Invoke(_Form_Graf, {Pt(2), ctrl})
+        WaitRows(expected)
+    End Sub
+
+End Class
