@@ -24,7 +24,8 @@ Public Class MouseTests
 
     Private Shared Sub Setup()
         Fresh()
-        _ReadIni()
+        ' The dial and the settings as the program starts with them.
+        _Gx = 20 : _GY = 20 : _R = 205 : _DayMin = 1440 : _AlignTime = 5 : _SelItemCd = 1
         _InzItem()
         _SelDt = Day
         _AlwDft = False
