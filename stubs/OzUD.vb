@@ -1,6 +1,8 @@
 ' Stand-in for the maker's OzUD up/down input control, which can't be had. A text box with +/-
 ' buttons for numbers, times (HHmmss) and dates (yyyyMMdd); for date and time types
-' Value = IntDate + IntTime / 1,000,000. Values outside Minimum..Maximum set by code are kept.
+' Value = IntDate + IntTime / 1,000,000. Values outside Minimum..Maximum set by code are kept;
+' typing and the buttons keep numbers inside them. Typed text is taken on Enter or on leaving
+' the box; with InsertMode off a typed digit overwrites the next digit of a date or time.
 Namespace OzUD
     Public Class ValueChangedEventArgs
         Inherits EventArgs
@@ -59,6 +61,8 @@ Namespace OzUD
             AddHandler _BAdd.Click, Sub() StepValue(1)
             AddHandler _BSub.Click, Sub() StepValue(-1)
             AddHandler _TB.Leave, Sub() ParseText()
+            AddHandler _TB.Enter, Sub() CulletOnEnter()
+            AddHandler _TB.KeyPress, Sub(s, e) e.Handled = Overwrite(e.KeyChar)
             AddHandler _TB.KeyDown, Sub(s, e)
                                         If e.KeyCode = Keys.Up Then StepValue(1) : e.Handled = True
                                         If e.KeyCode = Keys.Down Then StepValue(-1) : e.Handled = True
@@ -175,6 +179,11 @@ Namespace OzUD
             Return False
         End Function
 
+        Protected Overrides Sub OnBackColorChanged(ByVal e As EventArgs)
+            _TB.BackColor = BackColor
+            MyBase.OnBackColorChanged(e)
+        End Sub
+
         Private Sub ShowText()
             Dim t As String = (IntTime \ 100).ToString("00\:00")
             Select Case _InputType
@@ -184,15 +193,38 @@ Namespace OzUD
                 Case EnumInputType.HourMinusSec : _TB.Text = IntTime.ToString("00\:00\:00")
                 Case Else : _TB.Text = _Value.ToString("F" & DecimalPlaces)
             End Select
+            _TB.Modified = False
         End Sub
 
-        ''' <summary>The +/- buttons: a minute for times, a day for dates, Increment for numbers.</summary>
+        Private Sub CulletOnEnter()
+            Select Case CulletPositionOnEnter
+                Case ENumCulletPosOnEnter.All : _TB.SelectAll()
+                Case ENumCulletPosOnEnter.Start, ENumCulletPosOnEnter.FirstPos, ENumCulletPosOnEnter.LeftMost, ENumCulletPosOnEnter.LEFT : _TB.Select(0, 0)
+            End Select
+        End Sub
+
+        ''' <summary>Overwrite mode for dates and times: the digit at or after the caret is replaced.</summary>
+        Private Function Overwrite(ByVal c As Char) As Boolean
+            If InsertMode OrElse Not IsDateTime() OrElse Not Char.IsDigit(c) OrElse _TB.ReadOnly OrElse _TB.SelectionLength > 0 Then Return False
+            Dim i As Integer = _TB.SelectionStart
+            While i < _TB.Text.Length AndAlso Not Char.IsDigit(_TB.Text(i))
+                i += 1
+            End While
+            If i >= _TB.Text.Length Then Return False
+            _TB.Text = _TB.Text.Remove(i, 1).Insert(i, c)
+            _TB.Select(i + 1, 0)
+            _TB.Modified = True
+            Return True
+        End Function
+
+        ''' <summary>The +/- buttons: Increment minutes for times, a day for dates, Increment for numbers.</summary>
         Private Sub StepValue(ByVal sign As Integer)
             Dim dt As Date
+            ParseText()
             Select Case _InputType
                 Case EnumInputType.Date, EnumInputType.DateTime, EnumInputType.SaveAllZero
                     If Not Date.TryParseExact(IntDate.ToString("00000000") & IntTime.ToString("000000"), "yyyyMMddHHmmss", Nothing, Globalization.DateTimeStyles.None, dt) Then Exit Sub
-                    dt = If(_InputType = EnumInputType.Date, dt.AddDays(sign), dt.AddMinutes(sign * Increment))
+                    dt = If(_InputType = EnumInputType.SaveAllZero, dt.AddMinutes(sign * Increment), dt.AddDays(sign))
                     Value = CInt(dt.ToString("yyyyMMdd")) + CInt(dt.ToString("HHmmss")) / 1000000D
                 Case EnumInputType.HHMM, EnumInputType.HourMinusSec
                     Dim sec As Integer = ((Hour * 60 + Minute + sign * CInt(Increment)) * 60 + IntTime Mod 100 + 86400) Mod 86400
@@ -204,17 +236,20 @@ Namespace OzUD
 
         ''' <summary>Typed text: digits of yyyyMMdd, HHmm(ss) or a number, as the input type reads.</summary>
         Private Sub ParseText()
+            If Not _TB.Modified Then Exit Sub
             Dim d As String = New String(_TB.Text.Where(Function(c) Char.IsDigit(c)).ToArray())
             Dim n As Decimal
+            Dim dt As Date
             Select Case _InputType
-                Case EnumInputType.Date
-                    If d.Length = 8 Then IntDate = CInt(d)
-                Case EnumInputType.DateTime
-                    If d.Length >= 12 Then Value = CInt(d.Substring(0, 8)) + CInt(d.Substring(8, 4)) / 10000D
+                Case EnumInputType.Date, EnumInputType.DateTime
+                    If d.Length = 8 AndAlso Date.TryParseExact(d, "yyyyMMdd", Nothing, Globalization.DateTimeStyles.None, dt) Then IntDate = CInt(d)
+                    If d.Length = 12 AndAlso Date.TryParseExact(d, "yyyyMMddHHmm", Nothing, Globalization.DateTimeStyles.None, dt) Then Value = CInt(d.Substring(0, 8)) + CInt(d.Substring(8)) / 10000D
                 Case EnumInputType.SaveAllZero, EnumInputType.HHMM
-                    If d.Length > 0 AndAlso d.Length <= 4 Then IntTime = CInt(d) * 100
+                    n = If(d.Length > 0 AndAlso d.Length <= 4, CInt(d), -1)
+                    If n >= 0 AndAlso n <= 2400 AndAlso n Mod 100 < 60 Then IntTime = CInt(n) * 100
                 Case EnumInputType.HourMinusSec
-                    If d.Length > 0 AndAlso d.Length <= 6 Then IntTime = CInt(d.PadRight(6, "0"c))
+                    n = If(d.Length > 0 AndAlso d.Length <= 6, CInt(d.PadRight(6, "0"c)), -1)
+                    If n >= 0 AndAlso n <= 240000 AndAlso n Mod 100 < 60 AndAlso n \ 100 Mod 100 < 60 Then IntTime = CInt(n)
                 Case Else
                     If Decimal.TryParse(_TB.Text, n) Then Value = Math.Min(Maximum, Math.Max(Minimum, n))
             End Select
