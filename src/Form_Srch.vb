@@ -11,7 +11,7 @@ Public Class Form_Srch
                 Next
             End If
             ' Both ends default to today as yyyyMMdd, e.g. 20201228.
-            Me._UD_Start.IntDate = Today.ToString("yyyyMMdd")
+            Me._UD_Start.Value = CInt(Today.ToString("yyyyMMdd"))
             Me._UD_End.Value = CInt(Today.ToString("yyyyMMdd"))
         Catch ex As Exception
             _LogOut(ex)
@@ -95,7 +95,7 @@ Public Class Form_Srch
                         If _DBVer > 5 Then
                             SelectStr = SelectStr & _
                              " 終了日時 >= '" & Me._UD_Start.IntDate.ToString("0000-00-00") & "' And " & _
-                             "開始日時 <= '" & Me._UD_End.IntDate.ToString("0000-00-00") & "'"
+                             "date(開始日時) <= '" & Me._UD_End.IntDate.ToString("0000-00-00") & "'"
                         Else
                             SelectStr = SelectStr & _
                              " YMD >= '" & Me._UD_Start.IntDate.ToString("0000-00-00") & "' And " & _
@@ -228,7 +228,7 @@ Public Class Form_Srch
                             If _DBVer > 5 Then
                                 SelectStr = SelectStr & _
                                                                             " 終了日 >= '" + Me._UD_Start.IntDate.ToString("0000-00-00") + "' And " &
-                                                                            "開始日 <= '" + Me._UD_End.IntDate.ToString("0000-00-00") + "'"
+                                                                            "date(開始日) <= '" + Me._UD_End.IntDate.ToString("0000-00-00") + "'"
                             Else
                                 SelectStr = SelectStr & _
                                                                             " YMD >= '" + Me._UD_Start.IntDate.ToString("0000-00-00") + "' And " &

@@ -251,9 +251,10 @@ Partial Module Module1
                     ._CbBx_Act_End.SelectedIndex = 0
                     ._CbBx_Act_Start.Tag = ""
                     ._CbBx_Act_End.Tag = ""
-                    ._UD_StartTime.IntTime = 0
+                    ' 00:00 of the selected day: the panel's date is the day a block added from it goes to.
+                    ._UD_StartTime.Value = CInt(_SelDt.ToString("yyyyMMdd"))
                     ._UD_StartTime.Tag = "1900/01/01 00:00:00"
-                    ._UD_EndTime.IntTime = 0
+                    ._UD_EndTime.Value = CInt(_SelDt.ToString("yyyyMMdd"))
                     ._UD_EndTime.Tag = "1900/01/01 00:00:00"
                     ._TB_Comment.Text = ""
                     ._UD_Preset.Value = 0
