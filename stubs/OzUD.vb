@@ -2,7 +2,7 @@
 ' buttons for numbers, times (HHmmss) and dates (yyyyMMdd); for date and time types
 ' Value = IntDate + IntTime / 1,000,000. Values outside Minimum..Maximum set by code are kept;
 ' typing and the buttons keep numbers inside them. Typed text is taken on Enter or on leaving
-' the box; with InsertMode off a typed digit overwrites the next digit of a date or time.
+' the box; with InsertMode off a typed digit overwrites the next digit.
 Namespace OzUD
     Public Class ValueChangedEventArgs
         Inherits EventArgs
@@ -203,9 +203,9 @@ Namespace OzUD
             End Select
         End Sub
 
-        ''' <summary>Overwrite mode for dates and times: the digit at or after the caret is replaced.</summary>
+        ''' <summary>Overwrite mode (InsertMode off): the digit at or after the caret is replaced.</summary>
         Private Function Overwrite(ByVal c As Char) As Boolean
-            If InsertMode OrElse Not IsDateTime() OrElse Not Char.IsDigit(c) OrElse _TB.ReadOnly OrElse _TB.SelectionLength > 0 Then Return False
+            If InsertMode OrElse Not Char.IsDigit(c) OrElse _TB.ReadOnly OrElse _TB.SelectionLength > 0 Then Return False
             Dim i As Integer = _TB.SelectionStart
             While i < _TB.Text.Length AndAlso Not Char.IsDigit(_TB.Text(i))
                 i += 1
