@@ -18,9 +18,10 @@ Partial Module Module1
 
         Try
             If _DBVer = 0 OrElse _DBStr = "" Then Exit Sub
-            ' Unbind before clearing, since Rows.Clear is not allowed on a data-bound grid.
+            ' Unbind, then clear: unbinding drops only the generated columns, and the colour
+            ' columns inserted last time would stay in front of the new ones.
             If _Form_Opt._DGV_Item.Rows.Count > 0 Then _Form_Opt._DGV_Item.DataSource = Nothing
-            _Form_Opt._DGV_Item.Rows.Clear()
+            _Form_Opt._DGV_Item.Columns.Clear()
             _Form_Opt._DGV_Item.AutoGenerateColumns = True
             _ColList.Clear()
             Dim ArrColor() As KnownColor = DirectCast([Enum].GetValues(GetType(KnownColor)), KnownColor())
