@@ -1,9 +1,8 @@
 ' Stand-in for the maker's OzPB picture box, which can't be had. With no Oz picture set it is a
 ' plain PictureBox (Image over BackgroundImage). A picture named by OzImageFile or given as
 ' OzSrcBitmap is drawn fitted (OzOuterFit: whole picture inside; OzInnerFit: fills the box),
-' placed by the Oz align flags, turned by OzRotateRight/OzRotateLeft, with OzCommentText below
-' it when OzEnableComment is set.
-Imports System.ComponentModel
+' placed by the Oz align flags, turned a quarter right or left by OzRotateRight/OzRotateLeft (the
+' last one set wins), with OzCommentText at its foot when OzEnableComment is set.
 
 Public Class OzPB
     Inherits PictureBox
@@ -61,7 +60,7 @@ Public Class OzPB
     Public Property OzSelectedRectangleWidth As Integer
     Public Property OzSelectMode As _EnumSelMode
 
-    ''' <summary>Path of the picture to show; "" or "*" shows none.</summary>
+    ''' <summary>Path of the picture to show, or of a shortcut (.lnk) to it; "" or "*" shows none.</summary>
     Public Property OzImageFile As String
         Get
             Return _ImageFile
@@ -69,6 +68,9 @@ Public Class OzPB
         Set(value As String)
             _ImageFile = value
             _SrcBitmap = Nothing
+            If IO.Path.GetExtension(value).ToLower = ".lnk" AndAlso IO.File.Exists(value) Then
+                value = CType(New IWshRuntimeLibrary.WshShell().CreateShortcut(value), IWshRuntimeLibrary.IWshShortcut).TargetPath
+            End If
             If value <> "" AndAlso value <> "*" AndAlso IO.File.Exists(value) Then
                 Using fs As IO.Stream = IO.File.OpenRead(value), img As Image = Image.FromStream(fs)
                     _SrcBitmap = New Bitmap(img)
@@ -94,6 +96,7 @@ Public Class OzPB
         End Get
         Set(value As Boolean)
             _RotR = value
+            If value Then _RotL = False
             MakeShown()
         End Set
     End Property
@@ -104,6 +107,7 @@ Public Class OzPB
         End Get
         Set(value As Boolean)
             _RotL = value
+            If value Then _RotR = False
             MakeShown()
         End Set
     End Property
