@@ -4,10 +4,6 @@
 Imports System.Data.SQLite
 Imports System.Reflection
 
-' Every test works on the program's one Module1 (its forms, _DBStr, _SelDt, _Scd ...), so test
-' classes must not run side by side.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-
 Public Class InputsTests
 
     Private Shared ReadOnly Day As New Date(2024, 5, 10)
