@@ -20,7 +20,12 @@ Public Class Form_Cal
             _Cal.CellImageOuterFit = False
             _Cal.CellImageOverColor = False
             _Cal.TextAlign = ContentAlignment.TopCenter
-            _Cal.Opacity = 50
+            ' The calendar options read by _ReadIni. A False option leaves its check box as the
+            ' designer made it, so no CheckedChanged has passed it on.
+            _Cal.Opacity = _CalOpa
+            _Cal.JapaneseCalendar = _JCal
+            _Cal.JapaneseHeader = _JHdr
+            _Cal.SundayStart = _SunStr
 
             _SelDt = Today
             _PrtTtlDt1 = _NullDate
