@@ -338,10 +338,10 @@ Partial Module Module1
 				For _Cnt As Integer = 0 To _SpecialDayList.Count - 1
 					' Special days are stored as MMdd with no year. When the grid crosses New
 					' Year, a late-year day takes the year of _Dt1 and an early-year day takes the
-					' year of _Dt2.
-					If _SpecialDayList(_Cnt) >= CInt(_Dt1.ToString("MMdd")) AndAlso _SpecialDayList(_Cnt) > CInt(_S.ToString("MMdd")) Then
+					' year of _Dt2. The month's own first and last day count as well.
+					If _SpecialDayList(_Cnt) >= CInt(_Dt1.ToString("MMdd")) AndAlso _SpecialDayList(_Cnt) >= CInt(_S.ToString("MMdd")) Then
 						_DT = DateValue(_Dt1.Year.ToString() & _SpecialDayList(_Cnt).ToString("/00/00"))
-					ElseIf _SpecialDayList(_Cnt) <= CInt(_Dt2.ToString("MMdd")) AndAlso _SpecialDayList(_Cnt) < CInt(_E.ToString("MMdd")) Then
+					ElseIf _SpecialDayList(_Cnt) <= CInt(_Dt2.ToString("MMdd")) AndAlso _SpecialDayList(_Cnt) <= CInt(_E.ToString("MMdd")) Then
 						_DT = DateValue(_Dt2.Year.ToString() & _SpecialDayList(_Cnt).ToString("/00/00"))
 					ElseIf _SpecialDayList(_Cnt) >= CInt(_Dt1.ToString("MMdd")) AndAlso _SpecialDayList(_Cnt) <= CInt(_Dt2.ToString("MMdd")) Then
 						_DT = DateValue(_Dt1.Year.ToString() & _SpecialDayList(_Cnt).ToString("/00/00"))
