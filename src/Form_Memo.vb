@@ -127,6 +127,7 @@ Public Class Form_Memo
             ' The form is hidden rather than closed, so the same instance can be shown again. The
             ' calendar then moves to the date last worked on here.
             Me.Hide()
+            Me.DialogResult = DialogResult.Cancel   ' Mono gives the other windows back only once a dialog's result is set
             _Form_Cal._Cal.ActiveDate = _SelDt
         Catch ex As Exception
             _LogOut(ex)

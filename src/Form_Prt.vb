@@ -26,6 +26,7 @@ Public Class Form_Prt
         Try
             ' Hiding rather than closing keeps this instance and its settings for later use.
             Hide()
+            DialogResult = DialogResult.Cancel   ' Mono gives the other windows back only once a dialog's result is set
         Catch ex As Exception
             _LogOut(ex)
         End Try

@@ -7,6 +7,7 @@ Public Class Form_Tmplt
         Try
             '==== リストボックスの選択が変わったとき
             Me.Hide()
+            Me.DialogResult = DialogResult.Cancel   ' Mono gives the other windows back only once a dialog's result is set
         Catch ex As Exception
             _LogOut(ex)
         End Try
