@@ -96,7 +96,7 @@ Partial Public Class Form_Opt
         End Try
     End Sub
 
-    Private Sub _L_DBVer_DoubleClick(sender As Object, e As System.EventArgs)
+    Private Sub _L_DBVer_DoubleClick(sender As Object, e As System.EventArgs) Handles _L_DBVer.DoubleClick
         Try
             ' This toggles between 5 and 7; any other value becomes 5.
             If _DBVer = 5 Then

@@ -90,8 +90,9 @@ Partial Module Module1
             ' Recount just before use, so the new number or date matches what is currently stored.
             _CntTmplt()
 
-            ' Only a count of exactly 0 marks the new template as the default.
-            If _TmpltCnt = 0 Then
+            ' Only the first template is marked as the default: a count of 0 on version 5, or no
+            ' template number yet (-1) above it.
+            If _TmpltCnt = If(_DBVer > 5, -1, 0) Then
                 If _DBVer = 5 Then d = DateValue("1900/1/1")
                 f_d = True
             Else

@@ -221,7 +221,9 @@ Partial Module Module1
                         _Cm.Parameters.Add("@_cmnt", DbType.String).Value = _Form_Opt._TB_Comment_STmp.Text             'コメントの変更
 
                         _Cm.Parameters.Add("@_no", DbType.Int32).Value = _SelTmplt                  'テンプレートナンバリング
-                        _Cm.Parameters.Add("@_otm1", DbType.Int32).Value = _Form_Opt._UD_StartTime_STmp.IntTime \ 100    '時刻の変更
+                        ' The row is found by its start time from before the edit (the list's first column),
+                        ' so a changed start time moves the entry.
+                        _Cm.Parameters.Add("@_otm1", DbType.Int32).Value = CType(_Form_Opt._LV_STmp.SelectedItems(0).SubItems(0).Text, Integer)
 
                     Else 'if (_DBVer > 5)
 
@@ -403,12 +405,12 @@ Partial Module Module1
 
                         ' The new memo number is one above the number in the last list row, e.g.
                         ' last 3 gives 4, so the list must be ordered by memo number; the list is
-                        ' read only when a row is selected.
-                        If _Form_Opt._LV_MTmp.SelectedItems.Count > 0 Then
+                        ' read only when it has rows.
+                        If _Form_Opt._LV_MTmp.Items.Count > 0 Then
                             '現在のメモ数をカウント
                             _Cm.Parameters.Add("@_mno", DbType.Int32).Value = CType(_Form_Opt._LV_MTmp.Items.Item(_Form_Opt._LV_MTmp.Items.Count - 1).SubItems(0).Text, Integer) + 1
                         Else
-                            ' With no row selected the number is 1.
+                            ' With no rows the number is 1.
                             _Cm.Parameters.Add("@_mno", DbType.Int32).Value = 1
                         End If
 
