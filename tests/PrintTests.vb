@@ -119,6 +119,7 @@ Public Class PrintTests
             _AdScdNew(Day.AddDays(i).AddHours(9), Day.AddDays(i).AddHours(10), 1, 0, 0, "", "", "会議", 0, "")
         Next
         _Form_Srch.Show()
+        _Form_Srch._CkB_Bit.Checked = False
         _Form_Srch._T_SchWd.Text = "会議"
         _Form_Srch._B_SchStr.PerformClick()
         _Form_Srch.Hide()
