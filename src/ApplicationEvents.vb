@@ -58,11 +58,14 @@ Partial Module Module1
 
             _ReadIni()
 
-            ' Items, calendar and templates, as a reload of all does; _ReadIni has read the
-            ' holidays, special days and tasks.
+            ' Items, calendar, templates, holidays, special days and fixed tasks, as a reload of
+            ' all does.
             _InzItem()
             _Make_Cal()
             _ChkTmplt()
+            _Read_Holid()
+            _Read_SpecialD()
+            _Read_Task()
         Catch ex As Exception
             _LogOut(ex)
         End Try

@@ -631,9 +631,9 @@ Public Class Form_Base
                                             _WkTaskStrct._Done = True
                                             _TaskList(TIDX) = _WkTaskStrct
                                         Case 3
-                                            ' Message tasks ignore _RqClkExc. The text is only
-                                            ' kept in RtnMsg and is shown later with a schedule
-                                            ' message.
+                                            ' Message tasks ignore _RqClkExc. The text is kept
+                                            ' in RtnMsg and shown with a schedule message of this
+                                            ' minute, or alone at the end.
                                             If _ClkAct = False Then
                                                 RtnMsg = Trim(_WkTaskStrct._ActData)
                                             End If
@@ -685,14 +685,11 @@ Public Class Form_Base
                     RtnMsg = ""
                 ElseIf _RqOTShtDwn Then
                     _RqOTShtDwn = False
+                    ' Form_Down counts down and closes this window itself when it fires.
                     _ShtDwnRbt(1)
-                    ' Close runs Me_Closing, which saves the settings and ends the process after
-                    ' the shutdown request.
-                    Me.Close()
                 ElseIf _RqOTRebt Then
                     _RqOTRebt = False
                     _ShtDwnRbt(2)
-                    Me.Close()
                 ElseIf _RqSleep1 Then
                     _RqSleep1 = False
                     _ShtDwnRbt(3)
@@ -750,6 +747,8 @@ Public Class Form_Base
                                 Case 8  'ｽﾘｰﾌﾟ
                                     If _ClkAct = False OrElse _RqClkExc Then
                                         _RqSleep2 = True
+                                        ' The end data holds the wake-up time "HH:mm".
+                                        _ResumeTime = _ChgTime(_Scd(WkINX)._ActData2)
                                     End If
                                 Case 9  'アラーム
                                     If _ClkAct = False OrElse _RqClkExc Then
@@ -793,12 +792,10 @@ Public Class Form_Base
                                 Case 4  'PCシャットダウン
                                     If _ClkAct = False OrElse _RqClkExc Then
                                         _ShtDwnRbt(1)
-                                        Me.Close()
                                     End If
                                 Case 5  'PC再起動
                                     If _ClkAct = False OrElse _RqClkExc Then
                                         _ShtDwnRbt(2)
-                                        Me.Close()
                                     End If
                                 Case 6  'スクリーン休み
                                     If _ClkAct = False Then
@@ -811,6 +808,7 @@ Public Class Form_Base
                                     End If
                                 Case 8  'ｽﾘｰﾌﾟ
                                     If _ClkAct = False OrElse _RqClkExc Then
+                                        _ResumeTime = _ChgTime(_Scd(WkINX)._ActData1)
                                         _ShtDwnRbt(4)
                                     End If
                                 Case 9  'アラーム
@@ -824,6 +822,9 @@ Public Class Form_Base
                     End If
                 Next
             End If
+
+            ' A task message that no schedule message took this minute is shown by itself.
+            If RtnMsg <> "" Then _WkMsg(RtnMsg)
         Catch ex As Exception
             _LogOut(ex)
         End Try

@@ -190,13 +190,12 @@ Module Module1
                     System.Threading.Monitor.Exit(_LockSleep2)
                 End If
 
-                ' Nothing else pulses _LockSleep1. So the Wait below returns only after the thread
-                ' has pulsed it, either once the timer is armed or from its Finally on an early
-                ' exit.
+                ' Nothing else pulses _LockSleep1. The thread pulses it once the timer is armed,
+                ' or from its Finally on an early exit, which may come before this Wait (a timer
+                ' that can't be made); so the Wait gives up after 10000 ms, as the thread's does.
                 If System.Threading.Monitor.TryEnter(_LockSleep1) Then
-                    ' Wait with no timeout always returns True once the lock is reacquired, so
-                    ' _SleepRdy alone decides whether to suspend.
-                    If System.Threading.Monitor.Wait(_LockSleep1) AndAlso _SleepRdy Then
+                    ' Wait returns False on a timeout; _SleepRdy then decides whether to suspend.
+                    If System.Threading.Monitor.Wait(_LockSleep1, 10000) AndAlso _SleepRdy Then
                         '--------------------------------------------------------------------
 
                         'sleep要求前Thread迎撃準備完了通知応答

@@ -241,15 +241,14 @@ Partial Module Module1
                                 ' Maps action 4, 5, 7, 8 to mode 1, 2, 4, 5.
                                 _ShutDownMode = _WkTaskStrct._Act - 3
 
-                                ' _ST holds HHmm, so multiplying by 100 adds zero seconds, e.g.
-                                ' 2200 becomes 220000.
-                                _wkDt = _IntTimeL2Dt(_WkTaskStrct._ST * 100)
-                                ' The warning is five minutes before the task, e.g. 2200 gives
-                                ' _WarnTime 2155. A time such as 0003 wraps to 2358.
+                                ' _ST holds HHmmss, as the settings screen stores it.
+                                _wkDt = _IntTimeL2Dt(_WkTaskStrct._ST)
+                                ' The warning is five minutes before the task, e.g. 220000 gives
+                                ' _WarnTime 215500. A time such as 000300 wraps to 235800.
                                 _wkDt = _wkDt.AddMinutes(-5)
-                                ' The string "HHmm" is converted to Integer on assignment under
+                                ' The string "HHmmss" is converted to Integer on assignment under
                                 ' Option Strict Off.
-                                _WarnTime = _wkDt.ToString("HHmm")
+                                _WarnTime = _wkDt.ToString("HHmmss")
                             End If
 
                             _TaskList.Add(_WkTaskStrct)

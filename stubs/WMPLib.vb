@@ -1,6 +1,9 @@
 ' Stand-in for Windows Media Player (COM WMPLib), which Linux lacks. No sound is made: a media
-' file set as URL goes Ready, then Playing, and ends after its own length (WAV header), raising
-' StatusChange at each step on the thread that created the player, as the real control does.
+' file set as URL goes Ready, then Playing, and ends after its own length (WAV header, or an MP3's
+' size over the bitrate of its first frame), raising StatusChange at each step on the thread that
+' created the player, after the call that set the URL, as the real control does. A file that does
+' not exist is not played; one whose length can't be read plays until it is stopped. History keeps
+' what was played.
 Imports System.Threading
 
 Namespace WMPLib
@@ -72,19 +75,27 @@ Namespace WMPLib
                 [stop]()
                 _Url = value
                 currentMedia.sourceURL = value
-                currentMedia.duration = WaveSeconds(value)
-                SetState(WMPPlayState.wmppsTransitioning)
-                SetState(WMPPlayState.wmppsReady)
-                play()
+                currentMedia.duration = If(IO.Path.GetExtension(value).ToLower = ".mp3", Mp3Seconds(value), WaveSeconds(value))
+                ' As with the real control, the file opens and starts after this call returns.
+                Dim n As Integer = _Play
+                Post(Sub() Open(n))
             End Set
         End Property
+
+        Private Sub Open(ByVal n As Integer)
+            If n <> _Play Then Exit Sub
+            SetState(WMPPlayState.wmppsTransitioning)
+            If Not IO.File.Exists(_Url) Then SetState(WMPPlayState.wmppsStopped) : Exit Sub
+            SetState(WMPPlayState.wmppsReady)
+            play()
+        End Sub
 
         Public Sub play() Implements IWMPControls.play
             If _Url = "" OrElse playState = WMPPlayState.wmppsPlaying Then Exit Sub
             History.Add(_Url & "|" & settings.volume)
             SetState(WMPPlayState.wmppsPlaying)
             Dim n As Integer = Interlocked.Increment(_Play)
-            _EndTimer = New Timer(Sub() Post(Sub() Ended(n)), Nothing, CInt(Math.Max(1, currentMedia.duration * 1000)), Timeout.Infinite)
+            If currentMedia.duration > 0 Then _EndTimer = New Timer(Sub() Post(Sub() Ended(n)), Nothing, CInt(currentMedia.duration * 1000), Timeout.Infinite)
         End Sub
 
         Public Sub [stop]() Implements IWMPControls.stop
@@ -112,6 +123,7 @@ Namespace WMPLib
         Private Shared Function WaveSeconds(ByVal path As String) As Double
             Try
                 Using br As New IO.BinaryReader(IO.File.OpenRead(path))
+                    If New String(br.ReadChars(4)) <> "RIFF" Then Return 0
                     br.BaseStream.Position = 28
                     Dim bytesPerSec As Integer = br.ReadInt32()
                     br.BaseStream.Position = 12
@@ -122,6 +134,28 @@ Namespace WMPLib
                         br.BaseStream.Position += size
                     Loop
                 End Using
+            Catch
+            End Try
+            Return 0
+        End Function
+
+        ''' <summary>Length in seconds of an MP3 file: the bytes from its first MPEG Layer III frame
+        ''' (after any ID3v2 tag) over that frame's bitrate; 0 when no frame header is found.</summary>
+        Private Shared Function Mp3Seconds(ByVal path As String) As Double
+            Try
+                Dim b As Byte() = IO.File.ReadAllBytes(path)
+                Dim p As Integer = 0
+                If b.Length > 10 AndAlso b(0) = &H49 AndAlso b(1) = &H44 AndAlso b(2) = &H33 Then p = 10 + (CInt(b(6)) << 21 Or CInt(b(7)) << 14 Or CInt(b(8)) << 7 Or b(9))
+                Do While p + 3 < b.Length
+                    ' Sync bits, layer III, a bitrate index from 1 to 14.
+                    If b(p) = &HFF AndAlso (b(p + 1) And &HE6) = &HE2 AndAlso (b(p + 2) >> 4) Mod 15 > 0 Then
+                        Dim kbps As Integer() = If((b(p + 1) And &H18) = &H18,
+                            {0, 32, 40, 48, 56, 64, 80, 96, 112, 128, 160, 192, 224, 256, 320},
+                            {0, 8, 16, 24, 32, 40, 48, 56, 64, 80, 96, 112, 128, 144, 160})
+                        Return (b.Length - p) * 8.0 / (kbps(b(p + 2) >> 4) * 1000)
+                    End If
+                    p += 1
+                Loop
             Catch
             End Try
             Return 0
