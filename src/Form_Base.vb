@@ -48,6 +48,7 @@ Public Class Form_Base
             ' when a play request starts them.
             _Time_MP3Kick.Stop()
             _Time_MP3Stop.Stop()
+            _Time_AlmStop.Stop()
             _FmEnv = True
         Catch ex As Exception
             _LogOut(ex)
@@ -859,6 +860,20 @@ Public Class Form_Base
                 _InMP3 = False
                 _Stop_MP3()
             End If
+            If _InAlarm Then        ' アラーム終了
+                _InAlarm = False
+                _Stop_Alarm()
+            End If
+        Catch ex As Exception
+            _LogOut(ex)
+        End Try
+    End Sub
+
+    ' アラーム時間でアラームを停止
+    Private Sub _Time_AlmStop_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _Time_AlmStop.Tick
+        Try
+            ' One-shot timer: the alarm is stopped the alarm time (_AlmTime minutes) after it starts.
+            _Time_AlmStop.Stop()
             If _InAlarm Then        ' アラーム終了
                 _InAlarm = False
                 _Stop_Alarm()

@@ -241,7 +241,7 @@ Partial Module Module1
             _InAlarm = True
             _Form_Base._B_StopMP3.Enabled = True
             _Form_Base._B_StopMP3.Text = "ｱﾗｰﾑ停止"
-            _Form_Base._Time_MP3Stop.Start()
+            _Form_Base._Time_AlmStop.Start()
             Dim _Td As New Threading.Thread(AddressOf _Play_Alarm_Sub)
             _Td.Start()
         Catch ex As Exception
@@ -262,7 +262,7 @@ Partial Module Module1
         Try
             _InAlarm = False
             _Form_Base._B_StopMP3.Enabled = False
-            _Form_Base._Time_MP3Stop.Stop()
+            _Form_Base._Time_AlmStop.Stop()
             ' Loop is cleared before stopping, and the volume is reset to _Volume for the next
             ' play.
             _WMP_Alarm.settings.setMode("loop", False)
