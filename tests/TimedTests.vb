@@ -5,9 +5,6 @@ Imports System.Reflection
 Imports System.Threading
 Imports WMPLib
 
-' The program keeps its state in Module1, shared by every test class: classes run one at a time.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-
 Public Class TimedTests
 
     Private Const Priv As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
