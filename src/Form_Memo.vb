@@ -125,8 +125,10 @@ Public Class Form_Memo
     Private Sub _B_Close_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _B_Close.Click
         Try
             ' The form is hidden rather than closed, so the same instance can be shown again. The
-            ' calendar then moves to the date last worked on here.
+            ' calendar then moves to the date last worked on here. Mono leaves the main window
+            ' disabled after a modal form is only hidden, so the dialog result is set as well.
             Me.Hide()
+            Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
             _Form_Cal._Cal.ActiveDate = _SelDt
         Catch ex As Exception
             _LogOut(ex)

@@ -7,6 +7,8 @@ Public Class Form_Tmplt
         Try
             '==== リストボックスの選択が変わったとき
             Me.Hide()
+            ' Mono leaves the main window disabled after a modal form is only hidden.
+            Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Catch ex As Exception
             _LogOut(ex)
         End Try
