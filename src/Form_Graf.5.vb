@@ -211,6 +211,9 @@ Partial Public Class Form_Graf
 
         Try
             If e.Button = Windows.Forms.MouseButtons.Left Then
+                ' A drop, or a drag passing over, sets _DscdItemClk with no release here to clear
+                ' it, so each left press starts afresh.
+                _DscdItemClk = False
                 RB = sender
                 ' A button with blank text starts a memo on release instead of a drag.
                 If Trim(RB.Text) = "" Then
@@ -375,8 +378,8 @@ Partial Public Class Form_Graf
         Catch ex As Exception
             _LogOut(ex)
         Finally
-            ' Finally also runs after the early Exit Sub and after an exception. So every press,
-            ' drag or drop ends with all four flags cleared for the next press.
+            ' Finally also runs after the early Exit Sub and after an exception. So every press
+            ' or drag ends with all four flags cleared for the next press (a drop gets no release).
             _DscdItemClk = False  '   操作項目前の状態に戻る
             _InMemoAdd = False
             _AlwDrg = False
