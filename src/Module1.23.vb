@@ -245,6 +245,10 @@ Partial Module Module1
             Else
                 _DelMemoOld(_Idx)
             End If
+            ' The block made from this memo reloaded the day before the memo was removed, so the
+            ' memo buttons, the list and the month are read again.
+            _ReadScd()
+            _ReadMonth(False)
 
         Catch ex As Exception
             _LogOut(ex)
