@@ -90,8 +90,9 @@ Partial Module Module1
             ' Recount just before use, so the new number or date matches what is currently stored.
             _CntTmplt()
 
-            ' Only a count of exactly 0 marks the new template as the default.
-            If _TmpltCnt = 0 Then
+            ' Only the first template becomes the default: _CntTmplt leaves a row count (0 when
+            ' empty) in the old layout, but the highest number (-1 when empty) in the new one.
+            If _TmpltCnt = If(_DBVer > 5, -1, 0) Then
                 If _DBVer = 5 Then d = DateValue("1900/1/1")
                 f_d = True
             Else
