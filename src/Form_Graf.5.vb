@@ -46,8 +46,7 @@ Partial Public Class Form_Graf
                     ' comes from _ActData1.
                     If CInt(_CbBx_Act_Start.SelectedValue) = 8 Then
                         ' The stored text loses its colons and then its last two digits, so
-                        ' "12:34:56" becomes 123456 and then 1234. This is the reverse of the ×100
-                        ' used for _CpyRqTime when the context menu opens.
+                        ' "12:34:56" becomes 123456 and then 1234.
                         _UD_Resume.IntTime = _ChgInt(_Scd(_SelIdx)._ActData1.Replace(":", "")) \ 100
                     ElseIf CInt(_CbBx_Act_End.SelectedValue) = 8 Then
                         _UD_Resume.IntTime = _ChgInt(_Scd(_SelIdx)._ActData2.Replace(":", "")) \ 100
@@ -646,6 +645,10 @@ Partial Public Class Form_Graf
                 _MI_Paste.Enabled = True  ' 切り取ったブロックの貼付
             End If
 
+            ' The recent comments are listed before the block check below reads their count, so
+            ' the comment menu is enabled on the first opening too.
+            _UsedCmntList()
+
             ' The cursor position at opening is converted to _PB client coordinates, so block and
             ' gap hit tests use the same system as drawing.
             Pnt = _PB.PointToClient(System.Windows.Forms.Cursor.Position) ' 現在の座標
@@ -670,9 +673,9 @@ Partial Public Class Form_Graf
                     _MI_BlkPreview.Enabled = True  ' 選択ブロックプレビュー
                 End If
 
-                ' The start time gets two zeros appended, so 1230 becomes 123000. This is the same
-                ' scale that the resume field strips off with \100.
-                _CpyRqTime = _Scd(Idx)._TimeS1 * 100
+                ' _CpyRqTime is left alone here: it holds the copied block's start (HHmm) until the
+                ' paste, which may be chosen from a menu opened over another block.
+
                 ' Merge with the previous block is offered only when its end equals this block's
                 ' start exactly. AndAlso keeps index -1 from being read.
                 If (Idx > 0 AndAlso _
@@ -712,7 +715,6 @@ Partial Public Class Form_Graf
 
             '    使用中シーンコード情報一覧からコメントを取得
             _MI_Base_SelComment.DropDownItems.Clear()
-            _UsedCmntList()
             If _UseComment.Count > 0 Then
                 ' At most 20 entries are listed. For example, 35 comments show entries 0 to 19 and
                 ' the text "(20)".
