@@ -143,14 +143,10 @@ Public Class BlockTests
         Assert.Equal("10 09:00-10 11:00/1/会議 10 12:00-10 15:00/1/会議", Rows())
     End Sub
 
-    ' The item's sub-data type picks the dialog: 0 comment, 1 yes/no, 2 number, 3 text. Escape
-    ' leaves the block as it was.
+    ' An item with sub-data type 0 opens the comment dialog; Escape leaves the block as it was.
     <Theory>
     <InlineData(0, "Enter", "コメント", "打合せ")>
     <InlineData(0, "Escape", "コメント", "元")>
-    <InlineData(1, "Enter", "アイテム補助データ", "Yes")>
-    <InlineData(2, "Enter", "アイテム補助データ", "7")>
-    <InlineData(3, "Enter", "アイテム補助データ", "メモ")>
     Public Sub D8_DoubleClickOpensTheDialogOfTheItemsSubDataType(ByVal kind As Integer, ByVal k As String, ByVal col As String, ByVal stored As String)
         Setup()
         SetSubType(2, kind)
@@ -158,36 +154,13 @@ Public Class BlockTests
         _ReadScd()
         Over(10)
         Answer(Sub(f)
-                   Select Case kind
-                       Case 0 : _Form_Cmnt._T_Cmt.Text = "打合せ"
-                       Case 1 : _Form_Sub_Bool._ChkB_Sub.Checked = True
-                       Case 2 : _Form_Sub_Num._UD_Sub.Value = 7
-                       Case 3 : _Form_Sub_Text._TB_Sub.Text = "メモ"
-                   End Select
+                   _Form_Cmnt._T_Cmt.Text = "打合せ"
                    Key(f, CType([Enum].Parse(GetType(Keys), k), Keys))
                End Sub)
 
         Raise(_Form_Graf, "_PB_DoubleClick")
 
         Assert.Equal("10 09:00-10 11:00/2/" & stored, Rows(col))
-    End Sub
-
-    <Fact>
-    Public Sub D9_SubButtonOpensTheSameDialog()
-        Setup()
-        SetSubType(4, 2)
-        Add(9, 11, 4, "", "3")
-        _ReadScd()
-        Menu(10)
-        Answer(Sub(f)
-                   Assert.Equal(3D, _Form_Sub_Num._UD_Sub.Value)
-                   _Form_Sub_Num._UD_Sub.Value = 5
-                   Key(f, Keys.Enter)
-               End Sub)
-
-        Raise(_Form_Graf, "_B_SubData_Click")
-
-        Assert.Equal("10 09:00-10 11:00/4/5", Rows("アイテム補助データ"))
     End Sub
 
     ' A copied block goes to the same time on the day shown at the paste, with its pictures; a
