@@ -13,21 +13,6 @@ Public Class InputsTests
         f.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
     End Sub
 
-    Private Shared Function Rows(ByVal sql As String) As List(Of String)
-        Dim l As New List(Of String)
-        Using con As New SQLiteConnection(_DBStr), cmd As New SQLiteCommand(sql, con)
-            con.Open()
-            Using r As SQLiteDataReader = cmd.ExecuteReader()
-                While r.Read
-                    Dim s(r.FieldCount - 1) As String
-                    For i As Integer = 0 To r.FieldCount - 1 : s(i) = r(i).ToString : Next
-                    l.Add(String.Join("|", s))
-                End While
-            End Using
-        End Using
-        Return l
-    End Function
-
     Private Shared Function Tm(ByVal col As String) As String
         Return "strftime('%Y-%m-%d %H:%M'," & col & ")"
     End Function

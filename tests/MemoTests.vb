@@ -9,21 +9,6 @@ Public Class MemoTests
 
     Private Shared ReadOnly Day As New Date(2024, 5, 10)
 
-    Private Shared Function Rows(ByVal sql As String) As List(Of String)
-        Dim l As New List(Of String)
-        Using con As New SQLiteConnection(_DBStr), cmd As New SQLiteCommand(sql, con)
-            con.Open()
-            Using r As SQLiteDataReader = cmd.ExecuteReader()
-                While r.Read
-                    Dim s(r.FieldCount - 1) As String
-                    For i As Integer = 0 To r.FieldCount - 1 : s(i) = r(i).ToString : Next
-                    l.Add(String.Join("|", s))
-                End While
-            End Using
-        End Using
-        Return l
-    End Function
-
     Private Shared Function Memos() As List(Of String)
         Return Rows("Select date(開始日),メモ,データ From メモデータ Order By 開始日,メモNo")
     End Function

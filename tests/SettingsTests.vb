@@ -9,21 +9,6 @@ Public Class SettingsTests
 
     Private Shared ReadOnly Sjis As Encoding = Encoding.GetEncoding(932)
 
-    Private Shared Function Rows(ByVal sql As String) As List(Of String)
-        Dim l As New List(Of String)
-        Using con As New SQLiteConnection(_DBStr), cmd As New SQLiteCommand(sql, con)
-            con.Open()
-            Using r As SQLiteDataReader = cmd.ExecuteReader()
-                While r.Read
-                    Dim s(r.FieldCount - 1) As String
-                    For i As Integer = 0 To r.FieldCount - 1 : s(i) = r(i).ToString : Next
-                    l.Add(String.Join("|", s))
-                End While
-            End Using
-        End Using
-        Return l
-    End Function
-
     Private Shared Sub Exec(ByVal sql As String)
         Using con As New SQLiteConnection(_DBStr), cmd As New SQLiteCommand(sql, con)
             con.Open()
