@@ -44,16 +44,17 @@ Partial Module Module1
             _WMP_Alarm = New WindowsMediaPlayer
             AddHandler _WMP_MP3.StatusChange, AddressOf _WMP_MP3_statusChange
 
-            ' The wallpaper in force now is put back at exit.
+            ' The wallpaper in force now is put back at exit. Where user32 is missing (Mono), the
+            ' Wallpaper value that Windows keeps beside the style and tile is read instead.
+            Dim _Key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Control Panel\Desktop")
+            _WPFile = CStr(_Key.GetValue("Wallpaper", ""))
+            _WPStyle = CInt(_Key.GetValue("WallpaperStyle", 0))
+            _WPTile = CInt(_Key.GetValue("TileWallpaper", 0))
             Try
                 Dim _SB As New System.Text.StringBuilder(260)
                 SystemParametersInfo(SPI_GETDESKWALLPAPER, _SB.Capacity, _SB, 0)
                 _WPFile = _SB.ToString
-                Dim _Key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Control Panel\Desktop")
-                _WPStyle = CInt(_Key.GetValue("WallpaperStyle", 0))
-                _WPTile = CInt(_Key.GetValue("TileWallpaper", 0))
             Catch ex As Exception
-                _WPFile = ""
             End Try
 
             _ReadIni()

@@ -26,7 +26,7 @@ Public Class Form_List
         End Try
     End Sub
 
-    Private Sub _LV_Memo_IndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub _LV_Memo_IndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _LV_Memo.SelectedIndexChanged
         Try
             ' In two-pane mode a memo selection changes nothing.
             If _Rq2Pain Then Return

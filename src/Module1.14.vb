@@ -537,10 +537,15 @@ Partial Module Module1
             End Using
             ' Only .jpg and .bmp are written. Any other extension saves nothing and raises no
             ' error.
+            ' Saved through a FileStream: Bitmap.Save with a path ignores MONO_IOMAP.
             If _Ext = ".jpg" Then
-                _Tmp.Save(_SavFile, Imaging.ImageFormat.Jpeg)
+                Using _Fs As New FileStream(_SavFile, FileMode.Create)
+                    _Tmp.Save(_Fs, Imaging.ImageFormat.Jpeg)
+                End Using
             ElseIf _Ext = ".bmp" Then
-                _Tmp.Save(_SavFile, Imaging.ImageFormat.Bmp)
+                Using _Fs As New FileStream(_SavFile, FileMode.Create)
+                    _Tmp.Save(_Fs, Imaging.ImageFormat.Bmp)
+                End Using
             End If
         Catch ex As Exception
             _LogOut(ex)

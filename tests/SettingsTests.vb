@@ -93,24 +93,31 @@ Public Class SettingsTests
         Assert.False(_Form_Base._TgrB_Graf.Checked Or _Form_Base._TgrB_Cal.Checked)
     End Sub
 
-    ' O6: the start leaves _WPFile "" when it can't read the wallpaper (no user32 under Mono), so
-    ' ticking WallPaper keeps the setting (and the calendar option) but makes no Kabegami.bmp.
+    ' O6: the start keeps the wallpaper in force (read from the registry where user32 is missing);
+    ' ticking WallPaper draws the day into Kabegami.bmp and sets it with style 6, tile 0, and unticking
+    ' puts the old values back. The user32 call itself is missing under Mono and is only logged.
     <Fact>
-    Public Sub O6_WallpaperTickedIsKeptButNoWallpaperIsMade()
-        Day()
-        _ReadScd()
-        _WPFile = ""
-        _Form_Opt._ChkB_WallPaper.Checked = False
-        _Form_Opt._ChkB_WallPaper.Checked = True
-        Assert.True(_RqWallPaper)
-        Assert.True(_Form_Opt._ChkB_WithCal.Enabled)
-        _Graf()
-        _WrtIni()
-        _ReadIni()
-        Assert.True(_Form_Opt._ChkB_WallPaper.Checked)
-        Assert.Empty(Directory.GetFiles(Path.GetDirectoryName(_MyPath), Path.GetFileName(_MyPath) & "*Kabegami*"))
-        Assert.Empty(Directory.GetFiles(_MyPath, "Kabegami*"))
-        _Form_Opt._ChkB_WallPaper.Checked = False
+    Public Sub O6_WallpaperIsMadeFromTheDayAndTheOldOneRestored()
+        Dim dir As String = Day()
+        Dim ini As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "OzScheduler.txt")
+        File.WriteAllText(ini, "DB Place=" & dir & vbCrLf, Sjis)
+        Dim key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Control Panel\Desktop")
+        key.SetValue("Wallpaper", ini) : key.SetValue("WallpaperStyle", "2") : key.SetValue("TileWallpaper", "1")
+        Try
+            _Start()
+            _Form_Opt._ChkB_WallPaper.Checked = False
+            _Form_Opt._ChkB_WallPaper.Checked = True
+            Assert.True(_Form_Opt._ChkB_WithCal.Enabled)
+            Assert.Equal(800, Image.FromFile(Path.Combine(_MyPath, "Kabegami.bmp")).Width)
+            Dim styleTile = Function() {"WallpaperStyle", "TileWallpaper"}.Select(Function(n) Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Control Panel\Desktop").GetValue(n)).ToArray()
+            Assert.Equal({"6", "0"}, styleTile())
+            _Form_Opt._ChkB_WallPaper.Checked = False
+            Assert.Equal({"2", "1"}, styleTile())
+        Finally
+            File.Delete(ini)
+            File.Delete(Path.Combine(_MyPath, "Kabegami.bmp"))
+            key.DeleteValue("Wallpaper")
+        End Try
     End Sub
 
     ' O7: an item's icon (Icon\NN.png) is drawn on its block once "use icons" is ticked.
