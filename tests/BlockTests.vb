@@ -143,10 +143,14 @@ Public Class BlockTests
         Assert.Equal("10 09:00-10 11:00/1/会議 10 12:00-10 15:00/1/会議", Rows())
     End Sub
 
-    ' An item with sub-data type 0 opens the comment dialog; Escape leaves the block as it was.
+    ' The item's sub-data type picks the dialog: 0 comment, 1 yes/no, 2 number, 3 text. Escape
+    ' leaves the block as it was.
     <Theory>
     <InlineData(0, "Enter", "コメント", "打合せ")>
     <InlineData(0, "Escape", "コメント", "元")>
+    <InlineData(1, "Enter", "アイテム補助データ", "Yes")>
+    <InlineData(2, "Enter", "アイテム補助データ", "7")>
+    <InlineData(3, "Enter", "アイテム補助データ", "メモ")>
     Public Sub D8_DoubleClickOpensTheDialogOfTheItemsSubDataType(ByVal kind As Integer, ByVal k As String, ByVal col As String, ByVal stored As String)
         Setup()
         SetSubType(2, kind)
@@ -154,13 +158,39 @@ Public Class BlockTests
         _ReadScd()
         Over(10)
         Answer(Sub(f)
-                   _Form_Cmnt._T_Cmt.Text = "打合せ"
+                   Select Case kind
+                       Case 0 : _Form_Cmnt._T_Cmt.Text = "打合せ"
+                       Case 1 : _Form_Sub_Bool._ChkB_Sub.Checked = True
+                       Case 2 : _Form_Sub_Num._UD_Sub.Value = 7
+                       Case 3 : _Form_Sub_Text._TB_Sub.Text = "メモ"
+                   End Select
                    Key(f, CType([Enum].Parse(GetType(Keys), k), Keys))
                End Sub)
 
         Raise(_Form_Graf, "_PB_DoubleClick")
 
         Assert.Equal("10 09:00-10 11:00/2/" & stored, Rows(col))
+    End Sub
+
+    ' The sub-data button opens the same dialog, holding the block's value.
+    <Fact>
+    Public Sub D9_SubButtonOpensTheSameDialog()
+        Setup()
+        SetSubType(4, 2)
+        Add(9, 11, 4, "", "3")
+        _ReadScd()
+        Menu(10)
+        Dim shown As Decimal
+        Answer(Sub(f)
+                   shown = _Form_Sub_Num._UD_Sub.Value
+                   _Form_Sub_Num._UD_Sub.Value = 5
+                   Key(f, Keys.Enter)
+               End Sub)
+
+        Raise(_Form_Graf, "_B_SubData_Click")
+
+        Assert.Equal(3D, shown)
+        Assert.Equal("10 09:00-10 11:00/4/5", Rows("アイテム補助データ"))
     End Sub
 
     ' A copied block goes to the same time on the day shown at the paste, with its pictures; a
@@ -264,8 +294,15 @@ Public Class BlockTests
         ' The pane switch that follows (W2) is held off: the test's forms are not embedded in Form_Base.
         _DMCNop = True
         Raise(_Form_List, "_LV_Scd_IndexChanged")
-        _DMCNop = False
         Assert.Equal(2, _SelIdx)
+
+        ' A memo picked in the list brings the dial up in one-pane mode.
+        _Rq2Pain = False : _RqGraf1P = False : _RqList1P = True
+        shown = _Form_List._LV_Memo.Handle
+        _Form_List._LV_Memo.Items(0).Selected = True
+        _DMCNop = False
+        Assert.True(_RqGraf1P)
+        Assert.False(_RqList1P)
     End Sub
 
     ' The day before reaches the dial's left half, the day after its right half; chase shows both.

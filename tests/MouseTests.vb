@@ -126,6 +126,22 @@ Public Class MouseTests
         WaitRows("10 09:00-10 13:00/1 10 15:00-10 17:00/1")
     End Sub
 
+    ' A hover that ends an add (start set, end pending) adds the block with the actions chosen in
+    ' the panel, as the Add button does.
+    <Fact>
+    Public Sub HoverEndingAnAdd_TakesTheChosenActions()
+        Setup()
+        _Form_Graf._UD_StartTime.IntTime = 120000
+        _Form_Graf._CbBx_Act_Start.SelectedValue = 9
+        _Form_Graf._CbBx_Act_End.SelectedValue = 3
+        _InAddMode = True : _InStartTime = False
+        GetType(Form_Graf).GetField("_HovStartPnt", Flags).SetValue(_Form_Graf, Pt(15))
+        Raise(_Form_Graf, "_Tim_Hov_Tick")
+        _InAddMode = False
+        Assert.Equal("10 12:00-10 15:00/1", Rows())
+        Assert.Equal({"9|3"}, TestDb.Rows("Select 開始時動作,終了時動作 From 予定データ"))
+    End Sub
+
     <Fact>
     Public Sub MovesFasterThanTheWorker_AreEachHandledOnce()
         Setup()
