@@ -277,7 +277,8 @@ Partial Public Class Form_Graf
     Private Sub _Tim_Hov_Tick(sender As Object, e As EventArgs) Handles _Tim_Hov.Tick
         Try
             ' The hunt continues at the point where the pointer came to rest, not at its current
-            ' position.
+            ' position. A hover acts once, or each tick would clear the panel again.
+            _Tim_Hov.Stop()
             _ItemSel(_HovStartPnt.X, _HovStartPnt.Y)
 
         Catch ex As Exception

@@ -297,8 +297,9 @@ Public Class Form_Srch
     Private Sub _LV_Click(sender As Object, e As EventArgs) Handles _LV.Click
         Try
             '選択した行をスケジュール画面と同期
-            If Me._LV.SelectedItems(0).Text <> _SelDt Then
-                _SelDt = CDate(Me._LV.SelectedItems(0).Text)
+            ' The text is "yyyy/MM/dd(ddd)"; only its date part converts to a Date.
+            If CDate(Me._LV.SelectedItems(0).Text.Substring(0, 10)) <> _SelDt Then
+                _SelDt = CDate(Me._LV.SelectedItems(0).Text.Substring(0, 10))
                 ' StartYM is year * 100 + month, e.g. 202012. The month is reloaded only when it
                 ' differs.
                 If _SelDt.Year * 100 + _SelDt.Month <> _Form_Cal._Cal.StartYM Then

@@ -296,10 +296,10 @@ Public Class BlockTests
         Raise(_Form_List, "_LV_Scd_IndexChanged")
         Assert.Equal(2, _SelIdx)
 
-        ' A memo picked in the list brings the dial up in one-pane mode.
-        _Rq2Pain = False : _RqGraf1P = False : _RqList1P = True
-        shown = _Form_List._LV_Memo.Handle
-        _Form_List._LV_Memo.Items(0).Selected = True
+        ' A memo picked in the list brings the dial up in one-pane mode (the held-off switch clears
+        ' _DMCNop on its way out).
+        _Rq2Pain = False : _RqGraf1P = False : _RqList1P = True : _DMCNop = True
+        GetType(ListView).GetMethod("OnSelectedIndexChanged", Flags, Nothing, {GetType(EventArgs)}, Nothing).Invoke(_Form_List._LV_Memo, {EventArgs.Empty})
         _DMCNop = False
         Assert.True(_RqGraf1P)
         Assert.False(_RqList1P)

@@ -44,6 +44,26 @@ Public Class InputsTests
         Assert.Equal(1, _ScdCnt)
     End Sub
 
+    ' The same start and end as a block already there, an end before the start, or no item: nothing
+    ' is added.
+    <Theory>
+    <InlineData(93000, 103000, 2)>
+    <InlineData(103000, 93000, 2)>
+    <InlineData(110000, 120000, 0)>
+    Public Sub D3_RefusedBlockLeavesTheDayAsItWas(ByVal start As Integer, ByVal finish As Integer, ByVal item As Integer)
+        NewDay(Day)
+        _AdScdNew(Day.AddHours(9.5), Day.AddHours(10.5), 2, 0, 0, "", "", "会議", 0, "")
+        _ReadScd()
+        _ItemSel(-1)
+        _Form_Graf._UD_StartTime.IntTime = start
+        _Form_Graf._UD_EndTime.IntTime = finish
+        _SelItemCd = item
+
+        Raise(_Form_Graf, "_B_Add_Click")
+
+        Assert.Equal({"2024-05-10 09:30|2024-05-10 10:30"}, Rows("Select " & Tm("開始日時") & "," & Tm("終了日時") & " From 予定データ"))
+    End Sub
+
     <Fact>
     Public Sub D4_BlockChangedFromThePanelKeepsItsDayAndTakesTheNewTimes()
         NewDay(Day)
@@ -119,6 +139,39 @@ Public Class InputsTests
             found.Add(If(it.SubItems(1).Text = "", "m", "") & (CDate(it.Text.Substring(0, 10)) - Today).Days.ToString)
         Next
         Assert.Equal(expected, String.Join(",", found))
+    End Sub
+
+    ' Words: a leading "+" joins with And, the others with Or; the item box keeps one item; an empty
+    ' search leaves the last results; a hit clicked in the list selects its day and block.
+    <Fact>
+    Public Sub D18_WordsAndItemThenAHitSelectsItsDayAndBlock()
+        NewDay(Today)
+        Dim d As Date = Today.AddDays(-3)
+        _AdScdNew(d.AddHours(9), d.AddHours(10), 1, 0, 0, "", "", "会議 東京", 0, "")
+        _AdScdNew(d.AddHours(13), d.AddHours(14), 2, 0, 0, "", "", "会議 大阪", 0, "")
+        _AdScdNew(d.AddHours(15), d.AddHours(16), 2, 0, 0, "", "", "電話", 0, "")
+        Raise(_Form_Srch, "Me_Load")
+        _Form_Srch._CkB_Bit.Checked = False
+        Dim hits = Function() String.Join(" ", _Form_Srch._LV.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
+
+        _Form_Srch._T_SchWd.Text = "会議 +大阪 電話"
+        Raise(_Form_Srch, "_B_SchStr_Click")
+        Assert.Equal("13:00 15:00", hits())
+        _Form_Srch._T_SchWd.Text = "会議"
+        _Form_Srch._CkB_Item.Checked = True
+        _Form_Srch._CbB_Item.SelectedIndex = 1
+        Raise(_Form_Srch, "_B_SchStr_Click")
+        Assert.Equal("13:00", hits())
+        _Form_Srch._T_SchWd.Text = " "
+        _Form_Srch._CkB_Item.Checked = False
+        Raise(_Form_Srch, "_B_SchStr_Click")
+        Assert.Equal("13:00", hits())
+
+        Dim shown As IntPtr = _Form_Srch._LV.Handle
+        _Form_Srch._LV.Items(0).Selected = True
+        Raise(_Form_Srch, "_LV_Click")
+        Assert.Equal(d, _SelDt)
+        Assert.Equal(1, _SelIdx)
     End Sub
 
     <Fact>

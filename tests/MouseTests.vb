@@ -5,6 +5,12 @@ Imports System.Threading
 Imports System.Data.SQLite
 
 Public Class MouseTests
+    Implements IDisposable
+
+    ' A hover left pending would act on the next test's dial.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _Form_Graf._Tim_Hov.Stop()
+    End Sub
 
     Private Shared ReadOnly Day As New Date(2024, 5, 10)
     Private Const Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
@@ -127,7 +133,7 @@ Public Class MouseTests
     End Sub
 
     ' A hover that ends an add (start set, end pending) adds the block with the actions chosen in
-    ' the panel, as the Add button does.
+    ' the panel, as the Add button does, and acts only once.
     <Fact>
     Public Sub HoverEndingAnAdd_TakesTheChosenActions()
         Setup()
@@ -136,8 +142,10 @@ Public Class MouseTests
         _Form_Graf._CbBx_Act_End.SelectedValue = 3
         _InAddMode = True : _InStartTime = False
         GetType(Form_Graf).GetField("_HovStartPnt", Flags).SetValue(_Form_Graf, Pt(15))
+        _Form_Graf._Tim_Hov.Start()
         Raise(_Form_Graf, "_Tim_Hov_Tick")
         _InAddMode = False
+        Assert.False(_Form_Graf._Tim_Hov.Enabled)
         Assert.Equal("10 12:00-10 15:00/1", Rows())
         Assert.Equal({"9|3"}, TestDb.Rows("Select 開始時動作,終了時動作 From 予定データ"))
     End Sub
