@@ -25,6 +25,7 @@ Public Class TimedTests
         _DtyChkTim = Now
         _RqChase = False : _AutoShift = False : _FrcShiftPrv = False : _FrcShiftNxt = False
         _ClkAct = False : _RqClkExc = False : _AlwDft = False
+        _InAddMode = False : _InTimeMove = False : _OnLEdge = False : _OnTEdge = False
         _MP3List.Clear() : _CurPos = -1 : _AlwMP3 = False
         _TaskList.Clear() : _Scd.Clear() : _ScdCnt = 0
         GetType(Form_Base).GetField("_RsvTime", Priv).SetValue(_Form_Base, -1)
