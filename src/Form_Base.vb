@@ -60,6 +60,10 @@ Public Class Form_Base
         Try
             ' The tree starts in the user's Pictures folder after the window is first shown.
             _TV_PicSel.OzSelectedDirectory = Environment.GetFolderPath(Environment.SpecialFolder.MyPictures)
+            ' The calendar's Shown loads the day; where the calendar starts hidden, it is loaded here.
+            If _Form_Cal.Visible = False Then
+                _DtChg()
+            End If
         Catch ex As Exception
             _LogOut(ex)
         End Try

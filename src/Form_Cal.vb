@@ -549,8 +549,10 @@ Public Class Form_Cal
             sFile = e.CellFile
 
             _DayPreview = True
-            ' _SelDt is set to the day the file was dropped on before _DropFile runs.
+            ' _SelDt is set to the day the file was dropped on, and shown as a cell click does,
+            ' before _DropFile runs.
             _SelDt = sTarget
+            Call _DtChg()
             Call _DropFile(sFile)
 
         Catch ex As Exception

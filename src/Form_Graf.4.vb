@@ -209,14 +209,16 @@ Partial Public Class Form_Graf
                     ' dialog form is placed in screen coordinates.
                     _Form_Sub_Bool.Location = _P_Setting.PointToScreen(wkPnt)
                     _Form_Sub_Bool.Width = _Form_Sub_Bool._ChkB_Sub.Width
-                    _Form_Sub_Bool.ShowDialog()
+                    ' Esc (Cancel) keeps the stored value, as the double-click does.
+                    If _Form_Sub_Bool.ShowDialog() <> DialogResult.Cancel Then
 
-                    If _Form_Sub_Bool._ChkB_Sub.Checked Then wkSubData = "Yes" Else wkSubData = "No"
-                    'SubData更新
-                    _UpdScd(False, _NullDate, _NullDate, 0, 0, 0, "", "", "", 0, _Scd(_SelIdx)._DtTm1, _Scd(_SelIdx)._DtTm2, wkSubData, False, False, False, True)
+                        If _Form_Sub_Bool._ChkB_Sub.Checked Then wkSubData = "Yes" Else wkSubData = "No"
+                        'SubData更新
+                        _UpdScd(False, _NullDate, _NullDate, 0, 0, 0, "", "", "", 0, _Scd(_SelIdx)._DtTm1, _Scd(_SelIdx)._DtTm2, wkSubData, False, False, False, True)
 
-                    '月の再読込み(Main_Graf更新)
-                    _ReadMonth(False)
+                        '月の再読込み(Main_Graf更新)
+                        _ReadMonth(False)
+                    End If
 
                 Case 2
                     'Numeric
@@ -227,9 +229,10 @@ Partial Public Class Form_Graf
                     _Form_Sub_Num._UD_Sub.Location = New Point(_Form_Sub_Num._L_Sub.Width, 0)
                     _Form_Sub_Num.Location = _P_Setting.PointToScreen(wkPnt)
                     _Form_Sub_Num.Width = _Form_Sub_Num._L_Sub.Width + 100
-                    _Form_Sub_Num.ShowDialog()
-                    'SubData更新
-                    _UpdScd(False, _NullDate, _NullDate, 0, 0, 0, "", "", "", 0, _Scd(_SelIdx)._DtTm1, _Scd(_SelIdx)._DtTm2, _Form_Sub_Num._UD_Sub.Value.ToString, False, False, False, True)
+                    If _Form_Sub_Num.ShowDialog() <> DialogResult.Cancel Then
+                        'SubData更新
+                        _UpdScd(False, _NullDate, _NullDate, 0, 0, 0, "", "", "", 0, _Scd(_SelIdx)._DtTm1, _Scd(_SelIdx)._DtTm2, _Form_Sub_Num._UD_Sub.Value.ToString, False, False, False, True)
+                    End If
 
                 Case 3
                     'Text
@@ -238,9 +241,10 @@ Partial Public Class Form_Graf
                     _Form_Sub_Text._TB_Sub.Location = New Point(_Form_Sub_Text._L_Sub.Width, 0)
                     _Form_Sub_Text.Location = _P_Setting.PointToScreen(wkPnt)
                     _Form_Sub_Text.Width = _Form_Sub_Text._L_Sub.Width + 200
-                    _Form_Sub_Text.ShowDialog()
-                    'SubData更新
-                    _UpdScd(False, _NullDate, _NullDate, 0, 0, 0, "", "", "", 0, _Scd(_SelIdx)._DtTm1, _Scd(_SelIdx)._DtTm2, _Form_Sub_Text._TB_Sub.Text, False, False, False, True)
+                    If _Form_Sub_Text.ShowDialog() <> DialogResult.Cancel Then
+                        'SubData更新
+                        _UpdScd(False, _NullDate, _NullDate, 0, 0, 0, "", "", "", 0, _Scd(_SelIdx)._DtTm1, _Scd(_SelIdx)._DtTm2, _Form_Sub_Text._TB_Sub.Text, False, False, False, True)
+                    End If
 
             End Select
 

@@ -337,12 +337,13 @@ Partial Public Class Form_Graf
     Private Sub _MI_OutFile_Click(sender As System.Object, e As System.EventArgs) Handles _MI_OutFile.Click
         Try
             _Form_Base._SFD.FileName = _SavFile
-            _Form_Base._SFD.ShowDialog()
-            ' The chosen name becomes the default for the next export. An empty name writes
-            ' nothing.
-            _SavFile = _Form_Base._SFD.FileName
-            If _SavFile <> "" Then
-                _PrtFile(_SavFile)
+            ' Cancel writes nothing. The chosen name becomes the default for the next export. An
+            ' empty name writes nothing.
+            If _Form_Base._SFD.ShowDialog() <> DialogResult.Cancel Then
+                _SavFile = _Form_Base._SFD.FileName
+                If _SavFile <> "" Then
+                    _PrtFile(_SavFile)
+                End If
             End If
         Catch ex As Exception
             _LogOut(ex)

@@ -241,7 +241,8 @@ Partial Public Class Form_Graf
                     _DrwBdr = True
                 End If
 
-                If _InAddMode = False Then _BGW_Pnt.ReportProgress(2, _WkPnt)
+                ' No hover while an edge or a block is dragged: its tick would end the drag.
+                If _InAddMode = False AndAlso _AlwDrag = False AndAlso _OnLEdge = False AndAlso _OnTEdge = False Then _BGW_Pnt.ReportProgress(2, _WkPnt)
                 _BGW_Pnt.ReportProgress(8)
             End If
 

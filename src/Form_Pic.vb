@@ -8,6 +8,9 @@ Public Class Form_Pic
         AddHandler Me.MouseDown, AddressOf Me_MouseDown
         ' MouseDown and MouseMove are attached here by AddHandler. MouseUp uses Handles.
         AddHandler Me.MouseMove, AddressOf Me_MouseMove
+        ' The picture fills the window, so it takes the same drag.
+        AddHandler _PB.MouseDown, AddressOf Me_MouseDown
+        AddHandler _PB.MouseMove, AddressOf Me_MouseMove
     End Sub
 
 #Region "クラス変数"
@@ -19,7 +22,7 @@ Public Class Form_Pic
     ''' Hide keeps this form instance and its controls alive for the next preview. The close
     ''' button and the close menu item hide it the same way.
     ''' </summary>
-    Private Sub Me_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
+    Private Sub Me_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DoubleClick, _PB.DoubleClick
         Try
             Me.Hide()
         Catch ex As Exception
@@ -52,7 +55,7 @@ Public Class Form_Pic
         End Try
     End Sub
 
-    Private Sub Me_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
+    Private Sub Me_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp, _PB.MouseUp
         Try
             ' Any mouse button release clears the drag flag.
             _FormDrag = False

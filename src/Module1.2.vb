@@ -342,7 +342,6 @@ Partial Module Module1
             _Form_Cal._Cal.TitleBackColor = _CalHdrBCol
 
             _MakePrt()
-            _Make_DftMemo()
 
             ' The toggle buttons are set before _ShiftChk so that it sees the forced shift and
             ' chase states.

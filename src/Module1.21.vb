@@ -63,8 +63,8 @@ Partial Module Module1
                     _Conn2.Dispose()
                     If _DBVer >= 7 AndAlso _RqOutSQL Then
                         _WrtSQLMemo("Delete From メモデータ Where 開始日 <= '" & _
-                                    _Date.ToString("yyyy-MM-dd") & "' And 終了日 >= '" & _
-                                    _Date.ToString("yyyy-MM-dd") & "'")
+                                    _Date.ToString("yyyy-MM-dd HH:mm:ss") & "' And 終了日 >= '" & _
+                                    _Date.ToString("yyyy-MM-dd HH:mm:ss") & "'")
                     End If
                 End Using
             End Using
@@ -407,8 +407,8 @@ Partial Module Module1
                             If _DBVer >= 7 AndAlso _RqOutSQL Then
                                 _WrtSQLMemo("Insert Into メモデータ (開始日,終了日,メモNo,メモ,データ) " & _
                                             "Values('" & _
-                                            _Tgt.ToString("yyyy-MM-dd") & "','" & _
-                                            _Tgt.ToString("yyyy-MM-dd") & "'," & _
+                                            _Tgt.ToString("yyyy-MM-dd HH:mm:ss") & "','" & _
+                                            _Tgt.ToString("yyyy-MM-dd HH:mm:ss") & "'," & _
                                             _ChgInt(_row2.Item("メモNo")).ToString & ",'" & _
                                             Replace(_ChgStr(_row2.Item("メモ")), "'", "''") & "','" & _
                                             Replace(_ChgStr(_row2.Item("データ")), "'", "''") & "')")

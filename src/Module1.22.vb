@@ -341,7 +341,7 @@ ErrExit:
             Dim _WkMemo, _WkMemo2() As String
             Dim _AddMemo As String
 
-            Dim _sp As String() = {vbCrLf}
+            Dim _sp As String() = {vbCrLf, vbLf}
             ' The window runs 40 days either side of _SelDt, 81 days with both bounds inclusive.
             _Date1 = DateAdd(DateInterval.Day, -40, _SelDt)
             _Date2 = DateAdd(DateInterval.Day, 40, _SelDt)
@@ -389,7 +389,7 @@ ErrExit:
             Dim _WkMemo, _WkMemo2() As String
             Dim _AddMemo As String
 
-            Dim _sp As String() = {vbCrLf}
+            Dim _sp As String() = {vbCrLf, vbLf}
             _Date1 = DateAdd(DateInterval.Day, -40, _SelDt)
             _Date2 = DateAdd(DateInterval.Day, 40, _SelDt)
 

@@ -41,11 +41,12 @@ Partial Module Module1
                     If _DBVer >= 7 AndAlso _RqOutSQL = True Then
                         ReDim _Strc1(VERTRES)
                         _Strc1(0) = "Insert Into メモデータ (開始日,終了日,メモNo,メモ,データ) Values('"
-                        _Strc1(1) = _Date1.ToString("yyyy-MM-dd")
+                        _Strc1(1) = _Date1.ToString("yyyy-MM-dd HH:mm:ss")
                         _Strc1(2) = "','"
-                        _Strc1(3) = _Date2.ToString("yyyy-MM-dd")
+                        _Strc1(3) = _Date2.ToString("yyyy-MM-dd HH:mm:ss")
                         _Strc1(4) = "',"
-                        _Strc1(5) = (_GetLastMemoNo(_Date1) + 1).ToString()
+                        ' After the insert the highest number is the new memo's own.
+                        _Strc1(5) = _GetLastMemoNo(_Date1).ToString()
                         _Strc1(6) = ",'"
                         _Strc1(7) = _MemoStr
                         _Strc1(8) = "','"
@@ -174,9 +175,9 @@ Partial Module Module1
                         _Strc1(2) = "',データ = '"
                         _Strc1(3) = _MemoData
                         _Strc1(4) = "',開始日 = '"
-                        _Strc1(5) = _Date1.ToString("yyyy-MM-dd")
+                        _Strc1(5) = _Date1.ToString("yyyy-MM-dd HH:mm:ss")
                         _Strc1(6) = "',終了日 = '"
-                        _Strc1(7) = _Date2.ToString("yyyy-MM-dd")
+                        _Strc1(7) = _Date2.ToString("yyyy-MM-dd HH:mm:ss")
                         _Strc1(8) = "' Where ID = "
                         _Strc1(9) = _Memo(_Idx)._MemoID.ToString()
                         _Strc1(10) = " And メモNo = "

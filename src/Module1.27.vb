@@ -193,8 +193,8 @@ Partial Module Module1
                             _Cmd.Parameters.Add("@_data", DbType.String).Value = _ChgStr(_Dr2("データ"))
                             If _RqOutSQL Then
                                 _WrtSQLMemo("Insert Into メモデータ (開始日,終了日,メモNo,メモ,データ) Values('" & _
-                                           _SelDt.ToString("yyyy-MM-dd") & "','" & _
-                                           _SelDt.ToString("yyyy-MM-dd") & "'," & _
+                                           _SelDt.ToString("yyyy-MM-dd HH:mm:ss") & "','" & _
+                                           _SelDt.ToString("yyyy-MM-dd HH:mm:ss") & "'," & _
                                            _ChgInt(_Dr2("メモNo")).ToString & ",'" & _
                                            _ChgStr(_Dr2("メモ")).Replace("'", "''") & "','" & _
                                            _ChgStr(_Dr2("データ")).Replace("'", "''") & "')")

@@ -225,8 +225,8 @@ Partial Module Module1
                                         & "(開始日,終了日" _
                                         & ",メモNo,メモ,データ) " _
                                         & "Values('" _
-                                        & _SelDt.ToString("yyyy-MM-dd") & "','" _
-                                        & _SelDt.ToString("yyyy-MM-dd") & "'," _
+                                        & _SelDt.ToString("yyyy-MM-dd HH:mm:ss") & "','" _
+                                        & _SelDt.ToString("yyyy-MM-dd HH:mm:ss") & "'," _
                                         & _ChgInt(.Item("メモNo")).ToString & "," _
                                         & "'" & Replace(_ChgStr(.Item("メモ")), "'", "''") & "'," _
                                         & "'" & Replace(_ChgStr(.Item("データ")), "'", "''") & "')")

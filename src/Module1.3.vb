@@ -161,7 +161,12 @@ Partial Module Module1 '設定出力
             _ReadScd()
             _ReadMemo()
 
-            _SelIdx = 0
+            ' A day with no blocks has none selected.
+            If _ScdCnt = 0 Then
+                _SelIdx = -1
+            Else
+                _SelIdx = 0
+            End If
             _ItemSel(_SelIdx)
 
             ' Only Sunday or a date in _HolidayList counts as a holiday; Saturday does not. The

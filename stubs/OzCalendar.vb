@@ -38,6 +38,9 @@ Namespace OzCalendar
 
         Private ReadOnly _Cells As New Dictionary(Of Date, DayCell)
         Private _StartYM As Integer = CInt(Today.ToString("yyyyMM"))
+        Private _Opacity As Integer = 100
+        Private _TitleBackColor As Color = Color.Blue
+        Private _TitleForeColor As Color = Color.White
         Private _ActiveDate As Date = Today
 
         Public Property ActiveDateBackColor As Color = Color.Orange
@@ -73,7 +76,6 @@ Namespace OzCalendar
         Public Property MaxRows As Integer = 1
         Public Property MonthOrientation As Orientation
         Public Property MultiSelect As Boolean
-        Public Property Opacity As Integer = 100
         Public Property PrintKeyEnabled As Boolean
         Public Property SaturdayForeColor As Color = Color.Blue
         Public Property SeparatorColor As Color = Color.LightGray
@@ -83,12 +85,41 @@ Namespace OzCalendar
         Public Property SundayStart As Boolean = True
         Public Property TextAlign As ContentAlignment = ContentAlignment.MiddleCenter
         Public Property TextFont As Font = SystemFonts.DefaultFont
-        Public Property TitleBackColor As Color = Color.Blue
         Public Property TitleFont As Font = SystemFonts.DefaultFont
-        Public Property TitleForeColor As Color = Color.White
         Public Property TodayBackColor As Color = Color.Pink
         Public Property ValidDateBackColor As Color = Color.White
         Public Property VerticalLineOnly As Boolean
+
+        ' The opacity and the title colours show at once, as the month and the day do.
+        Public Property Opacity As Integer
+            Get
+                Return _Opacity
+            End Get
+            Set(value As Integer)
+                _Opacity = value
+                Invalidate()
+            End Set
+        End Property
+
+        Public Property TitleBackColor As Color
+            Get
+                Return _TitleBackColor
+            End Get
+            Set(value As Color)
+                _TitleBackColor = value
+                Invalidate()
+            End Set
+        End Property
+
+        Public Property TitleForeColor As Color
+            Get
+                Return _TitleForeColor
+            End Get
+            Set(value As Color)
+                _TitleForeColor = value
+                Invalidate()
+            End Set
+        End Property
 
         ''' <summary>The month shown, yyyyMM.</summary>
         Public Property StartYM As Integer

@@ -130,6 +130,19 @@ Public Class BlockTests
         Assert.Equal("10 09:00-10 11:00/3/a", Rows())
     End Sub
 
+    ' On a day with no blocks the button's item is taken for the next add, with no block to read.
+    <Fact>
+    Public Sub D6_ItemButtonOnAnEmptyDayPicksTheItemForTheNextAdd()
+        Dim dir As String = Setup()
+        _DtChg()
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)
+        GetType(Control).GetMethod("OnMouseDown", Flags).Invoke(_Form_Graf._TglB_03, {e})
+        GetType(Control).GetMethod("OnMouseUp", Flags).Invoke(_Form_Graf._TglB_03, {e})
+
+        Assert.Equal(3, _SelItemCd)
+        Assert.False(File.Exists(Path.Combine(dir, "Err.log")))
+    End Sub
+
     <Fact>
     Public Sub D7_RecentCommentIsOfferedOnTheFirstOpeningAndSetsTheBlocksComment()
         Setup()
@@ -172,9 +185,11 @@ Public Class BlockTests
         Assert.Equal("10 09:00-10 11:00/2/" & stored, Rows(col))
     End Sub
 
-    ' The sub-data button opens the same dialog, holding the block's value.
-    <Fact>
-    Public Sub D9_SubButtonOpensTheSameDialog()
+    ' The sub-data button opens the same dialog, holding the block's value; Escape keeps it.
+    <Theory>
+    <InlineData(Keys.Enter, "5")>
+    <InlineData(Keys.Escape, "3")>
+    Public Sub D9_SubButtonOpensTheSameDialog(ByVal k As Keys, ByVal stored As String)
         Setup()
         SetSubType(4, 2)
         Add(9, 11, 4, "", "3")
@@ -184,13 +199,13 @@ Public Class BlockTests
         Answer(Sub(f)
                    shown = _Form_Sub_Num._UD_Sub.Value
                    _Form_Sub_Num._UD_Sub.Value = 5
-                   Key(f, Keys.Enter)
+                   Key(f, k)
                End Sub)
 
         Raise(_Form_Graf, "_B_SubData_Click")
 
         Assert.Equal(3D, shown)
-        Assert.Equal("10 09:00-10 11:00/4/5", Rows("アイテム補助データ"))
+        Assert.Equal("10 09:00-10 11:00/4/" & stored, Rows("アイテム補助データ"))
     End Sub
 
     ' A copied block goes to the same time on the day shown at the paste, with its pictures; a
@@ -390,5 +405,25 @@ Public Class BlockTests
         Assert.Equal(done, Rows())
         ' Each replayed line is commented out, so a second replay runs nothing.
         Assert.All(File.ReadAllLines(Path.Combine(second, "SQL", "SQL_Scd.txt"), Encoding.GetEncoding(932)), Sub(l) Assert.StartsWith(";[", l))
+    End Sub
+
+    <Fact>
+    Public Sub D17_LoggedMemoIsReplayedOnItsDayWithItsNumber()
+        Dim first As String = Setup()
+        Directory.CreateDirectory(Path.Combine(first, "SQL"))
+        _RqOutSQL = True
+        _AdMemoNew("買い物", "", Day, Day)
+        _AdMemoNew("電話", "", Day, Day)
+        _RqOutSQL = False
+
+        Fresh()
+        Directory.CreateDirectory(Path.Combine(_MyPath, "SQL"))
+        File.Copy(Path.Combine(first, "SQL", "SQL_Memo.txt"), Path.Combine(_MyPath, "SQL", "SQL_Memo.txt"))
+        Choose(Path.Combine(_MyPath, "SQL", "SQL_Memo.txt"))
+        Raise(_Form_Graf, "_MI_SQL_Click")
+
+        _SelDt = Day
+        _ReadMemo()
+        Assert.Equal({"1/買い物", "2/電話"}, _Memo.Take(_MemoCnt).Select(Function(m) m._MemoNo & "/" & m._Memo))
     End Sub
 End Class

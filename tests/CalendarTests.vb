@@ -175,7 +175,8 @@ Public Class CalendarTests
         Assert.Equal("<旅行>", _Form_Cal._Cal.GetText(_Requester))
     End Sub
 
-    ' A file dropped on a day is copied as that day's picture only when it is a picture.
+    ' A file dropped on a day is copied as that day's picture only when it is a picture; the day is
+    ' shown as a click on it shows it.
     <Theory>
     <InlineData(".png", True)>
     <InlineData(".txt", False)>
@@ -190,6 +191,7 @@ Public Class CalendarTests
         Raise(_Form_Cal, "_Cal_CellDropFile", New OzCellEventArgs With {.CellDate = target, .CellFile = src})
 
         Assert.Equal(target, _SelDt)
+        Assert.Equal("12月22日", _Form_Graf._L_DateDisp.Text)
         Assert.Equal(stored, File.Exists(Path.Combine(dir, "Photos", "261222", "9999_001" & ext)))
     End Sub
 

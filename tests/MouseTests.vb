@@ -132,6 +132,20 @@ Public Class MouseTests
         WaitRows("10 09:00-10 13:00/1 10 15:00-10 17:00/1")
     End Sub
 
+    ' A drag held still starts no hover, whose tick would end it: the release still moves the edge.
+    <Fact>
+    Public Sub D13_ADragHeldStillIsKept()
+        Setup()
+        _AdScd(Day.AddHours(9), Day.AddHours(11), 1, 0, 0, "", "", "", 0, "")
+        Mouse("Down", Pt(11))
+        Mouse("Move", Pt(11.5))
+        Mouse("Move", Pt(12))
+        WaitUntil(Function() True)
+        Assert.False(_Form_Graf._Tim_Hov.Enabled)
+        Mouse("Up", Pt(12))
+        WaitRows("10 09:00-10 12:00/1")
+    End Sub
+
     ' A hover that ends an add (start set, end pending) adds the block with the actions chosen in
     ' the panel, as the Add button does, and acts only once.
     <Fact>

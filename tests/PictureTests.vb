@@ -146,6 +146,20 @@ Public Class PictureTests
         Assert.EndsWith("9999_002.png", _SelImg)
     End Sub
 
+    ' P3: the floating window is dragged, and hidden by a double-click, by its picture, which fills it.
+    <Fact>
+    Public Sub P3_TheFloatingWindowIsDraggedAndHiddenByItsPicture()
+        _Form_Pic.Location = New Point(100, 100)
+        _Form_Pic.Show()
+        For Each m As String In {"Down", "Move", "Up"}
+            Dim p As Point = If(m = "Down", New Point(10, 10), New Point(30, 25))
+            GetType(Control).GetMethod("OnMouse" & m, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(_Form_Pic._PB, {New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)})
+        Next
+        Assert.Equal(New Point(120, 115), _Form_Pic.Location)
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(_Form_Pic._PB, {EventArgs.Empty})
+        Assert.False(_Form_Pic.Visible)
+    End Sub
+
     ' P4: rotating renames the previewed picture with _R or _L, or back; the preview turns it.
     <Theory>
     <InlineData("0900_001.jpg", "R", "0900_001_R.jpg")>

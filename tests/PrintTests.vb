@@ -157,6 +157,27 @@ Public Class PrintTests
         End Using
     End Sub
 
+    ' Cancel in the save dialog writes nothing.
+    <Fact>
+    Public Sub DayExport_CancelWritesNothing()
+        _SavFile = Path.Combine(Setup(), "day.jpg")
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   If f.Modal Then
+                                       t.Stop()
+                                       f.DialogResult = DialogResult.Cancel
+                                       Exit For
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+
+        Raise(_Form_Graf, "_MI_OutFile_Click")
+
+        Assert.False(File.Exists(_SavFile))
+    End Sub
+
     <Theory>
     <InlineData(True, 10, 15, 210, 297)>
     <InlineData(False, 15, 5, 297, 210)>

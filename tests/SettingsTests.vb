@@ -301,6 +301,36 @@ Public Class SettingsTests
         Assert.Equal("朝の体操" & vbCrLf & "買い物" & vbCrLf, _Form_Opt._TB_DftMemo.Text)
     End Sub
 
+    ' The start (its settings naming database version 7) takes a saved list into the table of the
+    ' database it finds. The program's folder is the one the file is read from.
+    <Fact>
+    Public Sub O16_TheStartTakesTheSavedListIntoTheDatabase()
+        Dim dir As String = Fresh()
+        _MyPath = Application.StartupPath
+        _DBStr = ""
+        Dim ini As String = Path.Combine(_MyPath, "OzScheduler.txt")
+        File.WriteAllText(ini, "DB Place=" & dir & vbCrLf & "DB Version=7" & vbCrLf, Sjis)
+        File.WriteAllText(Path.Combine(_MyPath, "DefaultMemo.txt"), "朝の体操" & vbCrLf & "買い物" & vbCrLf, Sjis)
+        Directory.CreateDirectory(Path.Combine(_MyPath, "BackUp"))
+        Try
+            _ReadIni()
+            Assert.Equal({"朝の体操", "買い物"}, Rows("Select メモ From デフォルトメモ Order By ID"))
+            Assert.Equal("朝の体操" & vbCrLf & "買い物" & vbCrLf, _Form_Opt._TB_DftMemo.Text)
+        Finally
+            File.Delete(ini)
+            Directory.Delete(Path.Combine(_MyPath, "BackUp"), True)
+        End Try
+    End Sub
+
+    ' Mono's TextBox ends its lines with LF alone: each line is still a recent memo of its own.
+    <Fact>
+    Public Sub O16_EachLineOfTheListIsARecentMemo()
+        Fresh()
+        _Form_Opt._TB_DftMemo.Text = "朝の体操" & vbLf & "買い物"
+        _UsedMemoList()
+        Assert.Equal({"朝の体操", "買い物"}, _UseMemo.Take(2))
+    End Sub
+
     ' O17: holidays typed in the box go to 休日マスター; "next year" copies this year's lines; a
     ' year in the year box shows and replaces only that year.
     <Fact>

@@ -26,6 +26,21 @@ Public Class StartTests
         End Try
     End Sub
 
+    ' With the list as the start-up pane the calendar stays hidden; the day is loaded all the same.
+    <Fact>
+    Public Sub W1_TheDayIsLoadedWhateverTheStartUpPane()
+        Dim dir As String = TestDb.Fresh()
+        Dim ini As String = Path.Combine(ProgramDir, "OzScheduler.txt")
+        File.WriteAllText(ini, "DB Place=" & dir & vbCrLf & "Calendar at 2Pain=False" & vbCrLf & "List at 2Pain=True" & vbCrLf, Encoding.GetEncoding(932))
+        Try
+            _Start()
+            Raise(_Form_Base, "Me_Shown")
+            Assert.Equal(Today.ToString("MM月dd日"), _Form_Graf._L_DateDisp.Text)
+        Finally
+            File.Delete(ini)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Views_SwitchPanesAndOnePaneMode()
         TestDb.Fresh()
