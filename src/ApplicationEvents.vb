@@ -55,6 +55,7 @@ Partial Module Module1
                 SystemParametersInfo(SPI_GETDESKWALLPAPER, _SB.Capacity, _SB, 0)
                 _WPFile = _SB.ToString
             Catch ex As Exception
+                _LogOut(ex)
             End Try
 
             _ReadIni()

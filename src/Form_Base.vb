@@ -850,11 +850,11 @@ Public Class Form_Base
         End Try
     End Sub
 
-    ' 設定時間にMP3、アラームを停止(時刻)
+    ' 設定時間にMP3を停止(時刻)
     Private Sub _Time_MP3Stop_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _Time_MP3Stop.Tick
         Try
-            ' One-shot timer: playback and the alarm are stopped 180000 ms (3 minutes) after it
-            ' starts.
+            ' One-shot timer: playback is stopped the play time (_PlayTime minutes) after it starts;
+            ' the alarm has its own timer.
             _Time_MP3Stop.Stop()
             If _InMP3 Then          ' MP3停止
                 _InMP3 = False

@@ -33,7 +33,7 @@ Public Class Form_Cal
             ' Printing the list stays disabled until Shown has set the default monthly range.
             _B_Prt_All.Enabled = False
             ' Mono raises Shown for top-level forms only, and this pane is embedded in Form_Base.
-            If Type.GetType("Mono.Runtime") IsNot Nothing Then BeginInvoke(New MethodInvoker(Sub() OnShown(EventArgs.Empty)))
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then BeginInvoke(New Action(Of EventArgs)(AddressOf OnShown), EventArgs.Empty)
 
         Catch ex As Exception
             Call _LogOut(ex)

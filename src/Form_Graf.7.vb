@@ -184,14 +184,18 @@ Partial Public Class Form_Graf
     ''' Queues one pointer event with the Ctrl state for _BGW_Pnt and wakes it.
     ''' </summary>
     Private Sub _PntPut(ByVal _Opt As String, ByVal _P As Point)
-        Dim _PS As _PntStrct
-        _PS._Opt = _Opt
-        _PS._Pnt = _P
-        _PS._Ctrl = My.Computer.Keyboard.CtrlKeyDown
-        SyncLock (_LockObj)
-            _Q_Pnt.Enqueue(_PS)
-            Threading.Monitor.Pulse(_LockObj)
-        End SyncLock
+        Try
+            Dim _PS As _PntStrct
+            _PS._Opt = _Opt
+            _PS._Pnt = _P
+            _PS._Ctrl = My.Computer.Keyboard.CtrlKeyDown
+            SyncLock (_LockObj)
+                _Q_Pnt.Enqueue(_PS)
+                Threading.Monitor.Pulse(_LockObj)
+            End SyncLock
+        Catch ex As Exception
+            _LogOut(ex)
+        End Try
     End Sub
 
     Private Sub _PB_MouseLeave(sender As Object, e As EventArgs) Handles _PB.MouseLeave ' クラス名.イベント名

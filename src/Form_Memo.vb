@@ -128,7 +128,7 @@ Public Class Form_Memo
             ' calendar then moves to the date last worked on here. Mono leaves the main window
             ' disabled after a modal form is only hidden, so the dialog result is set as well.
             Me.Hide()
-            Me.DialogResult = DialogResult.Cancel   ' Mono gives the other windows back only once a dialog's result is set
+            Me.DialogResult = DialogResult.Cancel
             _Form_Cal._Cal.ActiveDate = _SelDt
         Catch ex As Exception
             _LogOut(ex)

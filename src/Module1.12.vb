@@ -143,9 +143,6 @@ Partial Module Module1
 
             _SelImg = _ImgList.Item(_SelImgIdx)
             Dim _WkExt2 As String = System.IO.Path.GetExtension(_SelImg.ToLower)
-            ' A shortcut is shown through its target.
-            Dim _ShowImg As String = _SelImg
-            If _WkExt2 = ".lnk" Then _ShowImg = CType(_Shell.CreateShortcut(_SelImg), IWshShortcut).TargetPath : _WkExt2 = System.IO.Path.GetExtension(_ShowImg.ToLower)
 
             If _RqPicRPain OrElse _DayPreview OrElse _AllPreview Then '2pでrequest
                 If (_RqGraf1P OrElse _RqOpt1P) AndAlso Not _Rq2Pain Then
@@ -155,7 +152,7 @@ Partial Module Module1
                     _ChgDspMode()
                     _Form_Base.Text = _VerStr & " < " & _SelDt.ToString("MM月dd日") & " > 画像プレビュー"
                 End If
-                _Form_Base._PB_Pic.OzImageFile = _ShowImg
+                _Form_Base._PB_Pic.OzImageFile = _SelImg
                 _Form_Base._PB_Pic.OzCommentText = System.IO.Path.GetFileNameWithoutExtension(_SelImg)
                 _Form_Base._P_Pic.Visible = True
                 _Form_Base._P_Pic.BringToFront()
@@ -171,7 +168,7 @@ Partial Module Module1
                 End If
                 Dim _BMP2 As Bitmap
                 If _ExtList.Contains(_WkExt2) Then
-                    Using _FS As New System.IO.FileStream(_ShowImg, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+                    Using _FS As New System.IO.FileStream(_SelImg, System.IO.FileMode.Open, System.IO.FileAccess.Read)
                         Using _Img As System.Drawing.Image = System.Drawing.Image.FromStream(_FS)
                             _BMP2 = New Bitmap(_Img.Width, _Img.Height)
                             Using G As Graphics = Graphics.FromImage(_BMP2)
@@ -181,7 +178,7 @@ Partial Module Module1
                     End Using
                 Else
                     If _SPIEnb AndAlso _SPIExtList.Contains(_WkExt2) Then
-                        _BMP2 = _SPI.GetPicture(_ShowImg)
+                        _BMP2 = _SPI.GetPicture(_SelImg)
                     Else
                         Exit Sub
                     End If
@@ -211,7 +208,8 @@ Partial Module Module1
                 _Form_Pic.Width = _wid
                 _Form_Pic.Height = _hgt
                 ' Mono leaves anchored buttons that were hidden during a resize off the form; they go with the close button.
-                _Form_Pic._B_Nxt.Top = _Form_Pic._B_Close.Top : _Form_Pic._B_Prv.Top = _Form_Pic._B_Close.Top
+                _Form_Pic._B_Nxt.Top = _Form_Pic._B_Close.Top
+                _Form_Pic._B_Prv.Top = _Form_Pic._B_Close.Top
                 _Form_Pic.Location = New Point(_Scd(_SelIdx)._Rct.X + _Scd(_SelIdx)._Rct.Width + _Form_Base.Location.X, _Scd(_SelIdx)._Rct.Y - _hgt + _Form_Base.Location.Y + 40) '右下表示
                 _Form_Pic._PB.OzSrcBitmap = _BMP3
                 _Form_Pic.Show()

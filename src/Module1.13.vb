@@ -14,11 +14,6 @@ Imports System.Data.SQLite
 Partial Module Module1
 
     ''' <summary>
-    ''' Used below only as the number 20 (&amp;H14): the top y of the weekday band, whose bottom at
-    ''' 30 is where the day grid starts.
-    ''' </summary>
-
-    ''' <summary>
     ''' PrintPage handler. The first call draws the month grid and fills the tallies. Every later
     ''' call draws the summary page from those tallies and ends the job, so the grid page must print
     ''' first.

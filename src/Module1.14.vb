@@ -14,11 +14,6 @@ Partial Module Module1
     'SPI関連
 
     ''' <summary>
-    ''' In this file _EM_INVALID serves only as the 16-pixel row pitch of the legends.
-    ''' </summary>
-
-
-    ''' <summary>
     ''' Prints one page for _SelDt, portrait or landscape as chosen on _Form_Prt. Errors are logged
     ''' and the page is left as drawn so far.
     ''' </summary>

@@ -478,10 +478,12 @@ Partial Module Module1
 						Do While _R.Read
 							With _R
 								' アイテム補助データ exists from version 7 on.
+								Dim _SubData As String = ""
+								If _DBVer >= 7 Then _SubData = _ChgStr(.Item("アイテム補助データ"))
 								_AddScdItem(_ChgInt(.Item("ID")), CDate(.Item("開始日時")), CDate(.Item("終了日時")),
 											_ChgInt(.Item("アイテムNo")), _ChgInt(.Item("開始時動作")), _ChgInt(.Item("終了時動作")),
 											_ChgStr(.Item("開始時動作データ")), _ChgStr(.Item("終了時動作データ")), _ChgInt(.Item("予告時間")),
-											_ChgStr(.Item("コメント")), If(_DBVer >= 7, _ChgStr(.Item("アイテム補助データ")), ""))
+											_ChgStr(.Item("コメント")), _SubData)
 							End With
 						Loop
 					End Using
@@ -543,50 +545,58 @@ Partial Module Module1
 	' when _BlockTimeMod can show that half: a shift to the previous or next day, the chase view, or
 	' an automatic next-day shift that _ShiftChk may still switch on today without a new read.
 	Private Sub _ScdRange(ByRef _Dt1 As Date, ByRef _Dt2 As Date)
-		_Dt1 = _SelDt
-		_Dt2 = _SelDt.AddDays(1)
-		If _RqChase OrElse _FrcShiftPrv OrElse _ShiftedPrv Then _Dt1 = _SelDt.AddHours(-12)
-		If _RqChase OrElse _FrcShiftNxt OrElse _ShiftedNxt OrElse (_AutoShift AndAlso _SelDt = Today AndAlso _MixTime > 0) Then
-			_Dt2 = _SelDt.AddHours(36)
-		End If
+		Try
+			_Dt1 = _SelDt
+			_Dt2 = _SelDt.AddDays(1)
+			If _RqChase OrElse _FrcShiftPrv OrElse _ShiftedPrv Then _Dt1 = _SelDt.AddHours(-12)
+			If _RqChase OrElse _FrcShiftNxt OrElse _ShiftedNxt OrElse (_AutoShift AndAlso _SelDt = Today AndAlso _MixTime > 0) Then
+				_Dt2 = _SelDt.AddHours(36)
+			End If
+		Catch ex As Exception
+			_LogOut(ex)
+		End Try
 	End Sub
 
 	' Adds one block read from the database to _Scd. _Rct is left empty for _Graf to fill.
 	Private Sub _AddScdItem(_ID As Integer, _DtTm1 As Date, _DtTm2 As Date, _ItemNo As Integer, _Bgn As Integer, _End As Integer,
 							_ActData1 As String, _ActData2 As String, _Notice As Integer, _Comment As String, _SubData As String)
-		Dim _Wk As New _ScdStrct
-		With _Wk
-			._ScdID = _ID
-			._DtTm1 = _DtTm1
-			._DtTm2 = _DtTm2
-			._Item = _ItemNo
-			._BgnScd = _Bgn
-			._EndScd = _End
-			._ActData1 = _ActData1
-			._ActData2 = _ActData2
-			._NoticeTime = _Notice
-			._Comment = _Comment
-			._SubData = _SubData
-			' HHmm of the real start and end, whatever their day; a block ending at midnight ends at 0.
-			._TimeS1 = _Dt2IntTimeL(_DtTm1) \ 100
-			._TimeS2 = _Dt2IntTimeL(_DtTm2) \ 100
-			' The start as seen from the selected day: 0 when the block began the day before, 9999
-			' when it lies outside the day, so _Time_Ope_Elapsed never runs another day's block.
-			If _DtTm2 <= _SelDt OrElse _DtTm1 >= _SelDt.AddDays(1) Then
-				._TimeS1Chk = 9999
-			ElseIf _DtTm1 < _SelDt Then
-				._TimeS1Chk = 0
-			Else
-				._TimeS1Chk = ._TimeS1
-			End If
-			' Pictures of a block are kept in its start day's folder as HHmm_nnn.*.
-			Dim _Dir As String = _MyPath & "\Photos\" & _DtTm1.ToString("yyMMdd")
-			._Img = Directory.Exists(_Dir) AndAlso Directory.GetFiles(_Dir, ._TimeS1.ToString("0000") & "_*.*").Length > 0
-			' Only today's blocks that have not ended yet are left for _Time_Ope_Elapsed to run.
-			._Done = _SelDt <> Today OrElse _DtTm2 <= Now
-		End With
-		_Scd.Add(_Wk)
-		_ScdCnt = _Scd.Count
+		Try
+			Dim _Wk As New _ScdStrct
+			With _Wk
+				._ScdID = _ID
+				._DtTm1 = _DtTm1
+				._DtTm2 = _DtTm2
+				._Item = _ItemNo
+				._BgnScd = _Bgn
+				._EndScd = _End
+				._ActData1 = _ActData1
+				._ActData2 = _ActData2
+				._NoticeTime = _Notice
+				._Comment = _Comment
+				._SubData = _SubData
+				' HHmm of the real start and end, whatever their day; a block ending at midnight ends at 0.
+				._TimeS1 = _Dt2IntTimeL(_DtTm1) \ 100
+				._TimeS2 = _Dt2IntTimeL(_DtTm2) \ 100
+				' The start as seen from the selected day: 0 when the block began the day before, 9999
+				' when it lies outside the day, so _Time_Ope_Elapsed never runs another day's block.
+				If _DtTm2 <= _SelDt OrElse _DtTm1 >= _SelDt.AddDays(1) Then
+					._TimeS1Chk = 9999
+				ElseIf _DtTm1 < _SelDt Then
+					._TimeS1Chk = 0
+				Else
+					._TimeS1Chk = ._TimeS1
+				End If
+				' Pictures of a block are kept in its start day's folder as HHmm_nnn.*.
+				Dim _Dir As String = _MyPath & "\Photos\" & _DtTm1.ToString("yyMMdd")
+				._Img = Directory.Exists(_Dir) AndAlso Directory.GetFiles(_Dir, ._TimeS1.ToString("0000") & "_*.*").Length > 0
+				' Only today's blocks that have not ended yet are left for _Time_Ope_Elapsed to run.
+				._Done = _SelDt <> Today OrElse _DtTm2 <= Now
+			End With
+			_Scd.Add(_Wk)
+			_ScdCnt = _Scd.Count
+		Catch ex As Exception
+			_LogOut(ex)
+		End Try
 	End Sub
 
 End Module

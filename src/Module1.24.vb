@@ -92,7 +92,7 @@ Partial Module Module1
 
             ' Only the first template is marked as the default: a count of 0 on version 5, or no
             ' template number yet (-1) above it.
-            If _TmpltCnt = If(_DBVer > 5, -1, 0) Then
+            If (_DBVer > 5 AndAlso _TmpltCnt = -1) OrElse (_DBVer <= 5 AndAlso _TmpltCnt = 0) Then
                 If _DBVer = 5 Then d = DateValue("1900/1/1")
                 f_d = True
             Else

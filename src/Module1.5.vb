@@ -386,7 +386,9 @@ Partial Module Module1
                 _LVNop = True
                 ' The other rows are cleared first: until the list has been shown, Mono keeps each
                 ' row selected from code, and the list then opens on the first of them.
-                For Each _Row As ListViewItem In _Form_List._LV_Scd.Items : _Row.Selected = False : Next
+                For Each _Row As ListViewItem In _Form_List._LV_Scd.Items
+                    _Row.Selected = False
+                Next
                 _Form_List._LV_Scd.Items(_Idx).Selected = True
                 _LVNop = False
             End If

@@ -143,7 +143,7 @@ Namespace OzCalendar
 
         Public Sub AppendText(ByVal d As Date, ByVal text As String, ByVal newLine As Boolean)
             Dim c As DayCell = Cell(d)
-            c.Text = If(c.Text = "" OrElse Not newLine, c.Text & text, c.Text & vbCrLf & text)
+            If c.Text = "" OrElse Not newLine Then c.Text = c.Text & text Else c.Text = c.Text & vbCrLf & text
             Invalidate()
         End Sub
 
@@ -251,8 +251,18 @@ Namespace OzCalendar
         Private Shared Function Format(ByVal a As ContentAlignment) As StringFormat
             Dim v As Integer = CInt(a)
             Dim f As New StringFormat
-            f.Alignment = If((v And &H111) <> 0, StringAlignment.Near, If((v And &H222) <> 0, StringAlignment.Center, StringAlignment.Far))
-            f.LineAlignment = If(v < &H10, StringAlignment.Near, If(v < &H100, StringAlignment.Center, StringAlignment.Far))
+            f.Alignment = StringAlignment.Far
+            If (v And &H111) <> 0 Then
+                f.Alignment = StringAlignment.Near
+            ElseIf (v And &H222) <> 0 Then
+                f.Alignment = StringAlignment.Center
+            End If
+            f.LineAlignment = StringAlignment.Far
+            If v < &H10 Then
+                f.LineAlignment = StringAlignment.Near
+            ElseIf v < &H100 Then
+                f.LineAlignment = StringAlignment.Center
+            End If
             Return f
         End Function
 
@@ -266,12 +276,16 @@ Namespace OzCalendar
 
             ' Title: year and month (in the Japanese era if asked), and the previous / next buttons.
             Dim ja As New CultureInfo("ja-JP")
-            If JapaneseCalendar Then ja.DateTimeFormat.Calendar = New Globalization.JapaneseCalendar()
+            Dim ym As String = "yyyy年M月"
+            If JapaneseCalendar Then
+                ja.DateTimeFormat.Calendar = New Globalization.JapaneseCalendar()
+                ym = "ggy年M月"
+            End If
             Using b As New SolidBrush(TitleBackColor)
                 g.FillRectangle(b, 0, 0, ClientSize.Width, th)
             End Using
             Using b As New SolidBrush(TitleForeColor)
-                g.DrawString(first.ToString(If(JapaneseCalendar, "ggy年M月", "yyyy年M月"), ja), TitleFont, b, New RectangleF(0, 0, ClientSize.Width, th), center)
+                g.DrawString(first.ToString(ym, ja), TitleFont, b, New RectangleF(0, 0, ClientSize.Width, th), center)
                 If ButtonVisible Then
                     g.DrawString("◀", TitleFont, b, New RectangleF(0, 0, bw, th), center)
                     g.DrawString("▶", TitleFont, b, New RectangleF(ClientSize.Width - bw, 0, bw, th), center)
@@ -279,13 +293,16 @@ Namespace OzCalendar
             End Using
 
             ' Weekday header.
-            Dim names() As String = If(JapaneseHeader, {"日", "月", "火", "水", "木", "金", "土"}, {"Sun", "Mon", "Tue", "Wed", "Thu", "Fri", "Sat"})
+            Dim names() As String = {"Sun", "Mon", "Tue", "Wed", "Thu", "Fri", "Sat"}
+            If JapaneseHeader Then names = New String() {"日", "月", "火", "水", "木", "金", "土"}
             Using b As New SolidBrush(HeaderBackColor)
                 g.FillRectangle(b, 0, th, ClientSize.Width, ht)
             End Using
             Using b As New SolidBrush(HeaderForeColor)
                 For col As Integer = 0 To 6
-                    g.DrawString(names(If(SundayStart, col, (col + 1) Mod 7)), HeaderFont, b, New RectangleF(col * cw, th, cw, ht), center)
+                    Dim n As Integer = col
+                    If Not SundayStart Then n = (col + 1) Mod 7
+                    g.DrawString(names(n), HeaderFont, b, New RectangleF(col * cw, th, cw, ht), center)
                 Next
             End Using
 
@@ -301,7 +318,12 @@ Namespace OzCalendar
                     If Not _Cells.TryGetValue(d, c) Then c = New DayCell
                     Dim inMonth As Boolean = d.Month = first.Month
 
-                    Dim back As Color = If(c.Back <> Color.Empty, c.Back, If(inMonth, ValidDateBackColor, InvalidDateBackColor))
+                    Dim back As Color = InvalidDateBackColor
+                    If c.Back <> Color.Empty Then
+                        back = c.Back
+                    ElseIf inMonth Then
+                        back = ValidDateBackColor
+                    End If
                     If EnableTodayBackColor AndAlso d = Today Then back = TodayBackColor
                     If EnableActiveDateBackColor AndAlso d = _ActiveDate.Date Then back = ActiveDateBackColor
                     g.SetClip(r)
@@ -311,7 +333,8 @@ Namespace OzCalendar
 
                     If c.Image IsNot Nothing Then
                         Dim iw As Integer = c.Image.Width, ih As Integer = c.Image.Height
-                        Dim k As Single = If(CellImageOuterFit, Math.Max(r.Width / iw, r.Height / ih), Math.Min(r.Width / iw, r.Height / ih))
+                        Dim k As Single = Math.Min(r.Width / iw, r.Height / ih)
+                        If CellImageOuterFit Then k = Math.Max(r.Width / iw, r.Height / ih)
                         Dim dest As New RectangleF(r.X + (r.Width - iw * k) / 2, r.Y + (r.Height - ih * k) / 2, iw * k, ih * k)
                         g.DrawImage(c.Image, Rectangle.Round(dest), 0, 0, iw, ih, GraphicsUnit.Pixel, ia)
                     End If
@@ -321,11 +344,11 @@ Namespace OzCalendar
                     Dim dc As Color = c.DateColor
                     If dc = Color.Empty Then
                         If d.DayOfWeek = DayOfWeek.Sunday Then
-                            dc = If(inMonth, SundayForeColor, InvalidSundayForeColor)
+                            If inMonth Then dc = SundayForeColor Else dc = InvalidSundayForeColor
                         ElseIf d.DayOfWeek = DayOfWeek.Saturday Then
-                            dc = If(inMonth, SaturdayForeColor, InvalidSaturdayForeColor)
+                            If inMonth Then dc = SaturdayForeColor Else dc = InvalidSaturdayForeColor
                         Else
-                            dc = If(inMonth, DateForeColor, InvalidDateForeColor)
+                            If inMonth Then dc = DateForeColor Else dc = InvalidDateForeColor
                         End If
                     End If
                     If DateShadowEnabled Then
@@ -351,7 +374,9 @@ Namespace OzCalendar
 
                     ' The day's text below the top line.
                     If c.Text <> "" Then
-                        Using b As New SolidBrush(If(c.Fore <> Color.Empty, c.Fore, ForeColor))
+                        Dim fc As Color = ForeColor
+                        If c.Fore <> Color.Empty Then fc = c.Fore
+                        Using b As New SolidBrush(fc)
                             g.DrawString(c.Text, TextFont, b, New RectangleF(r.X + 1, top.Bottom, r.Width - 2, r.Bottom - top.Bottom), Format(TextAlign))
                         End Using
                     End If
@@ -369,7 +394,12 @@ Namespace OzCalendar
             Dim bw As Integer = TitleHeight() * 3 \ 2
             If e.Y < TitleHeight() Then
                 If Not ButtonVisible OrElse e.Button <> MouseButtons.Left Then Return
-                Dim n As Integer = If(e.X < bw, -1, If(e.X >= ClientSize.Width - bw, 1, 0))
+                Dim n As Integer = 0
+                If e.X < bw Then
+                    n = -1
+                ElseIf e.X >= ClientSize.Width - bw Then
+                    n = 1
+                End If
                 If n = 0 Then Return
                 StartYM = CInt(FirstDay().AddMonths(n).ToString("yyyyMM"))
                 RaiseEvent MonthChanged(Me, New OzCalendarEventArgs With {.CalendarYM = _StartYM})

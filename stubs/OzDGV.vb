@@ -10,7 +10,9 @@ Namespace OzDGV
         Inherits DataGridView
 
         Protected Overrides Sub OnDataSourceChanged(ByVal e As EventArgs)
-            RowTemplate.Height = Math.Max(RowTemplate.Height, TextRenderer.MeasureText("日", If(DefaultCellStyle.Font, Font)).Height + 4)
+            Dim f As Font = DefaultCellStyle.Font
+            If f Is Nothing Then f = Font
+            RowTemplate.Height = Math.Max(RowTemplate.Height, TextRenderer.MeasureText("日", f).Height + 4)
             If Not IsHandleCreated Then CreateHandle()
             MyBase.OnDataSourceChanged(e)
         End Sub

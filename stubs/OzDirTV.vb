@@ -45,7 +45,10 @@ Namespace OzDirTV
                 Next
                 For Each part In target.Substring(CStr(node.Tag).TrimEnd("/"c).Length).Split({"/"c}, StringSplitOptions.RemoveEmptyEntries)
                     _Load(node)
-                    Dim sub1 = node.Nodes.Cast(Of TreeNode).FirstOrDefault(Function(c) IO.Path.GetFileName(CStr(c.Tag)) = part)
+                    Dim sub1 As TreeNode = Nothing
+                    For Each c As TreeNode In node.Nodes
+                        If sub1 Is Nothing AndAlso IO.Path.GetFileName(CStr(c.Tag)) = part Then sub1 = c
+                    Next
                     If sub1 Is Nothing Then Exit For
                     node = sub1
                 Next

@@ -125,15 +125,24 @@ Public Class OzPB
     End Sub
 
     ''' <summary>Where the shown picture goes inside the box, as the fit and align flags say.</summary>
-    Public Function PictureRectangle() As Rectangle
+    Private Function PictureRectangle() As Rectangle
         Dim sw As Integer = _Shown.Width, sh As Integer = _Shown.Height
         Dim sx As Double = ClientSize.Width / sw, sy As Double = ClientSize.Height / sh
         Dim sc As Double = 1
         If OzOuterFit Then sc = Math.Min(sx, sy)
         If OzInnerFit Then sc = Math.Max(sx, sy)
         Dim w As Integer = CInt(sw * sc), h As Integer = CInt(sh * sc)
-        Dim x As Integer = If(OzAlignLeft, 0, If(OzAlignRight, ClientSize.Width - w, (ClientSize.Width - w) \ 2))
-        Dim y As Integer = If(OzAlignTop, 0, If(OzAlignBottom, ClientSize.Height - h, (ClientSize.Height - h) \ 2))
+        Dim x As Integer = (ClientSize.Width - w) \ 2, y As Integer = (ClientSize.Height - h) \ 2
+        If OzAlignLeft Then
+            x = 0
+        ElseIf OzAlignRight Then
+            x = ClientSize.Width - w
+        End If
+        If OzAlignTop Then
+            y = 0
+        ElseIf OzAlignBottom Then
+            y = ClientSize.Height - h
+        End If
         Return New Rectangle(x, y, w, h)
     End Function
 

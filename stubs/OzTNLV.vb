@@ -116,8 +116,13 @@ Namespace OzTNLV
 
         ' The checked files, or the selected ones when none is checked.
         Private Sub _RaiseSelected()
-            Dim its As IEnumerable = If(CheckedItems.Count > 0, CType(CheckedItems, IEnumerable), SelectedItems)
-            OzSelectedFile = its.Cast(Of ListViewItem).Select(Function(i) CStr(i.Tag)).ToArray()
+            Dim its As IEnumerable = SelectedItems
+            If CheckedItems.Count > 0 Then its = CheckedItems
+            Dim files As New List(Of String)
+            For Each it As ListViewItem In its
+                files.Add(CStr(it.Tag))
+            Next
+            OzSelectedFile = files.ToArray()
             RaiseEvent OzSelectedIndexChanged(Me, New OzSelectedIndexChangedEventArgs With {.SelectedFile = OzSelectedFile})
         End Sub
     End Class

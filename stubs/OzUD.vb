@@ -58,16 +58,36 @@ Namespace OzUD
             Controls.Add(_TB)
             Controls.Add(_BSub)
             Controls.Add(_BAdd)
-            AddHandler _BAdd.Click, Sub() StepValue(1)
-            AddHandler _BSub.Click, Sub() StepValue(-1)
-            AddHandler _TB.Leave, Sub() ParseText()
-            AddHandler _TB.Enter, Sub() CulletOnEnter()
-            AddHandler _TB.KeyPress, Sub(s, e) e.Handled = Overwrite(e.KeyChar)
-            AddHandler _TB.KeyDown, Sub(s, e)
-                                        If e.KeyCode = Keys.Up Then StepValue(1) : e.Handled = True
-                                        If e.KeyCode = Keys.Down Then StepValue(-1) : e.Handled = True
-                                    End Sub
+            AddHandler _BAdd.Click, AddressOf StepUp
+            AddHandler _BSub.Click, AddressOf StepDown
+            AddHandler _TB.Leave, AddressOf ParseText
+            AddHandler _TB.Enter, AddressOf CulletOnEnter
+            AddHandler _TB.KeyPress, AddressOf _TB_KeyPress
+            AddHandler _TB.KeyDown, AddressOf _TB_KeyDown
             ShowText()
+        End Sub
+
+        Private Sub StepUp()
+            StepValue(1)
+        End Sub
+
+        Private Sub StepDown()
+            StepValue(-1)
+        End Sub
+
+        Private Sub _TB_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+            e.Handled = Overwrite(e.KeyChar)
+        End Sub
+
+        ' Up and Down step the value as the buttons do.
+        Private Sub _TB_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+            If e.KeyCode = Keys.Up Then
+                StepValue(1)
+                e.Handled = True
+            ElseIf e.KeyCode = Keys.Down Then
+                StepValue(-1)
+                e.Handled = True
+            End If
         End Sub
 
         Public Property CulletPositionOnEnter As ENumCulletPosOnEnter
@@ -187,19 +207,26 @@ Namespace OzUD
         Private Sub ShowText()
             Dim t As String = (IntTime \ 100).ToString("00\:00")
             Select Case _InputType
-                Case EnumInputType.Date : _TB.Text = IntDate.ToString("0000/00/00")
-                Case EnumInputType.DateTime : _TB.Text = IntDate.ToString("0000/00/00 ") & t
-                Case EnumInputType.SaveAllZero, EnumInputType.HHMM : _TB.Text = t
-                Case EnumInputType.HourMinusSec : _TB.Text = IntTime.ToString("00\:00\:00")
-                Case Else : _TB.Text = _Value.ToString("F" & DecimalPlaces)
+                Case EnumInputType.Date
+                    _TB.Text = IntDate.ToString("0000/00/00")
+                Case EnumInputType.DateTime
+                    _TB.Text = IntDate.ToString("0000/00/00 ") & t
+                Case EnumInputType.SaveAllZero, EnumInputType.HHMM
+                    _TB.Text = t
+                Case EnumInputType.HourMinusSec
+                    _TB.Text = IntTime.ToString("00\:00\:00")
+                Case Else
+                    _TB.Text = _Value.ToString("F" & DecimalPlaces)
             End Select
             _TB.Modified = False
         End Sub
 
         Private Sub CulletOnEnter()
             Select Case CulletPositionOnEnter
-                Case ENumCulletPosOnEnter.All : _TB.SelectAll()
-                Case ENumCulletPosOnEnter.Start, ENumCulletPosOnEnter.FirstPos, ENumCulletPosOnEnter.LeftMost, ENumCulletPosOnEnter.LEFT : _TB.Select(0, 0)
+                Case ENumCulletPosOnEnter.All
+                    _TB.SelectAll()
+                Case ENumCulletPosOnEnter.Start, ENumCulletPosOnEnter.FirstPos, ENumCulletPosOnEnter.LeftMost, ENumCulletPosOnEnter.LEFT
+                    _TB.Select(0, 0)
             End Select
         End Sub
 
@@ -224,7 +251,7 @@ Namespace OzUD
             Select Case _InputType
                 Case EnumInputType.Date, EnumInputType.DateTime, EnumInputType.SaveAllZero
                     If Not Date.TryParseExact(IntDate.ToString("00000000") & IntTime.ToString("000000"), "yyyyMMddHHmmss", Nothing, Globalization.DateTimeStyles.None, dt) Then Exit Sub
-                    dt = If(_InputType = EnumInputType.SaveAllZero, dt.AddMinutes(sign * Increment), dt.AddDays(sign))
+                    If _InputType = EnumInputType.SaveAllZero Then dt = dt.AddMinutes(sign * Increment) Else dt = dt.AddDays(sign)
                     Value = CInt(dt.ToString("yyyyMMdd")) + CInt(dt.ToString("HHmmss")) / 1000000D
                 Case EnumInputType.HHMM, EnumInputType.HourMinusSec
                     Dim sec As Integer = ((Hour * 60 + Minute + sign * CInt(Increment)) * 60 + IntTime Mod 100 + 86400) Mod 86400
@@ -237,18 +264,21 @@ Namespace OzUD
         ''' <summary>Typed text: digits of yyyyMMdd, HHmm(ss) or a number, as the input type reads.</summary>
         Private Sub ParseText()
             If Not _TB.Modified Then Exit Sub
-            Dim d As String = New String(_TB.Text.Where(Function(c) Char.IsDigit(c)).ToArray())
-            Dim n As Decimal
+            Dim d As String = ""
+            For Each c As Char In _TB.Text
+                If Char.IsDigit(c) Then d &= c
+            Next
+            Dim n As Decimal = -1
             Dim dt As Date
             Select Case _InputType
                 Case EnumInputType.Date, EnumInputType.DateTime
                     If d.Length = 8 AndAlso Date.TryParseExact(d, "yyyyMMdd", Nothing, Globalization.DateTimeStyles.None, dt) Then IntDate = CInt(d)
                     If d.Length = 12 AndAlso Date.TryParseExact(d, "yyyyMMddHHmm", Nothing, Globalization.DateTimeStyles.None, dt) Then Value = CInt(d.Substring(0, 8)) + CInt(d.Substring(8)) / 10000D
                 Case EnumInputType.SaveAllZero, EnumInputType.HHMM
-                    n = If(d.Length > 0 AndAlso d.Length <= 4, CInt(d), -1)
+                    If d.Length > 0 AndAlso d.Length <= 4 Then n = CInt(d)
                     If n >= 0 AndAlso n <= 2400 AndAlso n Mod 100 < 60 Then IntTime = CInt(n) * 100
                 Case EnumInputType.HourMinusSec
-                    n = If(d.Length > 0 AndAlso d.Length <= 6, CInt(d.PadRight(6, "0"c)), -1)
+                    If d.Length > 0 AndAlso d.Length <= 6 Then n = CInt(d.PadRight(6, "0"c))
                     If n >= 0 AndAlso n <= 240000 AndAlso n Mod 100 < 60 AndAlso n \ 100 Mod 100 < 60 Then IntTime = CInt(n)
                 Case Else
                     If Decimal.TryParse(_TB.Text, n) Then Value = Math.Min(Maximum, Math.Max(Minimum, n))

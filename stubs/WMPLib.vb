@@ -2,8 +2,7 @@
 ' file set as URL goes Ready, then Playing, and ends after its own length (WAV header, or an MP3's
 ' size over the bitrate of its first frame), raising StatusChange at each step on the thread that
 ' created the player, after the call that set the URL, as the real control does. A file that does
-' not exist is not played; one whose length can't be read plays until it is stopped. History keeps
-' what was played.
+' not exist is not played; one whose length can't be read plays until it is stopped.
 Imports System.Threading
 
 Namespace WMPLib
@@ -42,7 +41,6 @@ Namespace WMPLib
 
     Public Class IWMPMedia
         Public Property duration As Double
-        Public Property sourceURL As String
     End Class
 
     Public Class WindowsMediaPlayer
@@ -58,8 +56,6 @@ Namespace WMPLib
         Public ReadOnly Property settings As New IWMPSettings
         Public ReadOnly Property currentMedia As New IWMPMedia
         Public ReadOnly Property playState As WMPPlayState = WMPPlayState.wmppsUndefined
-        ''' <summary>Every URL that was played, in order, with the volume it had.</summary>
-        Public ReadOnly Property History As New List(Of String)
 
         Public ReadOnly Property controls As IWMPControls Implements IWMPPlayer4.controls
             Get
@@ -74,38 +70,46 @@ Namespace WMPLib
             Set(value As String)
                 [stop]()
                 _Url = value
-                currentMedia.sourceURL = value
-                currentMedia.duration = If(IO.Path.GetExtension(value).ToLower = ".mp3", Mp3Seconds(value), WaveSeconds(value))
+                If IO.Path.GetExtension(value).ToLower = ".mp3" Then currentMedia.duration = Mp3Seconds(value) Else currentMedia.duration = WaveSeconds(value)
                 ' As with the real control, the file opens and starts after this call returns.
-                Dim n As Integer = _Play
-                Post(Sub() Open(n))
+                Post(AddressOf Open, _Play)
             End Set
         End Property
 
-        Private Sub Open(ByVal n As Integer)
-            If n <> _Play Then Exit Sub
+        Private Sub Open(ByVal n As Object)
+            If CInt(n) <> _Play Then Exit Sub
             SetState(WMPPlayState.wmppsTransitioning)
-            If Not IO.File.Exists(_Url) Then SetState(WMPPlayState.wmppsStopped) : Exit Sub
+            If Not IO.File.Exists(_Url) Then
+                SetState(WMPPlayState.wmppsStopped)
+                Exit Sub
+            End If
             SetState(WMPPlayState.wmppsReady)
             play()
         End Sub
 
         Public Sub play() Implements IWMPControls.play
             If _Url = "" OrElse playState = WMPPlayState.wmppsPlaying Then Exit Sub
-            History.Add(_Url & "|" & settings.volume)
             SetState(WMPPlayState.wmppsPlaying)
             Dim n As Integer = Interlocked.Increment(_Play)
-            If currentMedia.duration > 0 Then _EndTimer = New Timer(Sub() Post(Sub() Ended(n)), Nothing, CInt(currentMedia.duration * 1000), Timeout.Infinite)
+            If currentMedia.duration > 0 Then _EndTimer = New Timer(AddressOf EndDue, n, CInt(currentMedia.duration * 1000), Timeout.Infinite)
+        End Sub
+
+        ' The end timer runs on a pool thread; the end is passed on to the player's own thread.
+        Private Sub EndDue(ByVal n As Object)
+            Post(AddressOf Ended, n)
         End Sub
 
         Public Sub [stop]() Implements IWMPControls.stop
             Interlocked.Increment(_Play)
-            If _EndTimer IsNot Nothing Then _EndTimer.Dispose() : _EndTimer = Nothing
+            If _EndTimer IsNot Nothing Then
+                _EndTimer.Dispose()
+                _EndTimer = Nothing
+            End If
             If playState = WMPPlayState.wmppsPlaying Then SetState(WMPPlayState.wmppsStopped)
         End Sub
 
-        Private Sub Ended(ByVal n As Integer)
-            If n <> _Play Then Exit Sub
+        Private Sub Ended(ByVal n As Object)
+            If CInt(n) <> _Play Then Exit Sub
             SetState(WMPPlayState.wmppsMediaEnded)
             If settings._Loop Then play()
         End Sub
@@ -115,8 +119,8 @@ Namespace WMPLib
             RaiseEvent StatusChange()
         End Sub
 
-        Private Sub Post(ByVal a As Action)
-            If _Ctx Is Nothing Then a() Else _Ctx.Post(Sub(o) a(), Nothing)
+        Private Sub Post(ByVal a As SendOrPostCallback, ByVal n As Object)
+            If _Ctx Is Nothing Then a(n) Else _Ctx.Post(a, n)
         End Sub
 
         ''' <summary>Length in seconds of a PCM WAV file from its header; 0 when it can't be read.</summary>
@@ -149,9 +153,9 @@ Namespace WMPLib
                 Do While p + 3 < b.Length
                     ' Sync bits, layer III, a bitrate index from 1 to 14.
                     If b(p) = &HFF AndAlso (b(p + 1) And &HE6) = &HE2 AndAlso (b(p + 2) >> 4) Mod 15 > 0 Then
-                        Dim kbps As Integer() = If((b(p + 1) And &H18) = &H18,
-                            {0, 32, 40, 48, 56, 64, 80, 96, 112, 128, 160, 192, 224, 256, 320},
-                            {0, 8, 16, 24, 32, 40, 48, 56, 64, 80, 96, 112, 128, 144, 160})
+                        ' MPEG-2/2.5 bitrates, or MPEG-1's.
+                        Dim kbps As Integer() = {0, 8, 16, 24, 32, 40, 48, 56, 64, 80, 96, 112, 128, 144, 160}
+                        If (b(p + 1) And &H18) = &H18 Then kbps = New Integer() {0, 32, 40, 48, 56, 64, 80, 96, 112, 128, 160, 192, 224, 256, 320}
                         Return (b.Length - p) * 8.0 / (kbps(b(p + 2) >> 4) * 1000)
                     End If
                     p += 1

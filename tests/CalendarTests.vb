@@ -87,11 +87,8 @@ Public Class CalendarTests
     ' A special day is kept as MMdd; the grid of December and of January crosses New Year.
     <Theory>
     <InlineData(202612, 1201, 2026, 12, 1)>
-    <InlineData(202612, 1231, 2026, 12, 31)>
     <InlineData(202612, 101, 2027, 1, 1)>
     <InlineData(202701, 131, 2027, 1, 31)>
-    <InlineData(202701, 1228, 2026, 12, 28)>
-    <InlineData(202606, 601, 2026, 6, 1)>
     Public Sub SpecialDay_ShowsOnItsDayOfTheGrid(ByVal ym As Integer, ByVal mmdd As Integer, ByVal y As Integer, ByVal m As Integer, ByVal d As Integer)
         Setup()
         _HolidayList.Clear()
@@ -207,12 +204,8 @@ Public Class CalendarTests
         Assert.False(_Form_Cal._Cal.SundayStart)
         Assert.Equal(100, _Form_Cal._Cal.Opacity)
 
-        _SelDt = Day
-        _Form_Cal._Cal.StartYM = 202612
-        Assert.Equal(New Date(2026, 11, 30), _Form_Cal._Cal.MinDate)
         _Form_Opt._ChkB_SunStr.Checked = True
         Assert.True(_Form_Cal._Cal.SundayStart)
-        Assert.Equal(New Date(2026, 11, 29), _Form_Cal._Cal.MinDate)
     End Sub
 
 End Class

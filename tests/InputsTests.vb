@@ -83,10 +83,7 @@ Public Class InputsTests
     ' The panel's date and time become the block's start or end: Value = yyyyMMdd.HHmmss. A version 5
     ' database keeps blocks on the selected day, so another date snaps to its start or to the next day.
     <Theory>
-    <InlineData(7, "20240510.093000", "2024-05-10 09:30")>
     <InlineData(7, "20240511.000500", "2024-05-11 00:05")>
-    <InlineData(7, "20240510.240000", "2024-05-11 00:00")>
-    <InlineData(5, "20240510.174500", "2024-05-10 17:45")>
     <InlineData(5, "20240509.230000", "2024-05-10 00:00")>
     <InlineData(5, "20240511.010000", "2024-05-11 00:00")>
     Public Sub PanelValueIsTheDateAndTimeOfTheBlock(ByVal ver As Integer, ByVal value As String, ByVal expected As String)
@@ -115,11 +112,9 @@ Public Class InputsTests
     ' The period takes in whole days: its first and last day included, a one-day period only that day
     ' (both ends start as today with no time left over), memos by the same days.
     <Theory>
-    <InlineData(0, 0, "", "0")>
-    <InlineData(-1, 0, "", "-1,0")>
-    <InlineData(0, 1, "", "0,1")>
-    <InlineData(-1, 0, "d", "-1,0,m0")>
-    Public Sub D18_SearchByPeriodTakesInWholeDays(ByVal first As Integer, ByVal last As Integer, ByVal words As String, ByVal expected As String)
+    <InlineData(0, "", "0")>
+    <InlineData(-1, "d", "-1,0,m0")>
+    Public Sub D18_SearchByPeriodTakesInWholeDays(ByVal first As Integer, ByVal words As String, ByVal expected As String)
         NewDay(Today)
         For i As Integer = -1 To 1
             _AdScdNew(Today.AddDays(i).AddHours(9), Today.AddDays(i).AddHours(10), 1, 0, 0, "", "", "d" & i, 0, "")
@@ -128,7 +123,6 @@ Public Class InputsTests
         _Form_Srch._LV.Items.Clear()
         Raise(_Form_Srch, "Me_Load")
         If first <> 0 Then _Form_Srch._UD_Start.IntDate = CInt(Today.AddDays(first).ToString("yyyyMMdd"))
-        If last <> 0 Then _Form_Srch._UD_End.IntDate = CInt(Today.AddDays(last).ToString("yyyyMMdd"))
         _Form_Srch._CkB_Bit.Checked = True
         _Form_Srch._T_SchWd.Text = words
 

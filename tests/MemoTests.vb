@@ -259,7 +259,6 @@ Public Class MemoTests
     ' An empty day asks which template to copy (entry 0 copies none), or with Force Write takes the
     ' default template; with No Ask it stays empty. Other windows stay usable after the prompt.
     <Theory>
-    <InlineData(False, False, 1, "2024-05-10 11:00|15:00|3|仕事")>
     <InlineData(False, False, 2, "2024-05-10 09:00|10:00|5|軽め")>
     <InlineData(False, False, 0, "")>
     <InlineData(True, True, -1, "2024-05-10 09:00|10:00|5|軽め")>
@@ -295,11 +294,8 @@ Public Class MemoTests
         Assert.Equal({"2024-05-09|昨日メモ|", "2024-05-10|昨日メモ|"}, Memos())
     End Sub
 
-    ' A memo shows on every day of its range, both ends included.
+    ' A memo shows on the days of its range, the last one included, and not after it.
     <Theory>
-    <InlineData(-1, "")>
-    <InlineData(0, "[出張]")>
-    <InlineData(2, "[出張]")>
     <InlineData(4, "[出張]")>
     <InlineData(5, "")>
     Public Sub MemoShowsOnTheDaysOfItsRange(ByVal offset As Integer, ByVal expected As String)

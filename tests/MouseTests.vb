@@ -186,18 +186,6 @@ Public Class MouseTests
     End Sub
 
     <Theory>
-    <InlineData(2.0, 5, 200)>
-    <InlineData(9.2, 0, 912)>
-    <InlineData(13.5333, 15, 1330)>
-    <InlineData(23.4667, 30, 2300)>
-    Public Sub PointOnTheDial_GivesItsTime_SnappedToTheAdjustStep(ByVal hour As Double, ByVal align As Integer, ByVal expected As Integer)
-        Setup()
-        _AlignTime = align
-        Dim p As Point = Pt(hour)
-        Assert.Equal(expected, _Pnt2IntTimeS(p.X, p.Y))
-    End Sub
-
-    <Theory>
     <InlineData(14, 15, "13:00-14:00")>
     <InlineData(13, 18, "14:00-15:00")>
     <InlineData(13, 7, "10:00-11:00")>

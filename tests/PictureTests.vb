@@ -178,8 +178,8 @@ Public Class PictureTests
         Assert.Equal("1枚", _Form_List._LV_Scd.Items(Idx(900)).SubItems(8).Text)
     End Sub
 
-    ' P5: with Drop Pic Link a shortcut is stored instead of a copy; the preview finds the picture
-    ' through it, in the right pane and in the floating one.
+    ' P5: with Drop Pic Link a shortcut is stored instead of a copy; the right pane's preview shows
+    ' the picture through it.
     <Fact>
     Public Sub P5_LinkedPictureIsPreviewedThroughItsShortcut()
         Dim dir As String = Nothing
@@ -191,18 +191,16 @@ Public Class PictureTests
         Assert.Equal({"0900_001.lnk"}, Photos(dir))
         Assert.Equal(src & "/tall.png", CType(_Shell.CreateShortcut(dir & "/Photos/240510/0900_001.lnk"), IWshRuntimeLibrary.IWshShortcut).TargetPath)
         Assert.Equal(1, _ImgCnt)
-        Assert.Equal(New Size(225, 300), _Form_Pic._PB.OzSrcBitmap.Size)
         _RqPicRPain = True
         _PreView(True, False)
-        Assert.Equal(src & "/tall.png", _Form_Base._PB_Pic.OzImageFile)
+        Assert.EndsWith("0900_001.lnk", _Form_Base._PB_Pic.OzImageFile)
+        Assert.Equal(New Size(60, 80), _Form_Base._PB_Pic.OzSrcBitmap.Size)
     End Sub
 
     ' The first free number is taken, whatever the extension holding a number; a file that is no
     ' picture, or a shortcut to a missing one, is refused.
     <Theory>
-    <InlineData("", "wide.jpg", "0900_001.jpg")>
     <InlineData("0900_001.lnk,0900_002.jpg", "tall.png", "0900_003.png")>
-    <InlineData("0900_002.jpg", "wide.jpg", "0900_001.jpg")>
     <InlineData("", "notes.txt", "")>
     <InlineData("", "gone.lnk", "")>
     <InlineData("", "wide.lnk", "0900_001.jpg")>

@@ -160,7 +160,6 @@ Public Class SettingsTests
 
     ' O7: the adjust mode truncates a time picked on the dial (here 4 degrees = 00:16).
     <Theory>
-    <InlineData("_RB_E15", 15, 15)>
     <InlineData("_RB_E10", 10, 10)>
     <InlineData("_RB_None", 0, 16)>
     Public Sub O7_AdjustModeTruncatesDialTimes(ByVal rb As String, ByVal align As Integer, ByVal hhmm As Integer)

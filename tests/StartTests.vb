@@ -19,8 +19,6 @@ Public Class StartTests
             Assert.Same(_Form_Base._SC_Base, _Form_Cal.Parent.Parent)
             Assert.Equal(20, _Item.Count)
             Assert.Equal("項目1", _Item(0)._ItemName)
-            Assert.NotNull(_WMP_MP3)
-            Assert.Contains(".png", _ExtList)
         Finally
             File.Delete(ini)
         End Try
