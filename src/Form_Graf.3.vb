@@ -1457,7 +1457,7 @@ Partial Public Class Form_Graf
         'Form_Graf
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(608, 486)
         Me.ContextMenuStrip = Me._CMS_Main
         Me.ControlBox = False

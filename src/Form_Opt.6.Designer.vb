@@ -655,7 +655,7 @@ Partial Class Form_Opt
         'Form_Opt
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(608, 484)
         Me.ControlBox = False
         Me.Controls.Add(Me._TC)
