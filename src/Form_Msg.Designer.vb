@@ -52,7 +52,7 @@ Partial Class Form_Msg
         Me.ClientSize = New System.Drawing.Size(32, 31)
         Me.ControlBox = False
         Me.Controls.Add(Me._L_Bln)
-        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "Form_Msg"
         Me.Opacity = 0.75

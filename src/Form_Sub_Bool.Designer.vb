@@ -44,7 +44,7 @@ Partial Class Form_Sub_Bool
         Me.ClientSize = New System.Drawing.Size(140, 19)
         Me.ControlBox = False
         Me.Controls.Add(Me._ChkB_Sub)
-        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "Form_Sub_Bool"
         Me.ShowIcon = False

@@ -81,7 +81,7 @@ Partial Class Form_Sub_Num
         Me.ControlBox = False
         Me.Controls.Add(Me._UD_Sub)
         Me.Controls.Add(Me._L_Sub)
-        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximumSize = New System.Drawing.Size(300, 25)
         Me.Name = "Form_Sub_Num"

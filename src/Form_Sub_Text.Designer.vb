@@ -51,11 +51,12 @@ Partial Class Form_Sub_Text
         'Form_Sub_Text
         '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
+        Me.AutoSize = True
         Me.ClientSize = New System.Drawing.Size(220, 21)
         Me.ControlBox = False
         Me.Controls.Add(Me._L_Sub)
         Me.Controls.Add(Me._TB_Sub)
-        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "Form_Sub_Text"
         Me.ShowIcon = False
