@@ -60,6 +60,21 @@ Public Class Form_Base
         Try
             ' The tree starts in the user's Pictures folder after the window is first shown.
             _TV_PicSel.OzSelectedDirectory = Environment.GetFolderPath(Environment.SpecialFolder.MyPictures)
+            ' Start to Tray: Mono shows the window normal whatever WindowState the start set, so
+            ' it is minimised again once it is first active.
+            If _RqTray Then
+                AddHandler Activated, AddressOf _StartToTray
+            End If
+        Catch ex As Exception
+            _LogOut(ex)
+        End Try
+    End Sub
+
+    ' 起動時トレイ
+    Private Sub _StartToTray(ByVal sender As Object, ByVal e As System.EventArgs)
+        Try
+            RemoveHandler Activated, AddressOf _StartToTray
+            WindowState = FormWindowState.Minimized
         Catch ex As Exception
             _LogOut(ex)
         End Try
@@ -82,13 +97,12 @@ Public Class Form_Base
     ' 最小化して非表示かの判定
     Private Sub Me_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         Try
-            ' Minimised means the window lives in the tray: it leaves the taskbar and the tray
-            ' icon appears.
+            ' Minimised means the window lives in the tray: the tray icon appears. ShowInTaskbar
+            ' is left as it is: changing it re-creates the window, which under Mono loses the
+            ' minimised state and the order of the panes' controls and loads the panes again.
             If WindowState = FormWindowState.Minimized Then
-                ShowInTaskbar = False
                 _NI.Visible = True
             Else
-                ShowInTaskbar = True
                 _NI.Visible = False
             End If
         Catch ex As Exception
@@ -399,7 +413,6 @@ Public Class Form_Base
 
     Private Sub _MI_RfT_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles _MI_RfT.Click
         Try
-            ShowInTaskbar = True
             _NI.Visible = False
             WindowState = FormWindowState.Normal
         Catch ex As Exception
@@ -899,7 +912,6 @@ Public Class Form_Base
         Try
             ' Only the left button restores. The right button is left to the tray context menu.
             If e.Button = MouseButtons.Left Then
-                ShowInTaskbar = True
                 _NI.Visible = False
                 WindowState = FormWindowState.Normal
             End If
