@@ -67,7 +67,7 @@ Partial Public Class Form_Opt
                 _Str = _Fnd + msg.Length
                 _RTB_ReadMe.SelectionStart = _Fnd
                 _RTB_ReadMe.SelectionLength = msg.Length
-                _RTB_ReadMe.SelectionColor = Color.White
+                _RTB_ReadMe.SelectionColor = Color.Blue
                 _RTB_ReadMe.SelectionBackColor = Color.Red
             End While
             _RTB_ReadMe.SelectionStart = 0
