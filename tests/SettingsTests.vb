@@ -353,7 +353,7 @@ Public Class SettingsTests
         Dim hits = {0, text.IndexOf("Oz", 1), text.LastIndexOf("Oz")}
         _Form_Opt._TB_Serch.Text = "Oz"
         _Form_Opt._RTB_ReadMe.Select(hits(2), 2)
-        Assert.Equal(Color.White.ToArgb, _Form_Opt._RTB_ReadMe.SelectionColor.ToArgb)
+        Assert.Equal(Color.Blue.ToArgb, _Form_Opt._RTB_ReadMe.SelectionColor.ToArgb)
         Raise(_Form_Opt, "_B_Serch_Nxt_Click")
         Assert.Equal(hits(0), _Form_Opt._RTB_ReadMe.SelectionStart)
         Raise(_Form_Opt, "_B_Serch_Nxt_Click")

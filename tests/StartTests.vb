@@ -40,16 +40,35 @@ Public Class StartTests
         Assert.False(_Form_Base._SC_Base.Panel2Collapsed)
     End Sub
 
+    ' W4: ShowInTaskbar is left alone (changing it re-creates the window, which Mono breaks).
     <Fact>
     Public Sub Minimise_GoesToTrayAndBack()
         TestDb.Fresh()
         Raise(_Form_Base, "_B_Min_Click")
         Raise(_Form_Base, "Me_Resize")
         Assert.True(_Form_Base._NI.Visible)
-        Assert.False(_Form_Base.ShowInTaskbar)
+        Assert.True(_Form_Base.ShowInTaskbar)
         Raise(_Form_Base, "_NI_MouseDown", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
         Assert.Equal(FormWindowState.Normal, _Form_Base.WindowState)
         Assert.False(_Form_Base._NI.Visible)
+    End Sub
+
+    ' W1/O5: with Start to Tray the window goes to the tray once it is first active (Mono shows it
+    ' normal whatever the start set); a later activation leaves it alone.
+    <Fact>
+    Public Sub StartToTray_MinimisesWhenFirstActive()
+        Dim dir As String = TestDb.Fresh()
+        File.WriteAllText(Path.Combine(dir, "OzScheduler.txt"), "Start to Tray=True" & vbCrLf, Encoding.GetEncoding(932))
+        _ReadIni()
+        _Form_Base.WindowState = FormWindowState.Normal
+        Raise(_Form_Base, "Me_Shown")
+        Dim onActivated As Reflection.MethodInfo = GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        onActivated.Invoke(_Form_Base, {EventArgs.Empty})
+        Assert.Equal(FormWindowState.Minimized, _Form_Base.WindowState)
+        _Form_Base.WindowState = FormWindowState.Normal
+        onActivated.Invoke(_Form_Base, {EventArgs.Empty})
+        Assert.Equal(FormWindowState.Normal, _Form_Base.WindowState)
+        _RqTray = False
     End Sub
 
     <Fact>
