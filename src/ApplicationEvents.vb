@@ -37,7 +37,8 @@ Partial Module Module1
             _MyPath = My.Application.Info.DirectoryPath
             _VerStr = My.Application.Info.Title & " Ver " & My.Application.Info.Version.ToString(3)
             _ExtList.AddRange({".bmp", ".jpg", ".jpeg", ".png", ".gif", ".tif", ".tiff"})
-            _AlwVoice = IO.File.Exists(_MyPath & "\AquesTalkDa.dll")
+            ' Under Mono, App.config maps AquesTalkDa to a stand-in that writes the text on the console.
+            _AlwVoice = IO.File.Exists(_MyPath & "\AquesTalkDa.dll") OrElse Type.GetType("Mono.Runtime") IsNot Nothing
 
             _WMP_MP3 = New WindowsMediaPlayer
             _WMP_Notice = New WindowsMediaPlayer

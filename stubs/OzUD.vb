@@ -151,7 +151,10 @@ Namespace OzUD
                 Return _Value
             End Get
             Set(value As Decimal)
-                If value = _Value Then Exit Property
+                If value = _Value Then
+                    ShowText()
+                    Exit Property
+                End If
                 _Value = value
                 ShowText()
                 RaiseEvent ValueChanged(Me, New ValueChangedEventArgs)
@@ -259,6 +262,8 @@ Namespace OzUD
                 Case Else
                     Value = Math.Min(Maximum, Math.Max(Minimum, _Value + sign * Increment))
             End Select
+            ' The buttons hand the keys back to the box, as an up/down control's arrows take no focus.
+            _TB.Focus()
         End Sub
 
         ''' <summary>Typed text: digits of yyyyMMdd, HHmm(ss) or a number, as the input type reads.</summary>

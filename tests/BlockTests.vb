@@ -208,6 +208,38 @@ Public Class BlockTests
         Assert.Equal("10 09:00-10 11:00/4/" & stored, Rows("アイテム補助データ"))
     End Sub
 
+    ' After clicks on its buttons and digits typed, Esc: the number dialog reopens on the stored
+    ' number with the keys in its box.
+    <Fact>
+    Public Sub D9_NumberDialogReopensOnTheStoredNumberWithTheKeysInItsBox()
+        Setup()
+        SetSubType(4, 2)
+        Add(9, 11, 4, "", "3")
+        _ReadScd()
+        Menu(10)
+        Dim box As Control = _Form_Sub_Num._UD_Sub.Controls(0)
+        Dim shown As String = ""
+        Dim focused As Boolean
+        Answer(Sub(f)
+                   For Each b As Button In _Form_Sub_Num._UD_Sub.Controls.OfType(Of Button)()
+                       b.Focus()
+                       b.PerformClick()
+                   Next
+                   box.Text = "55"
+                   Key(f, Keys.Escape)
+               End Sub)
+        Raise(_Form_Graf, "_B_SubData_Click")
+        Answer(Sub(f)
+                   shown = box.Text
+                   focused = box.Focused
+                   Key(f, Keys.Escape)
+               End Sub)
+        Raise(_Form_Graf, "_B_SubData_Click")
+
+        Assert.Equal("3", shown)
+        Assert.True(focused)
+    End Sub
+
     ' A copied block goes to the same time on the day shown at the paste, with its pictures; a
     ' copied day replaces that day's blocks and memos. The paste is chosen from a menu opened over a
     ' block of the target day.

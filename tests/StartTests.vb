@@ -19,6 +19,8 @@ Public Class StartTests
             Assert.Same(_Form_Base._SC_Base, _Form_Cal.Parent.Parent)
             Assert.Equal(20, _Item.Count)
             Assert.Equal("項目1", _Item(0)._ItemName)
+            ' Under Mono the speech stand-in is in force, so the reading boxes can be ticked.
+            Assert.True(_Form_Opt._ChkB_CommentRead.Enabled)
         Finally
             File.Delete(ini)
         End Try

@@ -112,6 +112,33 @@ Public Class TimedTests
         _Form_Msg.Hide() : _Form_Base.WindowState = FormWindowState.Normal
     End Sub
 
+    ' T4: with comment reading on, a message block starting now, the window in the tray, speaks
+    ' its comment's reading through the stand-in (libc's puts, on the console) and shows its text.
+    <Fact>
+    Public Sub MessageBlockDueNow_SpeaksTheCommentsReading_AndShowsItsText()
+        Dim dir As String = Prepare()
+        Dim m As Date = Now.Date.AddHours(Now.Hour).AddMinutes(Now.Minute)
+        _AdScdNew(m, m.AddMinutes(30), 1, 3, 0, "", "", "会議|かいぎ", 0, "")
+        _ReadScd()
+        _AlwVoice = True : _RqSpeech = True : _BackFromTray = False
+        _Form_Base.WindowState = FormWindowState.Minimized
+        Dim console As Integer = dup(1)
+        Using f As New FileStream(dir & "/console.txt", FileMode.Create)
+            dup2(CInt(f.SafeFileHandle.DangerousGetHandle()), 1)
+            Tick()
+            fflush(IntPtr.Zero)
+            dup2(console, 1)
+        End Using
+
+        Assert.Equal("かいぎの/じかんです。" & vbLf, File.ReadAllText(dir & "/console.txt"))
+        Assert.Equal("◇お知らせ◇" & vbCrLf & vbCrLf & "<会議>", _Form_Msg._L_Bln.Text)
+        _Form_Msg.Hide() : _Form_Base.WindowState = FormWindowState.Normal : _RqSpeech = False
+    End Sub
+
+    Private Declare Function dup Lib "libc.so.6" (ByVal fd As Integer) As Integer
+    Private Declare Function dup2 Lib "libc.so.6" (ByVal fd As Integer, ByVal fd2 As Integer) As Integer
+    Private Declare Function fflush Lib "libc.so.6" (ByVal stream As IntPtr) As Integer
+
     ' T3 + T5: an alarm task sounds the alarm, which its own timer (the alarm time) stops.
     <Fact>
     Public Sub AlarmTaskDueNow_IsStoppedByTheAlarmTimer()
