@@ -404,6 +404,7 @@ Public Class Form_Cal
                 Call _ReadMonth(True)
             End If
             _PrvMon = _SelDt.Month
+            _PrvYear = _SelDt.Year
 
             Call _DtChg()
 
@@ -463,7 +464,7 @@ Public Class Form_Cal
 
             ' Returning to the month already shown skips the reload, so the marks and range stay
             ' as they are.
-            If _SelDt.Month = _PrvMon Then
+            If _SelDt.Month = _PrvMon AndAlso _SelDt.Year = _PrvYear Then
                 Exit Sub
             End If
             _Cal.StartYM = CInt(_SelDt.Year * 100) + CInt(_SelDt.Month)
@@ -487,6 +488,7 @@ Public Class Form_Cal
             _B_Prt_All.Enabled = True
 
             _PrvMon = _SelDt.Month
+            _PrvYear = _SelDt.Year
 
         Catch ex As Exception
             Call _LogOut(ex)

@@ -279,6 +279,7 @@ Partial Public Class Form_Graf
             End If
             ' Updated after the reread so the next step compares against the month now shown.
             _PrvMon = _SelDt.Month
+            _PrvYear = _SelDt.Year
 
             '一画面の日付（月)を跨った場合の再表示
             _DtChg()
@@ -307,6 +308,7 @@ Partial Public Class Form_Graf
 
             End If
             _PrvMon = _SelDt.Month
+            _PrvYear = _SelDt.Year
 
             '一画面の日付（月)を跨った場合の再表示
             _DtChg()

@@ -78,6 +78,7 @@ Partial Module Module1
             _CalHdrBCol = Color.Blue
             _CalHdrFCol = Color.White
             _PrvMon = Today.Month
+            _PrvYear = Today.Year
             _SelDt = Today
             _SelItemCd = 1
             _LocX = 100

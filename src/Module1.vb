@@ -144,6 +144,7 @@ Partial Module Module1
     Public _AlmTime As Integer
     Public _Volume As Integer
     Public _PrvMon As Integer
+    Public _PrvYear As Integer
     Public _WarnTime As Integer
     Public _LocX As Integer
     Public _LocY As Integer
