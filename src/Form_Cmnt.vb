@@ -34,7 +34,7 @@ Public Class Form_Cmnt
       If _T_Cmt.Text.IndexOf("//") > -1 Then _T_Cmt.Text = _T_Cmt.Text.Replace("//", "|")
       If _T_Cmt.Text.IndexOf("／／") > -1 Then _T_Cmt.Text = _T_Cmt.Text.Replace("／／", "|")
       ' 19 pixels per line matches the one-line designer height; three lines give 57.
-      Me.Height = _T_Cmt.Lines.Length * 19
+      Me.Height = Math.Max(1, _T_Cmt.Lines.Length) * 19
     Catch ex As Exception
       _LogOut(ex)
     End Try
