@@ -492,10 +492,10 @@ Partial Public Class Form_Graf
                         If _Scd.Count > 0 AndAlso _SelIdx < _Scd.Count Then
                             If CInt(_CbBx_Act_Start.SelectedValue) = 8 Then
                                 'スリープ復旧時間 : 前項目
-                                _UD_Resume.IntTime = _ChgInt(_Scd(_SelIdx)._ActData1.Replace(":", "")) \ 100
+                                _UD_Resume.IntTime = _ChgInt(_Scd(_SelIdx)._ActData1.Replace(":", "")) * 100
                             ElseIf CInt(_CbBx_Act_End.SelectedValue) = 8 Then
                                 'スリープ復旧時間 : 後項目
-                                _UD_Resume.IntTime = _ChgInt(_Scd(_SelIdx)._ActData2.Replace(":", "")) \ 100
+                                _UD_Resume.IntTime = _ChgInt(_Scd(_SelIdx)._ActData2.Replace(":", "")) * 100
                             End If
                         End If
                     End If

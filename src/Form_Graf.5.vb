@@ -45,11 +45,11 @@ Partial Public Class Form_Graf
                     ' The start combo is checked first, so when both actions are 8 the resume time
                     ' comes from _ActData1.
                     If CInt(_CbBx_Act_Start.SelectedValue) = 8 Then
-                        ' The stored text loses its colons and then its last two digits, so
-                        ' "12:34:56" becomes 123456 and then 1234.
-                        _UD_Resume.IntTime = _ChgInt(_Scd(_SelIdx)._ActData1.Replace(":", "")) \ 100
+                        ' The stored text loses its colon and gains two digits of seconds, so
+                        ' "12:34" becomes 1234 and then 123400.
+                        _UD_Resume.IntTime = _ChgInt(_Scd(_SelIdx)._ActData1.Replace(":", "")) * 100
                     ElseIf CInt(_CbBx_Act_End.SelectedValue) = 8 Then
-                        _UD_Resume.IntTime = _ChgInt(_Scd(_SelIdx)._ActData2.Replace(":", "")) \ 100
+                        _UD_Resume.IntTime = _ChgInt(_Scd(_SelIdx)._ActData2.Replace(":", "")) * 100
                     End If
                 End If
             End If
