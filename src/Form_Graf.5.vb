@@ -454,6 +454,9 @@ Partial Public Class Form_Graf
 
             If _DropURL Then
                 _AdMemo("URL", S_Tmp, _SelDt, _SelDt)
+                _ReadMemo()
+                _ReadScd()
+                _Graf()
             Else
                 ' The extension of the first file decides for the whole drop. If it matches a
                 ' preview list, every file goes to _DropFile. Otherwise only the first file
