@@ -120,7 +120,8 @@ Partial Public Class Form_Graf
                     Dim _STEAry() As Integer = _BlockTimeMod(_Scd(_CS))
                     If _STEAry Is Nothing = True Then Continue For
                     _STime = _STEAry(0) : _ETime = _STEAry(1)
-                    If _ChkRange(_STime, _ETime, _CurIntTimeS) Then
+                    If _STime > _ETime Then _ETime += 2400
+                    If _ChkRange(_STime, _ETime, _CurTime) Then
                         _ModBlkIdx1 = _CS
                         _VStartDtTm1 = _Scd(_CS)._DtTm1 : _VEndDtTm1 = _Scd(_CS)._DtTm2
                         Exit For
