@@ -64,7 +64,7 @@ Public Class Form_Memo
                 If _DBVer > 5 Then
                     ' IntDate is a yyyyMMdd integer. For example, 20201228 formats as
                     ' "2020/12/28", which DateValue then parses into a date.
-                    Call _AdMemo(_TB_Memo.Text, _TB_Data.Text, DateValue(_UD_Start.IntDate.ToString("0000/00/00")), DateValue(_UD_End.IntDate.ToString("0000/00/00")))
+                    Call _AdMemo(_TB_Memo.Text, _TB_Data.Text, DateValue(_UD_Start.IntDate.ToString("0000/00/00")), DateValue(If(_ChkB_Rng.Checked, _UD_End.IntDate, _UD_Start.IntDate).ToString("0000/00/00")))
                 Else
                     ' For the older schema the data is left empty and the start date is used for
                     ' both ends of the range.
@@ -87,7 +87,7 @@ Public Class Form_Memo
             ' _Memo, as the selection handlers also assume.
             If _TB_Memo.Text <> "" AndAlso _LB_Memo.SelectedItems.Count <> 0 Then
                 If _DBVer > 5 Then
-                    Call _UpdMemo(_LB_Memo.SelectedIndices(0), _TB_Memo.Text, _TB_Data.Text, DateValue(_UD_Start.IntDate.ToString("0000/00/00")), DateValue(_UD_End.IntDate.ToString("0000/00/00")))
+                    Call _UpdMemo(_LB_Memo.SelectedIndices(0), _TB_Memo.Text, _TB_Data.Text, DateValue(_UD_Start.IntDate.ToString("0000/00/00")), DateValue(If(_ChkB_Rng.Checked, _UD_End.IntDate, _UD_Start.IntDate).ToString("0000/00/00")))
                 Else
                     Call _UpdMemo(_LB_Memo.SelectedIndices(0), _TB_Memo.Text, "", DateValue(_UD_Start.IntDate.ToString("0000/00/00")), DateValue(_UD_Start.IntDate.ToString("0000/00/00")))
                 End If

@@ -97,6 +97,7 @@ Public Class InputsTests
     Public Sub M1_MemoKeepsTheDateRangeEntered()
         NewDay(Day)
         _Form_Memo._TB_Memo.Text = "出張"
+        _Form_Memo._ChkB_Rng.Checked = True
         _Form_Memo._UD_Start.IntDate = 20240512
         _Form_Memo._UD_End.IntDate = 20240510
         ' Leaving the start box pulls it back to the end; the range is then widened from the end box.
