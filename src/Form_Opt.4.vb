@@ -232,12 +232,12 @@ Partial Public Class Form_Opt
                               Handles _B_Upd_Item.Click
         Try
 
-            If _DBVer < 7 AndAlso _DGV_Item.CurrentCell IsNot _DGV_Item.Item(5, 19) AndAlso
-               6 < _DBVer AndAlso _DGV_Item.CurrentCell IsNot _DGV_Item.Item(7, 19) Then
+            If (_DBVer < 7 AndAlso _DGV_Item.CurrentCell IsNot _DGV_Item.Item(5, 19)) OrElse
+               (6 < _DBVer AndAlso _DGV_Item.CurrentCell IsNot _DGV_Item.Item(7, 19)) Then
 
                 ' Changing CurrentCell ends any cell edit in progress, so the value typed last
                 ' reaches the grid before _UpdItem reads it.
-                _DGV_Item.CurrentCell = _DGV_Item.Item(5, 19)
+                _DGV_Item.CurrentCell = _DGV_Item.Item(If(_DBVer < 7, 5, 7), 19)
             Else
                 _DGV_Item.CurrentCell = _DGV_Item.Item(0, 0)
             End If
