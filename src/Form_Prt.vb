@@ -34,7 +34,7 @@ Public Class Form_Prt
 
     Private Sub _RB_H_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _RB_H.Click
         Try
-            If _RB_H.Checked = False Then
+            If _PD.DefaultPageSettings.Landscape = False Then
                 _TB_TopMgn.Text = "15"
                 _TB_LftMgn.Text = "5"
             End If
@@ -46,7 +46,7 @@ Public Class Form_Prt
 
     Private Sub _RB_V_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _RB_V.Click
         Try
-            If _RB_V.Checked = False Then
+            If _PD.DefaultPageSettings.Landscape = True Then
                 _TB_TopMgn.Text = "10"
                 _TB_LftMgn.Text = "15"
             End If
