@@ -6,10 +6,8 @@ Public Class Form_Sub_Num
    ''' </summary>
    Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
       Try
-         ' Escape also clears the comment box on _Form_Graf, not anything in this window.
          If (keyData And Keys.KeyCode) = Keys.Escape Then
             '==== Escapeキーが押されたとき
-            _Form_Graf._TB_Comment.Text = ""       '---- 入力欄をクリア
             Me.Hide()                                     '---- ウィンドウ非表示
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
             Return True
