@@ -473,14 +473,15 @@ Partial Module Module1
 
             If _RqSpeech AndAlso _AlwVoice AndAlso _MsgTxt <> "" Then
 
-                If _MsgTxt.Contains("|") AndAlso Not _MsgTxt.EndsWith("|") Then
+                Dim _SpkTxt As String = _MsgTxt
+                If _SpkTxt.Contains("|") AndAlso Not _SpkTxt.EndsWith("|") Then
                     ' Text before "|" is for display and the rest is for speech, e.g. "会議|かいぎ". A
                     ' message ending in "|" is spoken whole.
-                    _MsgTxt = _MsgTxt.Substring(_MsgTxt.IndexOf("|"))
+                    _SpkTxt = _SpkTxt.Substring(_SpkTxt.IndexOf("|"))
                 End If
 
-                If _MsgTxt <> "" Then
-                    _Speech(_MsgTxt)
+                If _SpkTxt <> "" Then
+                    _Speech(_SpkTxt)
                 End If
             End If
 
@@ -523,17 +524,18 @@ Partial Module Module1
 
             If (_RqSpeech OrElse _RqSpeechItem) AndAlso _AlwVoice Then
                 If _TskMsg <> "" Then
-                    If _TskMsg.Contains("|") AndAlso Not _TskMsg.EndsWith("|") Then
+                    Dim _SpkTsk As String = _TskMsg
+                    If _SpkTsk.Contains("|") AndAlso Not _SpkTsk.EndsWith("|") Then
                         ' Unlike the single-argument overload, +1 drops the "|" itself from the
                         ' spoken part.
-                        _TskMsg = _TskMsg.Substring(_TskMsg.IndexOf("|") + 1)
+                        _SpkTsk = _SpkTsk.Substring(_SpkTsk.IndexOf("|") + 1)
                     End If
 
                     If _Msg.Contains("|") AndAlso Not _Msg.EndsWith("|") Then
                         _Msg = _Msg.Substring(_Msg.IndexOf("|") + 1)
                     End If
                     ' Spoken text is the schedule part and the task part joined with "､".
-                    _Msg &= "､" & _TskMsg
+                    _Msg &= "､" & _SpkTsk
 
                 Else
                     If _Msg.Contains("|") AndAlso Not _Msg.EndsWith("|") Then
