@@ -282,7 +282,7 @@ Partial Module Module1
             Dim _CntExt() As String
             Dim _Dist As Integer
             Dim _TargIdx As Integer = -1
-            Dim _GP As New System.Drawing.Drawing2D.GraphicsPath
+            Using _GP As New System.Drawing.Drawing2D.GraphicsPath
 
             If System.IO.File.Exists(_ImgFile) = False Then
                 Exit Sub
@@ -313,6 +313,7 @@ Partial Module Module1
                 Using _fs As New FileStream(_ImgFile, FileMode.Open, FileAccess.Read)
                     Using _Img As Image = Image.FromStream(_fs)
 
+                        If _BackBMP IsNot Nothing Then _BackBMP.Dispose()
                         _BackBMP = New Bitmap(450, 450)
                         Using _g As Graphics = Graphics.FromImage(_BackBMP)
                             _g.FillRectangle(New SolidBrush(Color.Transparent), New Rectangle(0, 0, 450, 450))
@@ -426,6 +427,7 @@ Partial Module Module1
                     End If
                 End If
             End If
+            End Using
         Catch ex As Exception
             _LogOut(ex)
         End Try
