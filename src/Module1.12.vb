@@ -104,7 +104,7 @@ Partial Module Module1
                 If _LastImg Then _SelImgIdx = _ImgCnt - 1
             End If
             If _ImgCnt < 1 Then '表示するファイルがない 
-                If Not _Rq2Pain OrElse (_Rq2Pain AndAlso (_RqPicRPain OrElse _DayPreview)) Then
+                If _RqPicRPain OrElse _DayPreview OrElse _AllPreview Then
                     _Form_Base._P_Pic.Visible = False
                 Else
                     _Form_Pic.Hide()
@@ -166,9 +166,14 @@ Partial Module Module1
                 ElseIf _SelImg.Contains("_L") Then
                     _1P = True
                 End If
+                Dim _LdImg As String = _SelImg
+                If _WkExt2 = ".lnk" Then 'ショートカット
+                    _LdImg = CType(_Shell.CreateShortcut(_SelImg), IWshShortcut).TargetPath
+                    _WkExt2 = System.IO.Path.GetExtension(_LdImg).ToLower
+                End If
                 Dim _BMP2 As Bitmap
                 If _ExtList.Contains(_WkExt2) Then
-                    Using _FS As New System.IO.FileStream(_SelImg, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+                    Using _FS As New System.IO.FileStream(_LdImg, System.IO.FileMode.Open, System.IO.FileAccess.Read)
                         Using _Img As System.Drawing.Image = System.Drawing.Image.FromStream(_FS)
                             _BMP2 = New Bitmap(_Img.Width, _Img.Height)
                             Using G As Graphics = Graphics.FromImage(_BMP2)
@@ -178,7 +183,7 @@ Partial Module Module1
                     End Using
                 Else
                     If _SPIEnb AndAlso _SPIExtList.Contains(_WkExt2) Then
-                        _BMP2 = _SPI.GetPicture(_SelImg)
+                        _BMP2 = _SPI.GetPicture(_LdImg)
                     Else
                         Exit Sub
                     End If
@@ -204,6 +209,7 @@ Partial Module Module1
                 Using G As Graphics = Graphics.FromImage(_BMP3)
                     G.DrawImage(_BMP2, 0, 0, _BMP3.Width, _BMP3.Height)
                 End Using
+                _BMP2.Dispose()
 
                 _Form_Pic.Width = _wid
                 _Form_Pic.Height = _hgt
@@ -297,6 +303,7 @@ Partial Module Module1
         End Try
     End Sub
     Sub _WkPrtSearch(ByVal e As Drawing.Printing.PrintPageEventArgs)
+        Dim _Fnt As New Font("MS UI Gothic", 12)
         Try
             Dim _CarryOvr As Boolean '翌ページへの繰り越し
             Dim G As Graphics = e.Graphics
@@ -321,19 +328,19 @@ Partial Module Module1
             _CarryOvr = True
             For _Ix As Integer = _CurLin To _Form_Srch._LV.Items.Count - 1
                 _CurLin = _Ix
-                G.DrawString(_Form_Srch._LV.Items(_Ix).SubItems(0).Text, New Font("MS UI Gothic", 12), _Brsh, 10, _L)
+                G.DrawString(_Form_Srch._LV.Items(_Ix).SubItems(0).Text, _Fnt, _Brsh, 10, _L)
                 If _Form_Srch._LV.Items(_Ix).SubItems(1).Text <> "" Then
-                    G.DrawString(_Form_Srch._LV.Items(_Ix).SubItems(1).Text, New Font("MS UI Gothic", 12), _Brsh, 45, _L)
-                    G.DrawString("～", New Font("MS UI Gothic", 12), _Brsh, 60, _L)
-                    G.DrawString(_Form_Srch._LV.Items(_Ix).SubItems(2).Text, New Font("MS UI Gothic", 12), _Brsh, 70, _L)
+                    G.DrawString(_Form_Srch._LV.Items(_Ix).SubItems(1).Text, _Fnt, _Brsh, 45, _L)
+                    G.DrawString("～", _Fnt, _Brsh, 60, _L)
+                    G.DrawString(_Form_Srch._LV.Items(_Ix).SubItems(2).Text, _Fnt, _Brsh, 70, _L)
                     _WkTime = _BitTime(_Form_Srch._LV.Items(_Ix).SubItems(1).Text, _Form_Srch._LV.Items(_Ix).SubItems(2).Text)
                     _TtlTime += _WkTime
                     _WkSpnHHc = Int(_WkTime / 60)
                     _WkSpnMMi = _WkTime Mod 60
                     _WkStr = _WkSpnHHc.ToString & "時間" & _WkSpnMMi.ToString("00") & "分"
-                    G.DrawString(_WkStr, New Font("MS UI Gothic", 12), _Brsh, 85, _L)
+                    G.DrawString(_WkStr, _Fnt, _Brsh, 85, _L)
                 End If
-                G.DrawString(_Form_Srch._LV.Items(_Ix).SubItems(3).Text, New Font("MS UI Gothic", 12), _Brsh, 110, _L)
+                G.DrawString(_Form_Srch._LV.Items(_Ix).SubItems(3).Text, _Fnt, _Brsh, 110, _L)
 
                 _L += 7
                 If _L >= _HeiMM - VERTRES Then
@@ -363,6 +370,8 @@ Partial Module Module1
             End If
         Catch ex As Exception
             _LogOut(ex)
+        Finally
+            _Fnt.Dispose()
         End Try
 
     End Sub
