@@ -72,8 +72,13 @@ Partial Module Module1
                 For _i = 0 To 19
                     _CaseCnt(_i) = 0
                     _CaseTime(_i) = 0
+                    _YesCnt(_i) = 0
+                    _NoCnt(_i) = 0
+                    _IntCaseCnt(_i) = 0
+                    _IntValCnt(_i) = 0
                 Next
                 _TtlCnt = 0
+                _TtlTime = 0
                 ' Day column width in the same units as _WidMM, after the left margin. For
                 ' example, _WidMM 190 gives Int(180 / 7) = 25. The row height uses what is left
                 ' below y 30, split into 6 rows.
@@ -165,7 +170,9 @@ Partial Module Module1
                         _k = Int((_i - 1) / 7)
                         _rctf = New RectangleF(VERTRES + _j * _dW, 30 + _k * _dH, _dW, 7)
                         _WkStr = _int.ToString
-                        _Gr.DrawString(_WkStr, New Font("MS UI Gothic", 14, FontStyle.Bold), _Brsh, _rctf, StrFmt)
+                        Using _DayFnt As New Font("MS UI Gothic", 14, FontStyle.Bold)
+                            _Gr.DrawString(_WkStr, _DayFnt, _Brsh, _rctf, StrFmt)
+                        End Using
                     Next _i
 
                     _Gr.DrawLine(NewPen, VERTRES, SPI_SETDESKWALLPAPER, VERTRES + (_dW * 7), SPI_SETDESKWALLPAPER)
