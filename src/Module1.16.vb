@@ -377,7 +377,8 @@ Partial Module Module1
                     _SqCn.Open()
                     _Sqcm.Connection = _SqCn
                     ' "0" clears the whole table; otherwise only that year's dates are deleted.
-                    ' Every line in the text box is then inserted, whatever its year.
+                    ' Every line in the text box is then inserted, whatever its year, unless its
+                    ' date is already stored.
                     If _Form_Opt._TB_Holiday_Year.Text = "0" Then
                         _Sqcm.CommandText = "Delete From 休日マスター"
                     Else
@@ -396,9 +397,11 @@ Partial Module Module1
             For _i1 As Integer = 0 To a.Length - 1
                 Dim _S1 As String = a(_i1)
                 If Trim(_S1) = "" Then Continue For
+                If _S1.Length <= VERTRES OrElse _S1.Substring(0, VERTRES).Contains(" ") Then Continue For
                 ' The first 10 characters are the date, and the name starts after one separator
-                ' character. A line shorter than 11 characters or an unparsable date throws, and
-                ' lines already inserted stay.
+                ' character. A line shorter than 11 characters or whose date part holds a space
+                ' is skipped, as the read skips it. An unparsable date throws, and lines already
+                ' inserted stay.
                 _Dt1 = DateValue(_S1.Substring(0, VERTRES))
                 _name = _S1.Substring(VERTRES + 1)
                 ' A new connection per line, with no transaction, so each insert commits alone.
@@ -406,7 +409,7 @@ Partial Module Module1
                     Using _Sqcm As New SQLiteCommand
                         _SqCn.Open()
                         _Sqcm.Connection = _SqCn
-                        _Sqcm.CommandText = "Insert Into 休日マスター (日付,名称) Values(@_dt,@_name)"
+                        _Sqcm.CommandText = "Insert Into 休日マスター (日付,名称) Select @_dt,@_name Where Not Exists (Select 1 From 休日マスター Where 日付 = @_dt)"
                         _Sqcm.Parameters.Clear()
                         _Sqcm.Parameters.Add("@_dt", DbType.Date).Value = _Dt1
                         _Sqcm.Parameters.Add("@_name", DbType.String).Value = _name
