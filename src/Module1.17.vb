@@ -92,18 +92,20 @@ Partial Module Module1
             Dim _wkDt As Integer
             Dim _split_ns = New Char() {"|"c}
             Dim _wk_ns() As String
+            Dim _wkDtTxt(), _wkMD() As String
             Dim _wkName, _wkRead As String
 
             '一行づつ読み込み
             For Each _itm In _Form_Opt._TB_SplD.Lines
                 If Trim(_itm) <> "" Then
-                    ' The first five characters are "MM/dd". Removing the slash gives e.g. "1225",
-                    ' which Option Strict Off converts to 1225 on assignment.
-                    _wkDt = _itm.Substring(0, 5).Replace("/", "")
-                    ' Index 6 skips the space between the date and the name. A line shorter than
-                    ' that throws, the catch logs it, and the lines after it are not written while
-                    ' the table stays cleared.
-                    _wkName = _itm.Substring(6)
+                    ' The date runs up to the first space (or full-width space or tab) as
+                    ' "MM/dd" or "M/d", e.g. "12/25" or "1/1", and becomes the MMdd integer
+                    ' 1225 or 101.
+                    _wkDtTxt = _itm.TrimStart().Split(New Char() {" "c, "　"c, ControlChars.Tab}, 2)
+                    _wkMD = _wkDtTxt(0).Split("/"c)
+                    _wkDt = CInt(_wkMD(0)) * 100 + CInt(_wkMD(1))
+                    ' The name is the text after the first space, or "" when there is none.
+                    _wkName = If(_wkDtTxt.Length > 1, _wkDtTxt(1), "")
                     If _wkName.Contains("|") = True Then
                         ' Only the first two pieces are kept, so any text after a second "|" is
                         ' dropped.
