@@ -126,7 +126,10 @@ Partial Module Module1
 					' The first four characters of a file name are read as a time key: 9999 marks
 					' a photo for the whole day, and any other value counts one photo for that
 					' time.
-					Dim _Time As Integer = CInt(_F.Substring(0, 4))
+					Dim _Time As Integer
+					If _F.Length < 4 OrElse Not Integer.TryParse(_F.Substring(0, 4), _Time) Then
+						Continue For
+					End If
 					If _Time = 9999 Then
 						_DayImg = True
 					Else

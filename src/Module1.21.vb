@@ -110,7 +110,7 @@ Partial Module Module1
                 For Each _file1 As String In Directory.GetFiles(_dir1)
                     ' _SrcTime is the block's HHmm, the same four digits that begin its photos' names.
                     If _Rqs = 2 OrElse _
-                       Path.GetFileName(_file1).Substring(0, 4) = _SrcTime.ToString("0000") Then
+                       Path.GetFileName(_file1).StartsWith(_SrcTime.ToString("0000")) Then
                         ' Overwrite is on, so a photo with the same name already on the target day
                         ' is replaced.
                         File.Copy(_file1, _dir2 & "\" & Path.GetFileName(_file1), True)
