@@ -339,7 +339,7 @@ Partial Module Module1
                         If _RqOutSQL Then
                             ' The SQL text is built and written before the insert itself runs.
                             _WrtSQLScd("Insert Into 予定データ" & _
-                                " (開始日時,終了日時,アイテムNo,開始時動作,開始時動作データ,予告時間,終了時動作,終了時動作データ,コメント) Values(" & _
+                                " (開始日時,終了日時,アイテムNo,開始時動作,開始時動作データ,予告時間,終了時動作,終了時動作データ,コメント,アイテム補助データ) Values(" & _
                                 "'" & _Dttm1.ToString("yyyy-MM-dd HH:mm:ss") & "','" & _
                                     _Dttm2.ToString("yyyy-MM-dd HH:mm:ss") & "'," & _
                                     _Item.ToString & "," & _
@@ -347,7 +347,8 @@ Partial Module Module1
                                     Replace(_ActData1, "'", "''") & "'," & _
                                     _Preset.ToString & "," & _
                                     _End.ToString & ",'" & _
-                                    Replace(_ActData2, "'", "''") & "','" & Replace(_Comment, "'", "''") & "'" & _
+                                    Replace(_ActData2, "'", "''") & "','" & Replace(_Comment, "'", "''") & "','" & _
+                                    Replace(_ItemSub, "'", "''") & "'" & _
                                 ")")
                         End If
                     End If
