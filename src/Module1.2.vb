@@ -133,10 +133,11 @@ Partial Module Module1
                         Dim _IniVal As String = Trim(_ReadSt.Substring(_ReadSt.IndexOf("=") + 1))
                         If _IniItem = "" Then Continue Do
                         If _IniVal = "" Then Continue Do
-                        ' A value that CInt or CBool cannot convert throws here, and the outer
-                        ' Catch then skips every remaining key and the rest of startup (MP3 list,
-                        ' timers, background image, pane layout, database lookup, readme). Keys
-                        ' are matched case-insensitively, and unknown keys are ignored.
+                        ' A value that CInt or CBool cannot convert throws here; the error is
+                        ' logged and reading goes on with the next line, so the rest of startup
+                        ' still runs. Keys are matched case-insensitively, and unknown keys are
+                        ' ignored.
+                        Try
                         Select Case _IniItem.ToLower
                             Case "mp3folder", "mp3 folder"
                                 _MP3Folder = _IniVal
@@ -268,6 +269,9 @@ Partial Module Module1
                                     Next
                                 End If
                         End Select
+                        Catch _IniEx As Exception
+                            _LogOut(_IniEx)
+                        End Try
 
                     Loop
 
