@@ -305,8 +305,9 @@ Partial Module Module1
                 Dim _Time1 As Integer = _Dt2IntTimeL(_DtTm1) \ 100
                 Dim _Time2 As Integer = _Dt2IntTimeL(_DtTm2) \ 100
 
-                ' Here only an end of 0 is turned into 2400 before the existence check.
-                If _Time2 = 0 Then _Time2 = 2400
+                ' An end of 0, or an end earlier than the start, is turned into 2400 before the
+                ' existence check.
+                If _Time2 = 0 OrElse _Time1 > _Time2 Then _Time2 = 2400
                 If _ChkScdOld(_Date, _Time1, _Time2) = 0 Then Exit Sub
 
                 _Form_Base._Sts.Text = "データ削除中"
