@@ -341,28 +341,29 @@ Partial Module Module1
                             _Cmd.Parameters.Add("@_cmnt", DbType.String).Value = _ChgStr(_row("コメント"))
                             If _DBVer >= 7 Then
                                 _Cmd.Parameters.Add("@_sub", DbType.String).Value = _ChgStr(_row("アイテム補助データ"))
-                                If _RqOutSQL Then
-                                    ' The sync text is recorded before ExecuteNonQuery, so it is
-                                    ' kept even if the insert then throws. Single quotes in text
-                                    ' values are doubled so each value stays one SQL literal.
-                                    ' Dates and numbers are inlined as formatted text.
-                                    _WrtSQLScd("Insert Into 予定データ " & _
-                                               "(開始日時,終了日時,アイテムNo,開始時動作,開始時動作データ," & _
-                                               "予告時間,終了時動作,終了時動作データ,コメント) " & _
-                                               "Values('" & _
-                                               _Bgn.ToString("yyyy-MM-dd HH:mm:ss") & "','" & _
-                                               _End.ToString("yyyy-MM-dd HH:mm:ss") & "'," & _
-                                               _ChgInt(_row("アイテムNo")).ToString & "," & _
-                                               _ChgInt(_row("開始時動作")).ToString & ",'" & _
-                                               Replace(_ChgStr(_row("開始時動作データ")), "'", "''") & "'," & _
-                                               _ChgInt(_row("予告時間")).ToString & "," & _
-                                               _ChgInt(_row("終了時動作")).ToString & ",'" & _
-                                               Replace(_ChgStr(_row("終了時動作データ")), "'", "''") & "','" & _
-                                               Replace(_ChgStr(_row("コメント")), "'", "''") & "')")
-                                End If
                             End If
                             _Cmd.ExecuteNonQuery()
                             _Conn.Dispose()
+                            If _DBVer >= 7 AndAlso _RqOutSQL Then
+                                ' The sync text is recorded after ExecuteNonQuery, so it is
+                                ' written only when the insert succeeds. Single quotes in text
+                                ' values are doubled so each value stays one SQL literal.
+                                ' Dates and numbers are inlined as formatted text.
+                                _WrtSQLScd("Insert Into 予定データ " & _
+                                           "(開始日時,終了日時,アイテムNo,開始時動作,開始時動作データ," & _
+                                           "予告時間,終了時動作,終了時動作データ,コメント,アイテム補助データ) " & _
+                                           "Values('" & _
+                                           _Bgn.ToString("yyyy-MM-dd HH:mm:ss") & "','" & _
+                                           _End.ToString("yyyy-MM-dd HH:mm:ss") & "'," & _
+                                           _ChgInt(_row("アイテムNo")).ToString & "," & _
+                                           _ChgInt(_row("開始時動作")).ToString & ",'" & _
+                                           Replace(_ChgStr(_row("開始時動作データ")), "'", "''") & "'," & _
+                                           _ChgInt(_row("予告時間")).ToString & "," & _
+                                           _ChgInt(_row("終了時動作")).ToString & ",'" & _
+                                           Replace(_ChgStr(_row("終了時動作データ")), "'", "''") & "','" & _
+                                           Replace(_ChgStr(_row("コメント")), "'", "''") & "','" & _
+                                           Replace(_ChgStr(_row("アイテム補助データ")), "'", "''") & "')")
+                            End If
                         End Using
                     End Using
                 End If
