@@ -344,10 +344,10 @@ Partial Module Module1
                                                             If _actB = 6 Then
                                                                 _datN = _ChgInt((_ChgStr(.Item("ActData"))))
                                                             Else
-                                                                _datB = _ChgStr(.Item("ActDaata"))
+                                                                _datB = _ChgStr(.Item("ActData"))
                                                             End If
                                                         Else
-                                                            _datE = _ChgStr(.Item("ActDaata"))
+                                                            _datE = _ChgStr(.Item("ActData"))
                                                         End If
                                                     End With
                                                 End While
@@ -363,7 +363,7 @@ Partial Module Module1
                                     _itm.SubItems.Add(_datE)
 
                                     ' Item codes are treated as 1-based here as well.
-                                    If _ixItm - 1 < _Item.Count Then
+                                    If _ixItm > 0 AndAlso _ixItm - 1 < _Item.Count Then
                                         _itm.SubItems.Add(_Item(_ixItm - 1)._ItemName)
                                     Else
                                         _itm.SubItems.Add(_ixItm.ToString)
