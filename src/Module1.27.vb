@@ -24,6 +24,8 @@ Partial Module Module1
 
         Dim _Dt As DateTime
         Dim _No As Integer
+        Dim _TrCnct As SQLiteConnection = Nothing
+        Dim _Tr As SQLiteTransaction = Nothing
 
         Try
 
@@ -78,16 +80,19 @@ Partial Module Module1
             End Using
 
             Dim _Dr As DataRow
+            _TrCnct = New SQLiteConnection(_DBStr)
+            _TrCnct.Open()
+            _Tr = _TrCnct.BeginTransaction()
             For i As Integer = 0 To _WkDS.Tables(0).Rows.Count - 1
                 _Dr = _WkDS.Tables(0).Rows(i)
-                ' Each row opens its own connection with no transaction. An exception midway
-                ' leaves the earlier rows inserted and skips the status text and screen refresh
+                ' Every row is inserted through one shared transaction. An exception midway
+                ' rolls back the earlier rows and skips the status text and screen refresh
                 ' below.
                 Using _Cnct As New SQLiteConnection(_DBStr)
                     Using _Cmd As New SQLiteCommand
 
-                        _Cnct.Open()
-                        _Cmd.Connection = _Cnct
+                        _Cmd.Connection = _TrCnct
+                        _Cmd.Transaction = _Tr
 
                         If _DBVer > 5 Then
                             _Cmd.CommandText = "Insert Into 予定データ (開始日時,終了日時,アイテムNo,開始時動作,開始時動作データ,予告時間,終了時動作,終了時動作データ,コメント) Values(@_dttm1,@_dttm2,@_item,@_bgn,@_bgndata,@_ntim,@_end,@_enddata,@_cmnt)"
@@ -180,8 +185,8 @@ Partial Module Module1
                 Using _Cnct As New SQLiteConnection(_DBStr)
                     Using _Cmd As New SQLiteCommand
 
-                        _Cnct.Open()
-                        _Cmd.Connection = _Cnct
+                        _Cmd.Connection = _TrCnct
+                        _Cmd.Transaction = _Tr
 
                         If _DBVer > 5 Then
                             _Cmd.CommandText = "Insert Into メモデータ (開始日,終了日,メモNo,メモ,データ) Values(@_dt1,@_dt2,@_no,@_memo,@_data)"
@@ -242,8 +247,8 @@ Partial Module Module1
                     Using _Cnct As New SQLiteConnection(_DBStr)
                         Using _Cmd As New SQLiteCommand
 
-                            _Cnct.Open()
-                            _Cmd.Connection = _Cnct
+                            _Cmd.Connection = _TrCnct
+                            _Cmd.Transaction = _Tr
 
                             _Cmd.CommandText = "Insert Into SpecialAction (YMD,Time1,Begin_End,ActData) Values(@_dt,@_tm1,@_b_e,@_data)"
                             _Cmd.Parameters.Add("@_dt", DbType.Date).Value = _SelDt.Date
@@ -258,6 +263,8 @@ Partial Module Module1
                 Next
 
             End If
+
+            _Tr.Commit()
 
             ' _Wrt_Dirty itself does nothing below version 7.
             If _DBVer > 5 Then
@@ -275,6 +282,8 @@ Partial Module Module1
         Catch ex As Exception
             Call _LogOut(ex)
         Finally
+            If _Tr IsNot Nothing Then _Tr.Dispose()
+            If _TrCnct IsNot Nothing Then _TrCnct.Dispose()
         End Try
     End Sub
 
