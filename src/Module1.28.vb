@@ -420,7 +420,7 @@ Partial Module Module1
                             If Not Trim(_LData(0)).StartsWith(";") AndAlso IsDate(_LData(0)) Then
                                 _LData(0) = _LData(0).Replace(":", "")
                                 ' Rows with empty memo text are not imported.
-                                If Not _LData(1) = "" Then
+                                If _LData.Length > 1 AndAlso Not _LData(1) = "" Then
                                     _SelDt = CDate(_LData(0))
                                     _AdMemo(_LData(1), "", _SelDt, _SelDt)
                                 End If
