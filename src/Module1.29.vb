@@ -52,10 +52,10 @@ Partial Module Module1
         Public Function CompareTo(ByVal _obj As Object) As Integer Implements IComparable.CompareTo
             Try
                 Dim _Obj2 As _TaskStrct = DirectCast(_obj, _TaskStrct)
-                ' Tasks are ordered by action code only. Tasks with equal codes compare as 0.
+                ' Tasks are ordered by action code, then by start time.
                 Dim _Ret As Integer = _Act.CompareTo(_Obj2._Act)
                 If _Ret = 0 Then
-                    _Ret = _Act.CompareTo(_Obj2._Act)
+                    _Ret = _ST.CompareTo(_Obj2._ST)
                 End If
                 Return _Ret
             Catch ex As Exception
