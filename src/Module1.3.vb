@@ -3,6 +3,11 @@ Imports System.Globalization
 Imports System.Runtime.InteropServices
 
 Partial Module Module1 '設定出力
+    Private ReadOnly _CalDateFont2P As New Drawing.Font("MS UI Gothic", 10.0F, FontStyle.Bold)
+    Private ReadOnly _CalTextFont2P As New Drawing.Font("MS UI Gothic", 8.0F, FontStyle.Bold)
+    Private ReadOnly _CalDateFont1P As New Drawing.Font("MS UI Gothic", 12.0F, FontStyle.Bold)
+    Private ReadOnly _CalTextFont1P As New Drawing.Font("MS UI Gothic", 10.0F, FontStyle.Bold)
+
     Public Sub _WrtIni()
         Try
             ' The wrap is subtracted only once, e.g. 2530 becomes 130.
@@ -334,10 +339,11 @@ Partial Module Module1 '設定出力
             End Select
             _Make_DftMemo()
             _Make_Cal()
-            ' Reached only on success; after an exception _OnSet stays True.
-            _OnSet = False
         Catch ex As Exception
             _LogOut(ex)
+        Finally
+            ' Cleared in Finally, so it is reset even after an exception.
+            _OnSet = False
         End Try
     End Sub
 
@@ -369,8 +375,8 @@ Partial Module Module1 '設定出力
                 If _RqOpt2P Then _Form_Opt.Visible = True
                 If _RqCal2P Then _Form_Cal.Visible = True
                 If _RqList2P Then _Form_List.Visible = True
-                _Form_Cal._Cal.DateFont = New Drawing.Font("MS UI Gothic", 10.0F, FontStyle.Bold)
-                _Form_Cal._Cal.TextFont = New Drawing.Font("MS UI Gothic", 8.0F, FontStyle.Bold)
+                _Form_Cal._Cal.DateFont = _CalDateFont2P
+                _Form_Cal._Cal.TextFont = _CalTextFont2P
                 _Form_Base._B_2Pain.Text = "1ペイン"
 
                 _Form_Base._TgrB_Graf.Checked = _RqGraf2P
@@ -397,8 +403,8 @@ Partial Module Module1 '設定出力
                 If _RqOpt1P Then _Form_Opt.Visible = True
                 If _RqCal1P Then _Form_Cal.Visible = True
                 If _RqList1P Then _Form_List.Visible = True
-                _Form_Cal._Cal.DateFont = New Drawing.Font("MS UI Gothic", 12.0F, FontStyle.Bold)
-                _Form_Cal._Cal.TextFont = New Drawing.Font("MS UI Gothic", 10.0F, FontStyle.Bold)
+                _Form_Cal._Cal.DateFont = _CalDateFont1P
+                _Form_Cal._Cal.TextFont = _CalTextFont1P
                 _Form_Base._B_2Pain.Text = "2ペイン"
 
                 _Form_Base._TgrB_Graf.Checked = _RqGraf1P
@@ -493,10 +499,10 @@ Partial Module Module1 '設定出力
                         ' digits, a separator, then the label from column 6; only entries for
                         ' _SelDt's month are drawn.
                         _DspDay = CInt(_DspTxt.Substring(0, 2))
-                        If _DspDay = _SelDt.Month Then
+                        If _DspDay = _SelDt.Month AndAlso CInt(_DspTxt.Substring(3, 2)) <= Date.DaysInMonth(_SelDt.Year, _SelDt.Month) Then
                             ' The day comes from columns 3-4 and the year and month from _SelDt,
-                            ' so an entry shows in every year; a day that month lacks makes
-                            ' DateValue throw, which ends the whole method.
+                            ' so an entry shows in every year; a day that month lacks is
+                            ' skipped.
                             _DspDt = DateValue(_SelDt.ToString("yyyy/MM") & "/" & _DspTxt.Substring(3, 2))
                             _ShkLine = Trim(_DspTxt.Substring(6))
                             ' Anything after the first "|" is left out of the text drawn on the
@@ -585,7 +591,7 @@ Partial Module Module1 '設定出力
         End Try
     End Sub
     Public Sub _ExcPgm(ByVal _Pgm As String)
-        Dim _Prs As Process
+        Dim _Prs As Process = Nothing
         Try
             _Prs = New Process()
             If _Pgm = "" Then
@@ -608,6 +614,8 @@ Partial Module Module1 '設定出力
         Catch ex As Exception
             _LogOut(ex)
             Exit Sub
+        Finally
+            If _Prs IsNot Nothing Then _Prs.Dispose()
         End Try
     End Sub
     ''' <summary>
