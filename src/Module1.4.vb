@@ -73,12 +73,12 @@ Partial Module Module1
             End If
             If _WkTaskStrct._EnbWeekDay AndAlso Not _Holiday Then
                 If _WkTaskStrct._Enb1stWeekDay Then
-                    '選択日付の週始まりを取得
-                    Dim dt1 As Date = _SelDt.AddDays(_StartOfWeek - _SelDt.DayOfWeek)
-                    If dt1 > _SelDt Then dt1 = dt1.AddDays(-7)
+                    '指定日付の週始まりを取得
+                    Dim dt1 As Date = _WkDt.AddDays(_StartOfWeek - _WkDt.DayOfWeek)
+                    If dt1 > _WkDt Then dt1 = dt1.AddDays(-7)
                     Dim flg As Boolean = False
                     ' Scans the seven days of that week. Non-working days are skipped, and the
-                    ' first working day found sets flg. So True comes back only when _SelDt itself
+                    ' first working day found sets flg. So True comes back only when _WkDt itself
                     ' is the first working day of the week.
                     For i = 0 To 6
                         Dim dtx As Date = dt1.AddDays(i)
@@ -86,7 +86,7 @@ Partial Module Module1
                         Else
                             Continue For
                         End If
-                        If Not flg AndAlso dtx = _SelDt Then
+                        If Not flg AndAlso dtx = _WkDt Then
                             Debug.WriteLine("1st Weekday")
                             Return True
                         Else
@@ -123,16 +123,16 @@ Partial Module Module1
                             ' Week number n moves the match forward (n - 1) * 7 days. With week 2
                             ' and a first Monday on the 6th, the matching date is the 13th.
                             _DoW_Add = (_WkTaskStrct._DoW_WeekNum(j) - 1) * 7
-                        Next
-                        For j = 0 To _WkTaskStrct._DoW.Count - 1
-                            ' _DoW holds weekdays counted from 1 (Sunday = 1 ... Saturday = 7),
-                            ' while DayOfWeek counts from 0, hence the + 1.
-                            If _WkTaskStrct._DoW(j) = _WkDt.DayOfWeek + 1 Then
-                                If _WkDt.Day = _DoW_Fld + _DoW_Add Then
-                                    Debug.WriteLine("Day of Week")
-                                    Return True
+                            For k = 0 To _WkTaskStrct._DoW.Count - 1
+                                ' _DoW holds weekdays counted from 1 (Sunday = 1 ... Saturday = 7),
+                                ' while DayOfWeek counts from 0, hence the + 1.
+                                If _WkTaskStrct._DoW(k) = _WkDt.DayOfWeek + 1 Then
+                                    If _WkDt.Day = _DoW_Fld + _DoW_Add Then
+                                        Debug.WriteLine("Day of Week")
+                                        Return True
+                                    End If
                                 End If
-                            End If
+                            Next
                         Next
                     Else
                         For j = 0 To _WkTaskStrct._DoW.Count - 1
