@@ -22,9 +22,9 @@ Partial Module Module1
             Dim _BTM() As Integer
             Dim _AddMode As Boolean
             Dim _I1, _I2, _IMin, _IentTime As Integer
+            Dim _GP As New Drawing2D.GraphicsPath
 
             Try
-                Dim _GP As New Drawing2D.GraphicsPath
                 ' _D is the distance from the dial centre (_Gx + _R, _GY + _R), truncated to an
                 ' Integer.
                 _D = Math.Sqrt((_X - _Gx - _R) ^ 2 + (_GY + _R - _Y) ^ 2)
@@ -197,6 +197,8 @@ Partial Module Module1
 
             Catch ex As Exception
                 _LogOut(ex)
+            Finally
+                _GP.Dispose()
             End Try
         Finally
             _Graf()
@@ -367,7 +369,7 @@ Partial Module Module1
                             _PrvSelBtn.Checked = True
                         End If
 
-                        If _Item(_Scd(_Idx)._Item - 1)._ItemSub > 0 Then
+                        If _Scd(_Idx)._Item > 0 AndAlso _Scd(_Idx)._Item <= _Item.Count AndAlso _Item(_Scd(_Idx)._Item - 1)._ItemSub > 0 Then
                             ._B_SubData.Visible = True
                         Else
                             ._B_SubData.Visible = False
