@@ -59,7 +59,7 @@ Partial Friend Module Module1
                     _VEndDtTm1 = _Dt
                 End If
             Else
-                If _ModBlkIdx2 > -1 AndAlso _ModBlkIdx2 < _Scd.Count - 1 Then
+                If _ModBlkIdx2 > -1 AndAlso _ModBlkIdx2 < _Scd.Count Then
                     If _Dt < _Scd(_ModBlkIdx1)._DtTm1 Then _Dt = _Scd(_ModBlkIdx1)._DtTm1
                     If _Dt > _Scd(_ModBlkIdx2)._DtTm1 Then _Dt = _Scd(_ModBlkIdx2)._DtTm1
                     ' Before the first block's end, only that end moves. Otherwise the second
@@ -241,7 +241,7 @@ Partial Friend Module Module1
                 End If
             Next
             ' Clicks inside a block, or before the first or after the last, add nothing.
-            If _f1 AndAlso _f2 Then _AdScd(_Scd(_Idx1)._DtTm2, _Scd(_Idx2)._DtTm1, _SelItemCd, 0, 0, "", "", "" _
+            If _f1 AndAlso _f2 AndAlso _Idx2 = _Idx1 + 1 Then _AdScd(_Scd(_Idx1)._DtTm2, _Scd(_Idx2)._DtTm1, _SelItemCd, 0, 0, "", "", "" _
                   , 0, "")
         Catch ex As Exception
             _LogOut(ex)
