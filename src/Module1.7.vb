@@ -29,6 +29,7 @@ Partial Module Module1
             Dim St As Single
             Dim Ed As Single
             Dim _Dg, _Dg2 As Single
+            Dim _OldBMP2 = _Form_Graf._PB.BackgroundImage
             _BMP2 = New Bitmap(_Form_Graf._PB.Width, _Form_Graf._PB.Height)
             Using _PenR As New Pen(Color.Red, 4),
                 _Pen As New Pen(Color.Black, 2),
@@ -91,13 +92,16 @@ Partial Module Module1
                                 If _Scd(_Ix)._EndScd > 0 AndAlso _Scd(_Ix)._TimeS2 = _fEnd Then
                                     _DrawAct(_fEnd, _Scd(_Ix)._EndScd, 2, _Graph)
                                 End If
-                                Dim A, B As Integer
-                                A = _fStart : B = _fEnd
+                                Dim A, B, T As Integer
+                                A = _fStart : B = _fEnd : T = _TimeNow
                                 ' A block that crosses midnight ends before it starts, so its end
                                 ' is moved into the next day. For example, 2200 to 0130 is
                                 ' compared as 2200 to 2530.
-                                If A > B Then B += 2400
-                                If A > _TimeNow OrElse B < _TimeNow Then Continue For
+                                If A > B Then
+                                    B += 2400
+                                    If T < A Then T += 2400
+                                End If
+                                If A > T OrElse B < T Then Continue For
                                 Ed = _Dg
                                 St = _Dg2
                             End If
@@ -171,10 +175,12 @@ Partial Module Module1
                                     _Str = Ix.ToString
                                 End If
                             End If
-                            Dim _ms = _Graph.MeasureString(_Str, New Font("MS UI Gothic", 12, FontStyle.Bold), 50, _SF)
-                            x1 = _Gx + _R + CInt(Math.Cos(_Dg2 / (180 / Math.PI)) * (_R + 15)) - CInt(_ms.Width / 2)
-                            y1 = _GY + _R + CInt(Math.Sin(_Dg2 / (180 / Math.PI)) * (_R + 15)) - CInt(_ms.Height / 2)
-                            _Graph.DrawString(_Str, New Font("MS UI Gothic", 12, FontStyle.Bold), Brushes.Blue, x1, y1)
+                            Using _Fnt As New Font("MS UI Gothic", 12, FontStyle.Bold)
+                                Dim _ms = _Graph.MeasureString(_Str, _Fnt, 50, _SF)
+                                x1 = _Gx + _R + CInt(Math.Cos(_Dg2 / (180 / Math.PI)) * (_R + 15)) - CInt(_ms.Width / 2)
+                                y1 = _GY + _R + CInt(Math.Sin(_Dg2 / (180 / Math.PI)) * (_R + 15)) - CInt(_ms.Height / 2)
+                                _Graph.DrawString(_Str, _Fnt, Brushes.Blue, x1, y1)
+                            End Using
                         Next Ix
                     Else
                         For Ix = 0 To 23    '数字の設定
@@ -184,15 +190,18 @@ Partial Module Module1
                             Dim x2 As Integer = _Gx + _R + CInt(Math.Cos(_Dg2 / (180 / Math.PI)) * (_R - 5))
                             Dim y2 As Integer = _GY + _R + CInt(Math.Sin(_Dg2 / (180 / Math.PI)) * (_R - 5))
                             _Graph.DrawLine(_Pen, x1, y1, x2, y2)
-                            Dim _ms = _Graph.MeasureString(Ix.ToString, New Font("MS UI Gothic", 12, FontStyle.Bold), 50, _SF)
-                            x1 = _Gx + _R + CInt(Math.Cos(_Dg2 / (180 / Math.PI)) * (_R + 15)) - CInt(_ms.Width / 2)
-                            y1 = _GY + _R + CInt(Math.Sin(_Dg2 / (180 / Math.PI)) * (_R + 15)) - CInt(_ms.Height / 2)
-                            _Graph.DrawString(Ix.ToString, New Font("MS UI Gothic", 12, FontStyle.Bold), Brushes.Blue, x1, y1)
+                            Using _Fnt As New Font("MS UI Gothic", 12, FontStyle.Bold)
+                                Dim _ms = _Graph.MeasureString(Ix.ToString, _Fnt, 50, _SF)
+                                x1 = _Gx + _R + CInt(Math.Cos(_Dg2 / (180 / Math.PI)) * (_R + 15)) - CInt(_ms.Width / 2)
+                                y1 = _GY + _R + CInt(Math.Sin(_Dg2 / (180 / Math.PI)) * (_R + 15)) - CInt(_ms.Height / 2)
+                                _Graph.DrawString(Ix.ToString, _Fnt, Brushes.Blue, x1, y1)
+                            End Using
                         Next Ix
                     End If
-                    Dim Pen5 As New Pen(Color.DarkSlateGray, 2)
-                    Pen5.DashStyle = Drawing2D.DashStyle.Dash
-                    _Graph.DrawLine(Pen5, _Gx + _R, _GY - 5, _Gx + _R, _GY + _R)
+                    Using Pen5 As New Pen(Color.DarkSlateGray, 2)
+                        Pen5.DashStyle = Drawing2D.DashStyle.Dash
+                        _Graph.DrawLine(Pen5, _Gx + _R, _GY - 5, _Gx + _R, _GY + _R)
+                    End Using
 
 
                     If _RqChase Then  '追跡時刻 > 時分針
@@ -291,8 +300,10 @@ Partial Module Module1
                     ' Image.FromHbitmap copies the pixels, so the GDI handle from GetHbitmap must
                     ' be released right away or one handle leaks per redraw.
                     _hBMP = _BMP2.GetHbitmap()
+                    Dim _OldBMP = _BMP
                     _BMP = Image.FromHbitmap(_hBMP)
                     DeleteObject(_hBMP)
+                    If _OldBMP IsNot Nothing AndAlso _OldBMP IsNot _Form_Graf._PB.Image Then _OldBMP.Dispose()
 
                     _Brnk = 0
                 End Using
@@ -301,6 +312,7 @@ Partial Module Module1
             ' The image is assigned only after both Using blocks close, so the picture box never
             ' shows a bitmap still being drawn.
             _Form_Graf._PB.BackgroundImage = _BMP2
+            If _OldBMP2 IsNot Nothing AndAlso _OldBMP2 IsNot _BMP2 Then _OldBMP2.Dispose()
             If _RqWallPaper AndAlso _WPFile = "" = False Then _MakWallPaper() : Exit Sub 'Waiting for Finishing Draw
         Catch ex As Exception
             _LogOut(ex)
@@ -314,6 +326,7 @@ Partial Module Module1
                 _Pen As New Pen(Color.Aquamarine, 4),
                 _Pen5 As New Pen(Color.Cyan, 4)
 
+                Dim _OldBMP = _BMP
                 _BMP = New Bitmap(_Form_Graf._PB.Width, _Form_Graf._PB.Height)
                 Using _Graph As Graphics = Graphics.FromImage(_BMP)
 
@@ -355,7 +368,10 @@ Partial Module Module1
                 ' The guide lines go into Image, which is drawn over the dial kept in
                 ' BackgroundImage, so dragging never redraws the dial. When nothing applies, a
                 ' cleared transparent bitmap is still assigned, which erases the old guides.
+                Dim _OldImg = _Form_Graf._PB.Image
                 _Form_Graf._PB.Image = _BMP
+                If _OldImg IsNot Nothing AndAlso _OldImg IsNot _BMP Then _OldImg.Dispose()
+                If _OldBMP IsNot Nothing AndAlso _OldBMP IsNot _OldImg Then _OldBMP.Dispose()
             End Using
         Catch ex As Exception
             _LogOut(ex)
