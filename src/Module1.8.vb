@@ -96,14 +96,16 @@ Partial Module Module1
                                 End If
 
                                 ' A block that crosses midnight has its end raised by 2400 for
-                                ' this comparison, so 2200–0100 becomes 2200–2500.
+                                ' this comparison, so 2200–0100 becomes 2200–2500, and after
+                                ' midnight both are lowered by 2400 again (-200–0100).
                                 Dx1 = Dt1
                                 Dx2 = Dt2
                                 If Dx1 > Dx2 Then Dx2 += 2400
+                                If Dx2 > 2400 AndAlso CrtTimeI < Dx1 Then Dx1 -= 2400 : Dx2 -= 2400
 
                                 ' Remembers the slice that holds the current time. Ty2 stays 0
                                 ' when no slice does, and that suppresses the red outline below.
-                                If Dx1 <= CrtTimeI AndAlso Dx2 >= CrtTimeI Then
+                                If Drawed IsNot Nothing AndAlso Dx1 <= CrtTimeI AndAlso Dx2 >= CrtTimeI Then
                                     Tx2 = Tx1
                                     Ty2 = Ty1
                                 End If
@@ -183,10 +185,12 @@ Partial Module Module1
                                     D_Cmnt = I2.ToString
                                 End If
                             End If
-                            S = G.MeasureString(D_Cmnt, New Drawing.Font("MS UI Gothic", 24, FontStyle.Bold), 100, STT)
-                            Cx = Gx + Gr + CInt(Cos(Deg1 / 57.29577951308232) * (Gr + 20)) - CInt(S.Width / 2)
-                            Cy = Gy + Gr + CInt(Sin(Deg1 / 57.29577951308232) * (Gr + 20)) - CInt(S.Height / 2)
-                            G.DrawString(D_Cmnt, New Drawing.Font("MS UI Gothic", 24, FontStyle.Bold), Brushes.Blue, Cx, Cy)
+                            Using HrFnt As New Drawing.Font("MS UI Gothic", 24, FontStyle.Bold)
+                                S = G.MeasureString(D_Cmnt, HrFnt, 100, STT)
+                                Cx = Gx + Gr + CInt(Cos(Deg1 / 57.29577951308232) * (Gr + 20)) - CInt(S.Width / 2)
+                                Cy = Gy + Gr + CInt(Sin(Deg1 / 57.29577951308232) * (Gr + 20)) - CInt(S.Height / 2)
+                                G.DrawString(D_Cmnt, HrFnt, Brushes.Blue, Cx, Cy)
+                            End Using
                         Next
                     Else
                         ' On the 24-hour dial each hour is 15°, with 0 at the top.
@@ -197,10 +201,12 @@ Partial Module Module1
                             Dx1 = Gx + Gr + CInt(Cos(Deg1 / 57.29577951308232) * (Gr - 5))
                             Dy1 = Gy + Gr + CInt(Sin(Deg1 / 57.29577951308232) * (Gr - 5))
                             G.DrawLine(PnB, Cx, Cy, Dx1, Dy1)
-                            S = G.MeasureString(I2.ToString, New Drawing.Font("MS UI Gothic", 24, FontStyle.Bold), 50, STT)
-                            Cx = Gx + Gr + CInt(Cos(Deg1 / 57.29577951308232) * (Gr + 20)) - CInt(S.Width / 2)
-                            Cy = Gy + Gr + CInt(Sin(Deg1 / 57.29577951308232) * (Gr + 20)) - CInt(S.Height / 2)
-                            G.DrawString(I2.ToString, New Drawing.Font("MS UI Gothic", 24, FontStyle.Bold), Brushes.Blue, Cx, Cy)
+                            Using HrFnt As New Drawing.Font("MS UI Gothic", 24, FontStyle.Bold)
+                                S = G.MeasureString(I2.ToString, HrFnt, 50, STT)
+                                Cx = Gx + Gr + CInt(Cos(Deg1 / 57.29577951308232) * (Gr + 20)) - CInt(S.Width / 2)
+                                Cy = Gy + Gr + CInt(Sin(Deg1 / 57.29577951308232) * (Gr + 20)) - CInt(S.Height / 2)
+                                G.DrawString(I2.ToString, HrFnt, Brushes.Blue, Cx, Cy)
+                            End Using
                         Next
                     End If
 
@@ -210,6 +216,7 @@ Partial Module Module1
                     PnK.DashStyle = System.Drawing.Drawing2D.DashStyle.Dash
                     ' Dashed reference line from 5 px above the top rim down to the centre.
                     G.DrawLine(PnK, Gx + Gr, Gy - VERTRES \ 2, Gx + Gr, Gy + Gr)
+                    PnK.Dispose()
 
                     ' In chase mode this marker points at the window start, DtChase1, and runs
                     ' from radius 120 out to the rim.
@@ -331,6 +338,7 @@ Partial Module Module1
             ' BmpR lies outside the Using blocks, so it survives them and belongs to the caller.
             Return BmpR
         Catch ex As Exception
+            BmpR?.Dispose()
             _LogOut(ex)
         End Try
         Return Nothing
@@ -343,9 +351,9 @@ Partial Module Module1
     Public Function _DrawPie(_Time1 As Integer, _Time2 As Integer, _Item As Integer, _G As Graphics) As Single()
         Dim Tx1, Tx2, Ties As Single
         Dim Ret() As Single
-        Dim PnK As Pen
+        Dim PnK As Pen = Nothing
         Dim X1, X2, Y1, Y2 As Integer
-        Dim WkBrsh As SolidBrush
+        Dim WkBrsh As SolidBrush = Nothing
         Dim WkColor As Color
 
         Try
@@ -370,7 +378,7 @@ Partial Module Module1
 #Disable Warning CC0022 ' Should dispose object
                 ' Over a background image the slice is drawn translucent. An _Alpha of 50 gives an
                 ' alpha of 128.
-                WkBrsh = New SolidBrush(Color.FromArgb(CInt(_Alpha / 100 * 256), WkColor.R, WkColor.G, WkColor.B))
+                WkBrsh = New SolidBrush(Color.FromArgb(Math.Min(255, CInt(_Alpha / 100 * 256)), WkColor.R, WkColor.G, WkColor.B))
 #Enable Warning CC0022 ' Should dispose object
                 _G.FillPie(WkBrsh, _Gx, _GY, _R * 2, _R * 2, Tx1, Ties)
             Else
@@ -395,6 +403,9 @@ Partial Module Module1
         Catch ex As Exception
             _LogOut(ex)
             Return Nothing
+        Finally
+            PnK?.Dispose()
+            WkBrsh?.Dispose()
         End Try
     End Function
 
@@ -475,11 +486,13 @@ Partial Module Module1
 
                 ' Four white copies, each offset diagonally by one pixel, form a halo so the
                 ' coloured text stays readable over any slice colour.
-                _G.DrawString(_GK(0), New Drawing.Font("MS UI Gothic", 10, FontStyle.Bold), New SolidBrush(Color.White), X - 1, Y - 1)
-                _G.DrawString(_GK(0), New Drawing.Font("MS UI Gothic", 10, FontStyle.Bold), New SolidBrush(Color.White), X - 1, Y + 1)
-                _G.DrawString(_GK(0), New Drawing.Font("MS UI Gothic", 10, FontStyle.Bold), New SolidBrush(Color.White), X + 1, Y - 1)
-                _G.DrawString(_GK(0), New Drawing.Font("MS UI Gothic", 10, FontStyle.Bold), New SolidBrush(Color.White), X + 1, Y + 1)
-                _G.DrawString(_GK(0), New Drawing.Font("MS UI Gothic", 10, FontStyle.Bold), _BrshL2(_Item - 1), X, Y)
+                Using LblFnt As New Drawing.Font("MS UI Gothic", 10, FontStyle.Bold), WhtBrsh As New SolidBrush(Color.White)
+                    _G.DrawString(_GK(0), LblFnt, WhtBrsh, X - 1, Y - 1)
+                    _G.DrawString(_GK(0), LblFnt, WhtBrsh, X - 1, Y + 1)
+                    _G.DrawString(_GK(0), LblFnt, WhtBrsh, X + 1, Y - 1)
+                    _G.DrawString(_GK(0), LblFnt, WhtBrsh, X + 1, Y + 1)
+                    _G.DrawString(_GK(0), LblFnt, _BrshL2(_Item - 1), X, Y)
+                End Using
 
                 If _Idx > -1 Then
                     WkRct = New Rectangle(X, Y, CInt(WkSize.Width), CInt(WkSize.Height))
