@@ -139,8 +139,9 @@ Partial Module Module1
 
                 Dim _Col As Color = _BrshL(CInt(_Item - 1)).Color
                 ' _Alpha is read as a percentage of 256: 50 gives alpha 128.
-                Dim _SBrsh As New SolidBrush(Color.FromArgb(CInt(_Alpha / 100 * 256), _Col.R, _Col.G, _Col.B))
-                _G.FillPie(_SBrsh, _CX, _CY, _IR * 2, _IR * 2, _Deg1, _DegRng)
+                Using _SBrsh As New SolidBrush(Color.FromArgb(Math.Min(255, CInt(_Alpha / 100 * 256)), _Col.R, _Col.G, _Col.B))
+                    _G.FillPie(_SBrsh, _CX, _CY, _IR * 2, _IR * 2, _Deg1, _DegRng)
+                End Using
             Else
                 _G.FillPie(_BrshL(CInt(_Item - 1)), _CX, _CY, _IR * 2, _IR * 2, _Deg1, _DegRng)
             End If
@@ -157,6 +158,7 @@ Partial Module Module1
             _X1 = _CX + _IR + CInt(Math.Cos(_Deg2 / 57.29577951308232) * _IR)
             _Y1 = _CY + _IR + CInt(Math.Sin(_Deg2 / 57.29577951308232) * _IR)
             _G.DrawLine(_PN2, _X2, _Y2, _X1, _Y1)
+            _PN2.Dispose()
             Dim _Deg(2) As Single
             _Deg(0) = _Deg1
             _Deg(1) = _Deg2
@@ -250,17 +252,17 @@ Partial Module Module1
             If _DegRng < 0 Then _DegRng = _DegRng + 360
             _DegC = (_Deg1 + _DegRng \ 2)
 
-            Using _SF As New StringFormat
-                _SizeF = _G.MeasureString(_GK(0), New Font("MS UI Gothic", 22, FontStyle.Regular), 250, _SF)
+            Using _SF As New StringFormat, _Fnt As New Font("MS UI Gothic", 22, FontStyle.Regular), _WBrsh As New SolidBrush(Color.White)
+                _SizeF = _G.MeasureString(_GK(0), _Fnt, 250, _SF)
                 X1 = _CX + _IR + CInt(Math.Cos(_DegC * Math.PI / 180) * Int(_IR * 0.7)) - CInt(_SizeF.Width / 2)
                 Y1 = _CX + _IR + CInt(Math.Sin(_DegC * Math.PI / 180) * Int(_IR * 0.7)) - CInt(_SizeF.Height / 2)
                 ' Four white copies offset by 2 px diagonally form a halo. The coloured text must
                 ' be drawn last so it lands on top.
-                _G.DrawString(_GK(0), New Font("MS UI Gothic", 22, FontStyle.Regular), New SolidBrush(Color.White), X1 - 2, Y1 - 2)
-                _G.DrawString(_GK(0), New Font("MS UI Gothic", 22, FontStyle.Regular), New SolidBrush(Color.White), X1 - 2, Y1 + 2)
-                _G.DrawString(_GK(0), New Font("MS UI Gothic", 22, FontStyle.Regular), New SolidBrush(Color.White), X1 + 2, Y1 - 2)
-                _G.DrawString(_GK(0), New Font("MS UI Gothic", 22, FontStyle.Regular), New SolidBrush(Color.White), X1 + 2, Y1 + 2)
-                _G.DrawString(_GK(0), New Font("MS UI Gothic", 22, FontStyle.Regular), _BrshL2(CInt(_Item - 1)), X1, Y1)
+                _G.DrawString(_GK(0), _Fnt, _WBrsh, X1 - 2, Y1 - 2)
+                _G.DrawString(_GK(0), _Fnt, _WBrsh, X1 - 2, Y1 + 2)
+                _G.DrawString(_GK(0), _Fnt, _WBrsh, X1 + 2, Y1 - 2)
+                _G.DrawString(_GK(0), _Fnt, _WBrsh, X1 + 2, Y1 + 2)
+                _G.DrawString(_GK(0), _Fnt, _BrshL2(CInt(_Item - 1)), X1, Y1)
             End Using
         Catch ex As Exception
             _LogOut(ex)
