@@ -423,7 +423,12 @@ Partial Module Module1
     ''' 16 bits, each from 0 to &amp;HFFFF.
     ''' </summary>
     Public Declare Function waveOutGetVolume Lib "winmm.dll" (ByVal wDeviceID As Integer, ByRef Volume As Long) As Integer
-    Public Declare Function waveOutSetVolume Lib "winmm.dll" (ByVal wDeviceID As Integer, ByVal Volume As Long) As Integer
+    Private Declare Function waveOutSetVolumeApi Lib "winmm.dll" Alias "waveOutSetVolume" (ByVal wDeviceID As Integer, ByVal Volume As Integer) As Integer
+    Public Function waveOutSetVolume(ByVal wDeviceID As Integer, ByVal Volume As Long) As Integer
+        Dim v As Long = Volume And &HFFFFFFFFL
+        If v > Integer.MaxValue Then v -= &H100000000L
+        Return waveOutSetVolumeApi(wDeviceID, CInt(v))
+    End Function
 
     Public Declare Function GetDeviceCaps Lib "gdi32.dll" (ByVal Phdc As IntPtr, ByVal cindex As Integer) As Integer
 
@@ -464,7 +469,9 @@ Partial Module Module1
     ''' Only bits set in IN_Mask are changed, each taking its value from IN_New. All other
     ''' control-word bits stay as they are.
     ''' </summary>
-    Declare Function _controlfp Lib "msvcrt.dll" (ByVal IN_New As Integer, ByVal IN_Mask As Integer) As Integer
+    <DllImport("msvcrt.dll", CallingConvention:=CallingConvention.Cdecl)>
+    Function _controlfp(ByVal IN_New As Integer, ByVal IN_Mask As Integer) As Integer
+    End Function
     ''' <summary>
     ''' With WM_SETREDRAW, a wParam of zero stops a control repainting and a nonzero value resumes
     ''' it. The control then needs an Invalidate to show what changed meanwhile. HandleRef keeps the
