@@ -173,6 +173,7 @@ Public Class MemoTests
         Dim e As DragEventArgs = Drop(url, value)
         Fire("_Item_DragEnter", _Form_Graf._TglB_12, e)
         Fire("_Item_DragDrop", _Form_Graf._TglB_12, e)
+        Assert.Equal(1, _MemoCnt)
         Using t As Timer = QuickMemo("next", Keys.Enter)
             Click(_Form_Graf._TglB_11)
         End Using

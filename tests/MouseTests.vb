@@ -164,6 +164,24 @@ Public Class MouseTests
         Assert.Equal({"9|3"}, TestDb.Rows("Select 開始時動作,終了時動作 From 予定データ"))
     End Sub
 
+    ' A block that sleeps and wakes at its start shows its wake-up time, also when that action is
+    ' chosen again, and keeps it when changed.
+    <Fact>
+    Public Sub SleepBlockKeepsItsWakeUpTimeWhenChanged()
+        Setup()
+        _AdScdNew(Day.AddHours(15), Day.AddHours(18), 3, 8, 0, "07:30", "", "作業", 0, "")
+        _ReadScd()
+        _SelIdx = 0
+        _ItemSel(0)
+        _Form_Graf._CbBx_Act_Start.SelectedValue = 0
+        _Form_Graf._CbBx_Act_Start.SelectedValue = 8
+        Assert.Equal(73000, _Form_Graf._UD_Resume.IntTime)
+
+        Raise(_Form_Graf, "_B_Upd_Click")
+
+        Assert.Equal({"07:30"}, TestDb.Rows("Select 開始時動作データ From 予定データ"))
+    End Sub
+
     <Fact>
     Public Sub MovesFasterThanTheWorker_AreEachHandledOnce()
         Setup()

@@ -81,6 +81,10 @@ Public Class PictureTests
         Assert.EndsWith("0900_001.png", _SelImg)
         Assert.True(_Scd(Idx(900))._Img)
         Assert.Equal("2枚", _Form_List._LV_Scd.Items(Idx(900)).SubItems(8).Text)
+        ' A file beside the pictures that names no time leaves the list as it was.
+        File.WriteAllText(dir & "/Photos/240510/Thumbs.db", "")
+        _ReadScd()
+        Assert.Equal("2枚", _Form_List._LV_Scd.Items(Idx(900)).SubItems(8).Text)
     End Sub
 
     ' P2: a picture dropped inside a block's slice of the dial is stored for that block and shown
@@ -209,6 +213,11 @@ Public Class PictureTests
         _PreView(True, False)
         Assert.EndsWith("0900_001.lnk", _Form_Base._PB_Pic.OzImageFile)
         Assert.Equal(New Size(60, 80), _Form_Base._PB_Pic.OzSrcBitmap.Size)
+        ' The floating window shows it too.
+        _RqPicRPain = False : _Form_Pic._PB.OzSrcBitmap = Nothing
+        _PreView(True, False)
+        Assert.Equal(New Size(225, 300), _Form_Pic._PB.OzSrcBitmap.Size)
+        _Form_Pic.Hide()
     End Sub
 
     ' The first free number is taken, whatever the extension holding a number; a file that is no

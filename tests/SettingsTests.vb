@@ -354,6 +354,11 @@ Public Class SettingsTests
             ._TB_HoliD.Text = (y + 1) & "/05/05 こどもの日"
             Raise(_Form_Opt, "_B_Upd_HoliD_Click")
             Assert.Equal({y & "-01-01", y & "-12-29", (y + 1) & "-05-05"}, Rows("Select strftime('%Y-%m-%d',日付) From 休日マスター Order By 日付"))
+            ' A date without its zeros is left out, as the list read leaves it, and a day of
+            ' another year already stored is not stored twice.
+            ._TB_HoliD.Text = (y + 1) & "/5/3 憲法記念日" & vbCrLf & y & "/01/01 元日" & vbCrLf & (y + 1) & "/05/05 こどもの日"
+            Raise(_Form_Opt, "_B_Upd_HoliD_Click")
+            Assert.Equal({y & "-01-01", y & "-12-29", (y + 1) & "-05-05"}, Rows("Select strftime('%Y-%m-%d',日付) From 休日マスター Order By 日付"))
             ._TB_Holiday_Year.Text = "0"
         End With
     End Sub
@@ -367,6 +372,10 @@ Public Class SettingsTests
         Assert.Equal({"115|誕生日|", "1224|聖夜|せいや"}, Rows("Select * From 記念日マスター Order By 日付"))
         Assert.Equal({115, 1224}, _SpecialDayList.ToArray())
         Assert.Equal("01/15 誕生日" & vbCrLf & "12/24 聖夜|せいや" & vbCrLf, _Form_Opt._TB_SplD.Text)
+        ' A date without its zeros, and a full-width space before the name, are taken as well.
+        _Form_Opt._TB_SplD.Text = "1/1 元日" & vbCrLf & "02/03　節分"
+        Raise(_Form_Opt, "_B_Upd_SplD_Click")
+        Assert.Equal({101, 203}, _SpecialDayList.ToArray())
     End Sub
 
     ' O19: the Readme is read at the start; a search word marks every hit, then ▼/▲ step through

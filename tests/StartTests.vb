@@ -9,7 +9,8 @@ Public Class StartTests
     Public Sub Start_FindsDatabaseEmbedsPanesAndLoadsItems()
         Dim dir As String = TestDb.Fresh()
         Dim ini As String = Path.Combine(ProgramDir, "OzScheduler.txt")
-        File.WriteAllText(ini, "DB Place=" & dir & vbCrLf & "2Pain=True" & vbCrLf, Encoding.GetEncoding(932))
+        ' A value that is no number leaves the rest of the start to run.
+        File.WriteAllText(ini, "DB Place=" & dir & vbCrLf & "2Pain=True" & vbCrLf & "Volume=50%" & vbCrLf, Encoding.GetEncoding(932))
         Try
             _Start()
             Assert.Equal(ProgramDir.TrimEnd("/"c), _MyPath.TrimEnd("/"c))
@@ -128,15 +129,20 @@ Public Class StartTests
         Assert.Equal(New Date(2026, 3, 31), _SelDt)
     End Sub
 
-    <Fact>
-    Public Sub Dial_DrawsTheDaysBlocksInTheirItemColours()
+    ' Over a background image, an opacity of 100 draws the slices solid.
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub Dial_DrawsTheDaysBlocksInTheirItemColours(ByVal backImage As Boolean)
         TestDb.Fresh()
         _ReadIni()
         _InzItem()
         _SelDt = Today.AddDays(1)
         _AdScdNew(_SelDt.AddHours(9), _SelDt.AddHours(12), 1, 0, 0, "", "", "朝", 0, "")
         _ReadScd()
+        _UseBackImg = backImage : _Alpha = 100 : _BackBMP = New Bitmap(450, 450)
         _Graf()
+        _UseBackImg = False
         Dim bmp As Bitmap = CType(_Form_Graf._PB.BackgroundImage, Bitmap)
         ' 10:30 is 157.5 degrees clockwise from midnight at the top; 3:00 stays empty.
         Assert.True(HasColour(bmp, 157.5, Color.LightSkyBlue))

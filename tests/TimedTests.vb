@@ -93,11 +93,14 @@ Public Class TimedTests
     ' T3 + T4: a message task due now, with the window in the tray and no block starting or ending,
     ' shows the balloon, or brings the window back with "Back From Tray".
     <Theory>
-    <InlineData(False)>
-    <InlineData(True)>
-    Public Sub MessageTaskDueNow_InTray_ShowsBalloonOrComesBack(ByVal backFromTray As Boolean)
+    <InlineData(False, False)>
+    <InlineData(True, False)>
+    <InlineData(False, True)>
+    Public Sub MessageTaskDueNow_InTray_ShowsBalloonOrComesBack(ByVal backFromTray As Boolean, ByVal speech As Boolean)
         Prepare()
         _BackFromTray = backFromTray
+        ' Reading the message aloud leaves its text to show as it was.
+        _AlwVoice = speech : _RqSpeech = speech
         _Add_New_Task_Item()
         _WkTaskStrct = _TaskList(0) : _WkTaskStrct._Act = 3 : _WkTaskStrct._ActData = "会議|かいぎ" : _TaskList(0) = _WkTaskStrct
         _Write_Task()
@@ -109,7 +112,7 @@ Public Class TimedTests
         Assert.Equal(Not backFromTray, _Form_Msg.Visible)
         Assert.Equal(If(backFromTray, FormWindowState.Normal, FormWindowState.Minimized), _Form_Base.WindowState)
         If Not backFromTray Then Assert.Equal("◇お知らせ◇" & vbCrLf & vbCrLf & "<会議>の時間です", _Form_Msg._L_Bln.Text)
-        _Form_Msg.Hide() : _Form_Base.WindowState = FormWindowState.Normal
+        _Form_Msg.Hide() : _Form_Base.WindowState = FormWindowState.Normal : _RqSpeech = False
     End Sub
 
     ' T4: with comment reading on, a message block starting now, the window in the tray, speaks
@@ -245,8 +248,10 @@ Public Class TimedTests
     <InlineData("dow", "2024/05/16", False)>
     <InlineData("week2", "2024/05/08", True)>
     <InlineData("week2", "2024/05/15", False)>
+    <InlineData("weeks1and3", "2024/05/01", True)>
     <InlineData("first", "2024/05/14", True)>
     <InlineData("first", "2024/05/21", False)>
+    <InlineData("first, another day shown", "2024/05/14", True)>
     <InlineData("none", "2024/05/21", True)>
     Public Sub TaskDayRules(ByVal rule As String, ByVal day As String, ByVal expected As Boolean)
         _WeekdayList.Clear() : _WeekdayList.AddRange({1, 2, 3, 4, 5})
@@ -261,9 +266,11 @@ Public Class TimedTests
             Case "days" : tk._EnbDays = True
             Case "dow", "week2" : tk._EnbDoW = True : tk._DoW.Add(4)
                 If rule = "week2" Then tk._DoW_WeekNum.Add(2)
-            Case "first" : tk._EnbWeekDay = True : tk._EnbDoW = True : tk._Enb1stWeekDay = True
+            Case "weeks1and3" : tk._EnbDoW = True : tk._DoW.Add(4) : tk._DoW_WeekNum.AddRange({1, 3})
+            Case "first", "first, another day shown" : tk._EnbWeekDay = True : tk._EnbDoW = True : tk._Enb1stWeekDay = True
         End Select
-        _SelDt = CDate(day)
+        ' The rules read the day asked about, whatever day the calendar shows.
+        _SelDt = CDate(day).AddDays(If(rule = "first, another day shown", 7, 0))
 
         Assert.Equal(expected, _DtChk(CDate(day), tk))
     End Sub
