@@ -279,6 +279,7 @@ Partial Public Class Form_Graf
             End If
             ' Updated after the reread so the next step compares against the month now shown.
             _PrvMon = _SelDt.Month
+            _PrvYear = _SelDt.Year
 
             '一画面の日付（月)を跨った場合の再表示
             _DtChg()
@@ -307,6 +308,7 @@ Partial Public Class Form_Graf
 
             End If
             _PrvMon = _SelDt.Month
+            _PrvYear = _SelDt.Year
 
             '一画面の日付（月)を跨った場合の再表示
             _DtChg()
@@ -490,10 +492,10 @@ Partial Public Class Form_Graf
                         If _Scd.Count > 0 AndAlso _SelIdx < _Scd.Count Then
                             If CInt(_CbBx_Act_Start.SelectedValue) = 8 Then
                                 'スリープ復旧時間 : 前項目
-                                _UD_Resume.IntTime = _ChgInt(_Scd(_SelIdx)._ActData1.Replace(":", "")) \ 100
+                                _UD_Resume.IntTime = _ChgInt(_Scd(_SelIdx)._ActData1.Replace(":", "")) * 100
                             ElseIf CInt(_CbBx_Act_End.SelectedValue) = 8 Then
                                 'スリープ復旧時間 : 後項目
-                                _UD_Resume.IntTime = _ChgInt(_Scd(_SelIdx)._ActData2.Replace(":", "")) \ 100
+                                _UD_Resume.IntTime = _ChgInt(_Scd(_SelIdx)._ActData2.Replace(":", "")) * 100
                             End If
                         End If
                     End If
