@@ -4,7 +4,7 @@ Public Class Form_Prt
 
     Private Sub Me_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            _controlfp(524319, 16)
+            _controlfp(_MCW_EW, _EM_INVALID)
             _PPC.AutoZoom = True
             _PrtPrvw()
 

@@ -85,10 +85,10 @@ Partial Module Module1
                         _Vart3 = _V1 & "<NUM VAL=" & _V2 & ">" & _V3
                         _Data = _Vart3
                         ' The tag adds 10 characters ("<NUM VAL=" is 9, ">" is 1), so _End_Num +
-                        ' VERTRES lands on the character that ended the digit run, just past the
+                        ' 10 lands on the character that ended the digit run, just past the
                         ' closing ">". Example: "ab12c" becomes "ab<NUM VAL=12>c"; _End_Num was 4
                         ' and the scan resumes at 14, the "c".
-                        _Next_Pos = _End_Num + VERTRES
+                        _Next_Pos = _End_Num + 10
                         _Flg_Num = False
                         Exit For
                     ElseIf _X = _Data.Length - 1 Then
@@ -203,7 +203,7 @@ Partial Module Module1
             _WkInt = CLng("&H" & Hex(_WkR).PadLeft(4, "0") & Hex(_WkL).PadLeft(4, "0"))
             ' True only when waveOutSetVolume returns 0; any other result, or an exception, gives
             ' False.
-            If waveOutSetVolume(0, _WkInt) = 0 Then
+            If waveOutSetVolume(0, _WkInt) = MMSYSERR_NOERROR Then
                 Return True
             End If
         Catch ex As Exception

@@ -343,7 +343,7 @@ Partial Module Module1
                 G.DrawString(_Form_Srch._LV.Items(_Ix).SubItems(3).Text, _Fnt, _Brsh, 110, _L)
 
                 _L += 7
-                If _L >= _HeiMM - VERTRES Then
+                If _L >= _HeiMM - 10 Then
                     e.HasMorePages = True
                     _CarryOvr = False
                     _CurLin += 1 ' 次開始行

@@ -82,10 +82,10 @@ Partial Module Module1
                 ' Day column width in the same units as _WidMM, after the left margin. For
                 ' example, _WidMM 190 gives Int(180 / 7) = 25. The row height uses what is left
                 ' below y 30, split into 6 rows.
-                _dW = Int((_WidMM - VERTRES) / 7)
+                _dW = Int((_WidMM - 10) / 7)
                 _dH = Int((_HeiMM - 30) / _Vline)
 
-                _Gr.FillRectangle(Brushes.LightYellow, New Rectangle(VERTRES, SPI_SETDESKWALLPAPER, _dW * 7, VERTRES))
+                _Gr.FillRectangle(Brushes.LightYellow, New Rectangle(10, 20, _dW * 7, 10))
 
                 _WkStr = ""
                 StrFmt = New StringFormat()
@@ -95,7 +95,7 @@ Partial Module Module1
                     StrFmt.LineAlignment = StringAlignment.Center
 
                     For _j = 0 To 6
-                        _rctf = New RectangleF(VERTRES + _j * _dW, 20, _dW, 10)
+                        _rctf = New RectangleF(10 + _j * _dW, 20, _dW, 10)
                         Select Case _j
                             Case 0
                                 _WkStr = "日"
@@ -145,7 +145,7 @@ Partial Module Module1
                             _j = 6
                         End If
                         _k = Int((_i - 1) / 7)
-                        _rct = New Rectangle(VERTRES + _j * _dW, 30 + _k * _dH, _dW, _dH)
+                        _rct = New Rectangle(10 + _j * _dW, 30 + _k * _dH, _dW, _dH)
                         ' Cells before the 1st and after the last day show the neighbouring
                         ' months' day numbers on a grey fill.
                         If _i <= _rslt Then
@@ -168,26 +168,26 @@ Partial Module Module1
                             _j = 6
                         End If
                         _k = Int((_i - 1) / 7)
-                        _rctf = New RectangleF(VERTRES + _j * _dW, 30 + _k * _dH, _dW, 7)
+                        _rctf = New RectangleF(10 + _j * _dW, 30 + _k * _dH, _dW, 7)
                         _WkStr = _int.ToString
                         Using _DayFnt As New Font("MS UI Gothic", 14, FontStyle.Bold)
                             _Gr.DrawString(_WkStr, _DayFnt, _Brsh, _rctf, StrFmt)
                         End Using
                     Next _i
 
-                    _Gr.DrawLine(NewPen, VERTRES, SPI_SETDESKWALLPAPER, VERTRES + (_dW * 7), SPI_SETDESKWALLPAPER)
+                    _Gr.DrawLine(NewPen, 10, 20, 10 + (_dW * 7), 20)
                     For _i = 0 To 5
-                        _Gr.DrawLine(NewPen, VERTRES, 30 + _i * _dH, VERTRES + (_dW * 7), 30 + _i * _dH)
+                        _Gr.DrawLine(NewPen, 10, 30 + _i * _dH, 10 + (_dW * 7), 30 + _i * _dH)
                     Next _i
                     ' The bottom border spans only two columns, because row 6 holds just cells 36
                     ' and 37.
-                    _Gr.DrawLine(NewPen, VERTRES, 30 + _dH * _Vline, VERTRES + (_dW * 2), 30 + _dH * _Vline)
+                    _Gr.DrawLine(NewPen, 10, 30 + _dH * _Vline, 10 + (_dW * 2), 30 + _dH * _Vline)
                     For _i = 0 To 2
-                        _Gr.DrawLine(NewPen, VERTRES + _i * _dW, SPI_SETDESKWALLPAPER, VERTRES + _i * _dW, 30 + _dH * _Vline)
+                        _Gr.DrawLine(NewPen, 10 + _i * _dW, 20, 10 + _i * _dW, 30 + _dH * _Vline)
                     Next _i
                     ' Columns 3 to 7 stop at the bottom of row 5, since row 6 has no cells there.
                     For _i = 0 To 4
-                        _Gr.DrawLine(NewPen, VERTRES + (_dW * 3) + (_i * _dW), SPI_SETDESKWALLPAPER, VERTRES + (_dW * 3) + _i * _dW, 30 + _dH * 5)
+                        _Gr.DrawLine(NewPen, 10 + (_dW * 3) + (_i * _dW), 20, 10 + (_dW * 3) + _i * _dW, 30 + _dH * 5)
                     Next _i
 
                     ' ----- スケジュール ----- ***********************************************************************************************************************************
@@ -440,7 +440,7 @@ Partial Module Module1
                         If _Ht(_i - 1) <> "" Then
                             ' Starts 6 below the cell top, which clears the 7-high band holding
                             ' the day number.
-                            _rctf = New RectangleF(VERTRES + _j * _dW + 1, 30 + _k * _dH + 6, _dW - 2, _dH - 7)
+                            _rctf = New RectangleF(10 + _j * _dW + 1, 30 + _k * _dH + 6, _dW - 2, _dH - 7)
                             ' Each " <" or " [" becomes a line break, including any that appear
                             ' inside the entry text itself.
                             _WkStr = Trim(_Ht(_i - 1)).Replace(" <", vbCrLf & "<").Replace(" [", vbCrLf & "[")
@@ -457,11 +457,11 @@ Partial Module Module1
                 ' The summary page is the last page.
                 e.HasMorePages = False
 
-                _Iniy = VERTRES
+                _Iniy = 10
                 _Gr.DrawString(_PrtTtlDt1.ToString("yyyy/MM/dd") & "～" & _PrtTtlDt2.ToString("MM/dd"), New Font("MS UI Gothic", 18), _Brsh, 10, _MgnT + 2)
                 _Gr.DrawString(Now.ToString("yy/MM/dd HH:mm:ss"), New Font("MS UI Gothic", 12), _Brsh, _PASz.Width - 40, _MgnT + 5)
 
-                _Iniy = SPI_SETDESKWALLPAPER
+                _Iniy = 20
                 StrFmt = New StringFormat()
                 Try
                     StrFmt.Alignment = StringAlignment.Far
@@ -470,7 +470,7 @@ Partial Module Module1
                     ' Categories with a blank name get no row.
                     For _i = 0 To 19
                         If Trim(_Item(_i)._ItemName) <> "" Then
-                            _Iniy += VERTRES
+                            _Iniy += 10
 
                             ' Only schema version 7 carries auxiliary data, so only there is its
                             ' caption added to the label.
@@ -508,7 +508,7 @@ Partial Module Module1
                             End If
                         End If
                     Next
-                    _Iniy += VERTRES
+                    _Iniy += 10
 
                     _Gr.DrawString("合計", New Font("MS UI Gothic", 12), _Brsh, 40, _Iniy)
                     _LIBNM = _TtlCnt.ToString("#0") & "件 "

@@ -31,9 +31,9 @@ Partial Module Module1
             If _Form_Prt._RB_V.Checked Then
                 ' The chart is a square of 80% of the short side. For a width of 827 that is
                 ' CInt(661.6) = 662.
-                gr.DrawImage(_BMP, _MgnL, _MgnT + VERTRES, CInt(_PASz.Width * 0.8), CInt(_PASz.Width * 0.8))
+                gr.DrawImage(_BMP, _MgnL, _MgnT + 10, CInt(_PASz.Width * 0.8), CInt(_PASz.Width * 0.8))
             Else
-                gr.DrawImage(_BMP, _MgnL, _MgnT + VERTRES, CInt(_PASz.Height * 0.8), CInt(_PASz.Height * 0.8))
+                gr.DrawImage(_BMP, _MgnL, _MgnT + 10, CInt(_PASz.Height * 0.8), CInt(_PASz.Height * 0.8))
             End If
 
             '項目別
@@ -118,7 +118,7 @@ Partial Module Module1
 
                             ' The 1.06 to 1.09 factors leave a gap between cells, and the vertical
                             ' gap also holds the caption.
-                            _H = CInt((_1Row - 1) * _W * 1.06) + _MgnL + VERTRES
+                            _H = CInt((_1Row - 1) * _W * 1.06) + _MgnL + 10
                             _V = CInt((_2Col - 1) * _W * 1.07) + CInt(_PASz.Width * 0.8) + _MgnT + 25
                         Else
                             _2Col = Int(_2Row / 2) + 1
@@ -239,7 +239,7 @@ Partial Module Module1
 
                 '今日
                 Dim _BMP As Bitmap = _GrafPrt()
-                _PrtGr.DrawImage(_BMP, 0, VERTRES, 480, 480)
+                _PrtGr.DrawImage(_BMP, 0, 10, 480, 480)
 
                 ' Only one mode label is shown. Chase mode wins over the previous-day mix, which
                 ' wins over the next-day mix.
@@ -265,12 +265,12 @@ Partial Module Module1
                         _WkItem = _Item(i)
                         If _WkItem._ItemEnb Then
                             _Row += 1
-                            ' Legend rows are _EM_INVALID (16) px apart from y 42. Enabled items
+                            ' Legend rows are 16 px apart from y 42. Enabled items
                             ' up to row index 20 (y 362) stay above the "タスク/予定" heading at y 374.
-                            r = New Rectangle(465, (_Row * _EM_INVALID) + 42, 9, 9)
+                            r = New Rectangle(465, (_Row * 16) + 42, 9, 9)
                             _PrtGr.DrawRectangle(New Pen(Color.Black), r)
                             _PrtGr.FillRectangle(New SolidBrush(Color.FromName(_WkItem._ItemBCol)), r)
-                            _PrtGr.DrawString(_WkItem._ItemName, New Font("MS UI Gothic", 9), Brushes.Black, 480, (_Row * _EM_INVALID) + 40)
+                            _PrtGr.DrawString(_WkItem._ItemName, New Font("MS UI Gothic", 9), Brushes.Black, 480, (_Row * 16) + 40)
                         End If
                     Next
                 End If
@@ -280,35 +280,35 @@ Partial Module Module1
                 _PrtGr.DrawString("タスク/予定", New Font("MS UI Gothic", 9), Brushes.DimGray, 465, 374)
 
                 For i As Integer = 0 To 8
-                    r = New Rectangle(450, (i * _EM_INVALID) + 390, 9, 9)
+                    r = New Rectangle(450, (i * 16) + 390, 9, 9)
                     Select Case i
                         Case 0
                             _PrtGr.FillEllipse(Brushes.Red, r)
-                            _PrtGr.DrawString("アラーム", New Font("MS UI Gothic", 9), Brushes.Black, 465, (i * _EM_INVALID) + 390)
+                            _PrtGr.DrawString("アラーム", New Font("MS UI Gothic", 9), Brushes.Black, 465, (i * 16) + 390)
                         Case 1
                             _PrtGr.FillEllipse(Brushes.RoyalBlue, r)
-                            _PrtGr.DrawString("MP3", New Font("MS UI Gothic", 9), Brushes.Black, 465, (i * _EM_INVALID) + 390)
+                            _PrtGr.DrawString("MP3", New Font("MS UI Gothic", 9), Brushes.Black, 465, (i * 16) + 390)
                         Case 2
                             _PrtGr.FillEllipse(Brushes.Black, r)
-                            _PrtGr.DrawString("ファイル", New Font("MS UI Gothic", 9), Brushes.Black, 465, (i * _EM_INVALID) + 390)
+                            _PrtGr.DrawString("ファイル", New Font("MS UI Gothic", 9), Brushes.Black, 465, (i * 16) + 390)
                         Case 3
                             _PrtGr.FillEllipse(Brushes.Yellow, r)
-                            _PrtGr.DrawString("メッセージ", New Font("MS UI Gothic", 9), Brushes.Black, 465, (i * _EM_INVALID) + 390)
+                            _PrtGr.DrawString("メッセージ", New Font("MS UI Gothic", 9), Brushes.Black, 465, (i * 16) + 390)
                         Case 4
                             _PrtGr.FillEllipse(Brushes.White, r)
-                            _PrtGr.DrawString("シャットダウン", New Font("MS UI Gothic", 9), Brushes.Black, 465, (i * _EM_INVALID) + 390)
+                            _PrtGr.DrawString("シャットダウン", New Font("MS UI Gothic", 9), Brushes.Black, 465, (i * 16) + 390)
                         Case 5
                             _PrtGr.FillEllipse(Brushes.Violet, r)
-                            _PrtGr.DrawString("再起動", New Font("MS UI Gothic", 9), Brushes.Black, 465, (i * _EM_INVALID) + 390)
+                            _PrtGr.DrawString("再起動", New Font("MS UI Gothic", 9), Brushes.Black, 465, (i * 16) + 390)
                         Case 6
                             _PrtGr.FillEllipse(Brushes.Tomato, r)
-                            _PrtGr.DrawString("－/予告", New Font("MS UI Gothic", 9), Brushes.Black, 465, (i * _EM_INVALID) + 390)
+                            _PrtGr.DrawString("－/予告", New Font("MS UI Gothic", 9), Brushes.Black, 465, (i * 16) + 390)
                         Case 7
                             _PrtGr.FillEllipse(Brushes.Tan, r)
-                            _PrtGr.DrawString("スリープ", New Font("MS UI Gothic", 9), Brushes.Black, 465, (i * _EM_INVALID) + 390)
+                            _PrtGr.DrawString("スリープ", New Font("MS UI Gothic", 9), Brushes.Black, 465, (i * 16) + 390)
                         Case 8
                             _PrtGr.FillEllipse(Brushes.SpringGreen, r)
-                            _PrtGr.DrawString("スリープ(復帰)", New Font("MS UI Gothic", 9), Brushes.Black, 465, (i * _EM_INVALID) + 390)
+                            _PrtGr.DrawString("スリープ(復帰)", New Font("MS UI Gothic", 9), Brushes.Black, 465, (i * 16) + 390)
                     End Select
                 Next
 
@@ -317,7 +317,7 @@ Partial Module Module1
                 If _WkMemo <> "" Then
                     ' The text is clipped to this rectangle, but the bitmap is only 600 px tall,
                     ' so just y 495 to 600 is visible.
-                    _PrtGr.DrawString(_WkMemo, New Font("MS UI Gothic", 16), Brushes.Black, New Rectangle(10, VERTRES + 485, 530, 280))
+                    _PrtGr.DrawString(_WkMemo, New Font("MS UI Gothic", 16), Brushes.Black, New Rectangle(10, 495, 530, 280))
                 End If
 
                 '写真グリッド

@@ -85,9 +85,9 @@ Module Module1
             End If
             '-------------------------------------------------------------------------------
             _MyPar = New System.Text.StringBuilder(_File)
-            ' fuWinIni 3 combines update-ini-file (1) and send-change (2), so the setting persists
-            ' and open windows are notified.
-            SystemParametersInfo(SPI_SETDESKWALLPAPER, 0, _MyPar, 3)
+            ' fuWinIni combines update-ini-file and send-change, so the setting persists and open
+            ' windows are notified.
+            SystemParametersInfo(SPI_SETDESKWALLPAPER, 0, _MyPar, SPIF_UPDATEINIFILE Or SPIF_SENDWININICHANGE)
             '-------------------------------------------------------------------------------
         Catch ex As Exception
             _LogOut(ex)
@@ -298,7 +298,7 @@ Module Module1
             System.Threading.Monitor.Exit(_LockSleep1)
 
             '待機
-            WaitForSingleObject(_HTimer, &HFFFFFFFF)
+            WaitForSingleObject(_HTimer, INFINITE)
 
         Catch ex As Exception
             _LogOut(ex)
@@ -375,8 +375,8 @@ Module Module1
                 ' Only pieces of exactly four characters are kept. An empty leading piece, or a
                 ' piece with literal text after the hex digits, is dropped whole.
                 If Line.Length = 4 Then
-                    ' _EM_INVALID is &H10, so this parses each piece as base 16.
-                    Dim intAsc As Integer = Convert.ToInt32(Line, _EM_INVALID)
+                    ' Each piece is parsed as base 16.
+                    Dim intAsc As Integer = Convert.ToInt32(Line, 16)
                     Dim chara As String = ChrW(intAsc)
                     _TmpJson = _TmpJson & chara
                 End If

@@ -31,8 +31,8 @@ Partial Module Module1
             Array.Copy(ArrColor, ArrColorADD, ArrColor.Length)
             Dim colColumn_BC As New DataGridViewComboBoxColumn()
             Dim colColumn_FC As New DataGridViewComboBoxColumn()
-            colColumn_BC.MaxDropDownItems = VERTRES * 2
-            colColumn_FC.MaxDropDownItems = VERTRES * 2
+            colColumn_BC.MaxDropDownItems = 20
+            colColumn_FC.MaxDropDownItems = 20
             Dim _Idx As Integer
             For _Idx = 0 To ArrColorADD.Length - 1
                 colColumn_BC.Items.Add(ArrColorADD(_Idx).ToString)
@@ -180,7 +180,7 @@ Partial Module Module1
                     ' Writes exactly 20 rows, row 0 as item 1 through row 19 as item 20. If the
                     ' grid has fewer rows, the exception stops the loop. Each update commits on
                     ' its own, so rows already written stay changed.
-                    For _i1 As Integer = 0 To VERTRES * 2 - 1
+                    For _i1 As Integer = 0 To 19
                         _Sqcm.Parameters.Clear()
                         'ItemName,ItemColor,ItemForeColor,ItemEnable,ItemKana 
 
@@ -231,7 +231,7 @@ Partial Module Module1
                 _RqIcon = False
             End If
             If _RqIcon = True Then
-                For _i As Integer = 1 To VERTRES * 2
+                For _i As Integer = 1 To 20
                     _WkSelBtn = _GetCtrlA("_TglB_" + _i.ToString("00"))
                     ' Buttons past _VldItemCnt lose their image. A .png wins over a .jpg, and with
                     ' neither file present the button keeps whatever image it had.
@@ -295,7 +295,7 @@ Partial Module Module1
                         DtMD = Trim(_Str_H1.Substring(_Str_H1.IndexOf(" ") + 1))
                         ' The date must be exactly 10 characters, so "2021/1/1" is skipped and
                         ' "2021/01/01" is kept.
-                        If _Str_H2 = "" OrElse Not _Str_H2.Length = VERTRES Then Continue Do
+                        If _Str_H2 = "" OrElse Not _Str_H2.Length = 10 Then Continue Do
                         ' "2021/01/01" becomes 20210101, the same key format _Read_HoliD_DB
                         ' builds.
                         _Dt1 = CInt(_Str_H2.Replace("/", ""))  '201204
@@ -397,13 +397,13 @@ Partial Module Module1
             For _i1 As Integer = 0 To a.Length - 1
                 Dim _S1 As String = a(_i1)
                 If Trim(_S1) = "" Then Continue For
-                If _S1.Length <= VERTRES OrElse _S1.Substring(0, VERTRES).Contains(" ") Then Continue For
+                If _S1.Length <= 10 OrElse _S1.Substring(0, 10).Contains(" ") Then Continue For
                 ' The first 10 characters are the date, and the name starts after one separator
                 ' character. A line shorter than 11 characters or whose date part holds a space
                 ' is skipped, as the read skips it. An unparsable date throws, and lines already
                 ' inserted stay.
-                _Dt1 = DateValue(_S1.Substring(0, VERTRES))
-                _name = _S1.Substring(VERTRES + 1)
+                _Dt1 = DateValue(_S1.Substring(0, 10))
+                _name = _S1.Substring(11)
                 ' A new connection per line, with no transaction, so each insert commits alone.
                 Using _SqCn As New SQLiteConnection(_DBStr)
                     Using _Sqcm As New SQLiteCommand

@@ -39,7 +39,7 @@ Partial Module Module1
 
                     'SQLを出力するなら
                     If _DBVer >= 7 AndAlso _RqOutSQL = True Then
-                        ReDim _Strc1(VERTRES)
+                        ReDim _Strc1(10)
                         _Strc1(0) = "Insert Into メモデータ (開始日,終了日,メモNo,メモ,データ) Values('"
                         _Strc1(1) = _Date1.ToString("yyyy-MM-dd HH:mm:ss")
                         _Strc1(2) = "','"

@@ -207,8 +207,8 @@ Partial Module Module1
                     If _RqChase Then  '追跡時刻 > 時分針
                         Dim XX = Now.AddHours(_ChaseSplit * -1)
                         St = _Min2Deg(_IntTimeS2Min(CInt(XX.ToString("HHmm")))) - 90
-                        Dim x1 As Integer = _Gx + _R + CInt(Math.Cos(St / (180 / Math.PI)) * (VERTRES * 6))
-                        Dim y1 As Integer = _GY + _R + CInt(Math.Sin(St / (180 / Math.PI)) * (VERTRES * 6))
+                        Dim x1 As Integer = _Gx + _R + CInt(Math.Cos(St / (180 / Math.PI)) * 60)
+                        Dim y1 As Integer = _GY + _R + CInt(Math.Sin(St / (180 / Math.PI)) * 60)
                         Dim x2 As Integer = _Gx + _R + CInt(Math.Cos(St / (180 / Math.PI)) * _R)
                         Dim y2 As Integer = _GY + _R + CInt(Math.Sin(St / (180 / Math.PI)) * _R)
                         _Graph.DrawLine(_Pen3, x1, y1, x2, y2)
@@ -218,20 +218,20 @@ Partial Module Module1
                         ' While any shift flag is set, the thick divider is drawn at the bottom of
                         ' the dial instead of the top.
                         If _ShiftedNxt OrElse _ShiftedPrv OrElse _FrcShiftPrv OrElse _FrcShiftNxt Then
-                            _Graph.DrawLine(_Pen3, _Gx + _R, _GY + (_R * 2) + 5, _Gx + _R, _GY + _R + (VERTRES * 6))
-                            _Graph.DrawLine(_PenD, _Gx + _R, _GY + (_R * 2) + 5, _Gx + _R, _GY + _R + (VERTRES * 6))
+                            _Graph.DrawLine(_Pen3, _Gx + _R, _GY + (_R * 2) + 5, _Gx + _R, _GY + _R + 60)
+                            _Graph.DrawLine(_PenD, _Gx + _R, _GY + (_R * 2) + 5, _Gx + _R, _GY + _R + 60)
 
                         Else
-                            _Graph.DrawLine(_Pen3, _Gx + _R, _GY - 5, _Gx + _R, _GY + _R - (VERTRES * 6))
-                            _Graph.DrawLine(_PenD, _Gx + _R, _GY - 5, _Gx + _R, _GY + _R - (VERTRES * 6))
+                            _Graph.DrawLine(_Pen3, _Gx + _R, _GY - 5, _Gx + _R, _GY + _R - 60)
+                            _Graph.DrawLine(_PenD, _Gx + _R, _GY - 5, _Gx + _R, _GY + _R - 60)
                         End If
                     End If
                     ' The dotted current-time hand is drawn whatever date is selected. Only the
                     ' rim marker below depends on today.
                     Dim XY = Now
                     St = _Min2Deg(_IntTimeS2Min(CInt(XY.ToString("HHmm")))) - 90
-                    Dim x11 As Integer = _Gx + _R + CInt(Math.Cos(St / (180 / Math.PI)) * (VERTRES * 6))
-                    Dim y11 As Integer = _GY + _R + CInt(Math.Sin(St / (180 / Math.PI)) * (VERTRES * 6))
+                    Dim x11 As Integer = _Gx + _R + CInt(Math.Cos(St / (180 / Math.PI)) * 60)
+                    Dim y11 As Integer = _GY + _R + CInt(Math.Sin(St / (180 / Math.PI)) * 60)
                     Dim x21 As Integer = _Gx + _R + CInt(Math.Cos(St / (180 / Math.PI)) * (_R - 2))
                     Dim y21 As Integer = _GY + _R + CInt(Math.Sin(St / (180 / Math.PI)) * (_R - 2))
                     Using _Pen30 As New Pen(Color.Blue)
@@ -242,9 +242,8 @@ Partial Module Module1
                         St = _Min2Deg((Now.Hour * 60) + Now.Minute) - 90
                         Dim DX As Integer = _Gx + _R + CInt(Math.Cos(St / (180 / Math.PI)) * _R)
                         Dim DY As Integer = _GY + _R + CInt(Math.Sin(St / (180 / Math.PI)) * _R)
-                        ' The offset of 5 centres the ring only because VERTRES is 10. Changing
-                        ' VERTRES alone shifts the marker off the time point.
-                        _Graph.DrawEllipse(_PenR, DX - 5, DY - 5, VERTRES, VERTRES)
+                        ' The offset of 5 centres the 10 px ring on the time point.
+                        _Graph.DrawEllipse(_PenR, DX - 5, DY - 5, 10, 10)
                         _Graph.DrawEllipse(_Pen2, DX - 2, DY - 2, 4, 4)
                     End If
 
@@ -253,21 +252,21 @@ Partial Module Module1
                         ' The inner disk is painted after the dashed centre line and the hands, so
                         ' it covers their inner parts. The labels get the same back colour so they
                         ' blend into the disk.
-                        _Graph.FillEllipse(Brushes.Aquamarine, _Gx + _R - (VERTRES * 6), _GY + _R - (VERTRES * 6), VERTRES * 12, VERTRES * 12)
+                        _Graph.FillEllipse(Brushes.Aquamarine, _Gx + _R - 60, _GY + _R - 60, 120, 120)
                         _Form_Graf._L_DateDisp.BackColor = Color.Aquamarine
                         _Form_Graf._L_Sec.BackColor = Color.Aquamarine
                         _Form_Graf._L_TimeDisp.BackColor = Color.Aquamarine
                         _Form_Graf._L_WkDDisp.BackColor = Color.Aquamarine
                         _Form_Graf._L_Year.BackColor = Color.Aquamarine
                     Else
-                        _Graph.FillEllipse(Brushes.LemonChiffon, _Gx + _R - (VERTRES * 6), _GY + _R - (VERTRES * 6), VERTRES * 12, VERTRES * 12)
+                        _Graph.FillEllipse(Brushes.LemonChiffon, _Gx + _R - 60, _GY + _R - 60, 120, 120)
                         _Form_Graf._L_DateDisp.BackColor = Color.LemonChiffon
                         _Form_Graf._L_Sec.BackColor = Color.LemonChiffon
                         _Form_Graf._L_TimeDisp.BackColor = Color.LemonChiffon
                         _Form_Graf._L_WkDDisp.BackColor = Color.LemonChiffon
                         _Form_Graf._L_Year.BackColor = Color.LemonChiffon
                     End If
-                    _Graph.DrawEllipse(_Pen, _Gx + _R - (VERTRES * 6), _GY + _R - (VERTRES * 6), VERTRES * 12, VERTRES * 12)
+                    _Graph.DrawEllipse(_Pen, _Gx + _R - 60, _GY + _R - 60, 120, 120)
 
                     ' Comments are drawn last so their text lies over the pies, icons, hands and
                     ' inner disk.
@@ -344,8 +343,8 @@ Partial Module Module1
                                 ' or move mode is also set.
                                 If _OnTEdge = False Then
                                     _Dg = _Min2Deg(_DtTm2Min(_VStartDtTm1)) - 90
-                                    St = _Gx + _R + CInt(Math.Cos(_Dg / (180 / Math.PI)) * (VERTRES * 6))
-                                    Ed = _GY + _R + CInt(Math.Sin(_Dg / (180 / Math.PI)) * (VERTRES * 6))
+                                    St = _Gx + _R + CInt(Math.Cos(_Dg / (180 / Math.PI)) * 60)
+                                    Ed = _GY + _R + CInt(Math.Sin(_Dg / (180 / Math.PI)) * 60)
                                     St2 = _Gx + _R + CInt(Math.Cos(_Dg / (180 / Math.PI)) * _R)
                                     Ed2 = _GY + _R + CInt(Math.Sin(_Dg / (180 / Math.PI)) * _R)
                                     _Graph.DrawLine(_Pen5, St, Ed, St2, Ed2)
@@ -355,8 +354,8 @@ Partial Module Module1
                             ' fixed.
                             If (_InAddMode AndAlso _InStartTime = False) OrElse _OnTEdge OrElse _InTimeMove Then
                                 _Dg = _Min2Deg(_DtTm2Min(_VEndDtTm1)) - 90
-                                St = _Gx + _R + CInt(Math.Cos(_Dg / (180 / Math.PI)) * (VERTRES * 6))
-                                Ed = _GY + _R + CInt(Math.Sin(_Dg / (180 / Math.PI)) * (VERTRES * 6))
+                                St = _Gx + _R + CInt(Math.Cos(_Dg / (180 / Math.PI)) * 60)
+                                Ed = _GY + _R + CInt(Math.Sin(_Dg / (180 / Math.PI)) * 60)
                                 St2 = _Gx + _R + CInt(Math.Cos(_Dg / (180 / Math.PI)) * _R)
                                 Ed2 = _GY + _R + CInt(Math.Sin(_Dg / (180 / Math.PI)) * _R)
                                 _Graph.DrawLine(_Pen5, St, Ed, St2, Ed2)

@@ -215,7 +215,7 @@ Partial Module Module1
 #Enable Warning CC0022 ' Should dispose object
                     PnK.DashStyle = System.Drawing.Drawing2D.DashStyle.Dash
                     ' Dashed reference line from 5 px above the top rim down to the centre.
-                    G.DrawLine(PnK, Gx + Gr, Gy - VERTRES \ 2, Gx + Gr, Gy + Gr)
+                    G.DrawLine(PnK, Gx + Gr, Gy - 5, Gx + Gr, Gy + Gr)
                     PnK.Dispose()
 
                     ' In chase mode this marker points at the window start, DtChase1, and runs
@@ -239,11 +239,11 @@ Partial Module Module1
                         If _ShiftedNxt = False AndAlso _ShiftedPrv = False AndAlso _
                                                        _FrcShiftPrv = False AndAlso _
                                                        _FrcShiftNxt = False Then
-                            G.DrawLine(PnRY, Gx + Gr, Gy - VERTRES \ 2, Gx + Gr, Gy + Gr - 60)
-                            G.DrawLine(PnCh1, Gx + Gr, Gy - VERTRES \ 2, Gx + Gr, Gy + Gr - 60)
+                            G.DrawLine(PnRY, Gx + Gr, Gy - 5, Gx + Gr, Gy + Gr - 60)
+                            G.DrawLine(PnCh1, Gx + Gr, Gy - 5, Gx + Gr, Gy + Gr - 60)
                         Else
-                            G.DrawLine(PnRY, Gx + Gr, Gy + Gr * 2 + VERTRES \ 2, Gx + Gr, Gy + Gr + 120)
-                            G.DrawLine(PnCh1, Gx + Gr, Gy + Gr * 2 + VERTRES \ 2, Gx + Gr, Gy + Gr + 120)
+                            G.DrawLine(PnRY, Gx + Gr, Gy + Gr * 2 + 5, Gx + Gr, Gy + Gr + 120)
+                            G.DrawLine(PnCh1, Gx + Gr, Gy + Gr * 2 + 5, Gx + Gr, Gy + Gr + 120)
                         End If
                     End If
 
@@ -272,7 +272,7 @@ Partial Module Module1
 
                         Cx = Gx + Gr + CInt(Cos(Deg2 / 57.29577951308232) * Gr)
                         Cy = Gy + Gr + CInt(Sin(Deg2 / 57.29577951308232) * Gr)
-                        G.DrawEllipse(PnR, Cx - VERTRES \ 2, Cy - VERTRES \ 2, VERTRES, VERTRES)
+                        G.DrawEllipse(PnR, Cx - 5, Cy - 5, 10, 10)
                         G.DrawEllipse(PnY, Cx - 2, Cy - 2, 4, 4)
                     End If
 

@@ -27,25 +27,25 @@ Partial Module Module1
                 ' A _Type outside 0 to 8 gets no fill, only the black outline.
                 Select Case _Type
                     Case 0
-                        _G.FillEllipse(Brushes.Red, _CX, _CY, VERTRES, VERTRES)
+                        _G.FillEllipse(Brushes.Red, _CX, _CY, 10, 10)
                     Case 1
-                        _G.FillEllipse(Brushes.RoyalBlue, _CX, _CY, VERTRES, VERTRES)
+                        _G.FillEllipse(Brushes.RoyalBlue, _CX, _CY, 10, 10)
                     Case 2
-                        _G.FillEllipse(Brushes.Black, _CX, _CY, VERTRES, VERTRES)
+                        _G.FillEllipse(Brushes.Black, _CX, _CY, 10, 10)
                     Case 3
-                        _G.FillEllipse(Brushes.Yellow, _CX, _CY, VERTRES, VERTRES)
+                        _G.FillEllipse(Brushes.Yellow, _CX, _CY, 10, 10)
                     Case 4
-                        _G.FillEllipse(Brushes.White, _CX, _CY, VERTRES, VERTRES)
+                        _G.FillEllipse(Brushes.White, _CX, _CY, 10, 10)
                     Case 5
-                        _G.FillEllipse(Brushes.Violet, _CX, _CY, VERTRES, VERTRES)
+                        _G.FillEllipse(Brushes.Violet, _CX, _CY, 10, 10)
                     Case 6
-                        _G.FillEllipse(Brushes.Tomato, _CX, _CY, VERTRES, VERTRES)
+                        _G.FillEllipse(Brushes.Tomato, _CX, _CY, 10, 10)
                     Case 7
-                        _G.FillEllipse(Brushes.Tan, _CX, _CY, VERTRES, VERTRES)
+                        _G.FillEllipse(Brushes.Tan, _CX, _CY, 10, 10)
                     Case 8
-                        _G.FillEllipse(Brushes.SpringGreen, _CX, _CY, VERTRES, VERTRES)
+                        _G.FillEllipse(Brushes.SpringGreen, _CX, _CY, 10, 10)
                 End Select
-                _G.DrawEllipse(_PN, _CX, _CY, VERTRES, VERTRES)
+                _G.DrawEllipse(_PN, _CX, _CY, 10, 10)
             Finally
                 If _PN IsNot Nothing Then
                     _PN.Dispose()
@@ -72,28 +72,28 @@ Partial Module Module1
             ' The outline is drawn before the fill, so the fill covers its inner half. A type with
             ' no case stays a hollow grey ring.
             Using _PN As New Pen(Color.DimGray, 2)
-                _G.DrawEllipse(_PN, _CX, _CY, VERTRES, VERTRES)
+                _G.DrawEllipse(_PN, _CX, _CY, 10, 10)
             End Using
 
             Select Case _Type
                 Case 1
-                    _G.FillEllipse(Brushes.RoyalBlue, _CX, _CY, VERTRES, VERTRES)
+                    _G.FillEllipse(Brushes.RoyalBlue, _CX, _CY, 10, 10)
                 Case 2
-                    _G.FillEllipse(Brushes.Black, _CX, _CY, VERTRES, VERTRES)
+                    _G.FillEllipse(Brushes.Black, _CX, _CY, 10, 10)
                 Case 3
-                    _G.FillEllipse(Brushes.Yellow, _CX, _CY, VERTRES, VERTRES)
+                    _G.FillEllipse(Brushes.Yellow, _CX, _CY, 10, 10)
                 Case 4
-                    _G.FillEllipse(Brushes.White, _CX, _CY, VERTRES, VERTRES)
+                    _G.FillEllipse(Brushes.White, _CX, _CY, 10, 10)
                 Case 5
-                    _G.FillEllipse(Brushes.Violet, _CX, _CY, VERTRES, VERTRES)
+                    _G.FillEllipse(Brushes.Violet, _CX, _CY, 10, 10)
                 Case 6
-                    _G.FillEllipse(Brushes.Tomato, _CX, _CY, VERTRES, VERTRES)
+                    _G.FillEllipse(Brushes.Tomato, _CX, _CY, 10, 10)
                 Case 7
-                    _G.FillEllipse(Brushes.Tan, _CX, _CY, VERTRES, VERTRES)
+                    _G.FillEllipse(Brushes.Tan, _CX, _CY, 10, 10)
                 Case 8
-                    _G.FillEllipse(Brushes.SpringGreen, _CX, _CY, VERTRES, VERTRES)
+                    _G.FillEllipse(Brushes.SpringGreen, _CX, _CY, 10, 10)
                 Case 9
-                    _G.FillEllipse(Brushes.Red, _CX, _CY, VERTRES, VERTRES)
+                    _G.FillEllipse(Brushes.Red, _CX, _CY, 10, 10)
             End Select
 
         Catch ex As Exception
@@ -291,30 +291,30 @@ Partial Module Module1
             Else
                 _Deg = _Min2Deg(_IntTimeS2Min(_Time)) - 3
             End If
-            _CX = CInt(Int(_X + _IR + (_IR - SPI_SETDESKWALLPAPER) * Math.Sin(_Deg / 180 * Math.PI))) - VERTRES
-            _CY = CInt(Int(_Y + _IR - (_IR - SPI_SETDESKWALLPAPER) * Math.Cos(_Deg / 180 * Math.PI))) - VERTRES
+            _CX = CInt(Int(_X + _IR + (_IR - 20) * Math.Sin(_Deg / 180 * Math.PI))) - 10
+            _CY = CInt(Int(_Y + _IR - (_IR - 20) * Math.Cos(_Deg / 180 * Math.PI))) - 10
             Select Case _Type
                 Case 0
-                    _G.FillEllipse(Brushes.Red, _CX, _CY, SPI_SETDESKWALLPAPER, SPI_SETDESKWALLPAPER)
+                    _G.FillEllipse(Brushes.Red, _CX, _CY, 20, 20)
                 Case 1
-                    _G.FillEllipse(Brushes.RoyalBlue, _CX, _CY, SPI_SETDESKWALLPAPER, SPI_SETDESKWALLPAPER)
+                    _G.FillEllipse(Brushes.RoyalBlue, _CX, _CY, 20, 20)
                 Case 2
-                    _G.FillEllipse(Brushes.Black, _CX, _CY, SPI_SETDESKWALLPAPER, SPI_SETDESKWALLPAPER)
+                    _G.FillEllipse(Brushes.Black, _CX, _CY, 20, 20)
                 Case 3
-                    _G.FillEllipse(Brushes.Yellow, _CX, _CY, SPI_SETDESKWALLPAPER, SPI_SETDESKWALLPAPER)
+                    _G.FillEllipse(Brushes.Yellow, _CX, _CY, 20, 20)
                 Case 4
-                    _G.FillEllipse(Brushes.White, _CX, _CY, SPI_SETDESKWALLPAPER, SPI_SETDESKWALLPAPER)
+                    _G.FillEllipse(Brushes.White, _CX, _CY, 20, 20)
                 Case 5
-                    _G.FillEllipse(Brushes.Violet, _CX, _CY, SPI_SETDESKWALLPAPER, SPI_SETDESKWALLPAPER)
+                    _G.FillEllipse(Brushes.Violet, _CX, _CY, 20, 20)
                 Case 6
-                    _G.FillEllipse(Brushes.Tomato, _CX, _CY, SPI_SETDESKWALLPAPER, SPI_SETDESKWALLPAPER)
+                    _G.FillEllipse(Brushes.Tomato, _CX, _CY, 20, 20)
                 Case 7
-                    _G.FillEllipse(Brushes.Tan, _CX, _CY, SPI_SETDESKWALLPAPER, SPI_SETDESKWALLPAPER)
+                    _G.FillEllipse(Brushes.Tan, _CX, _CY, 20, 20)
                 Case 8
-                    _G.FillEllipse(Brushes.SpringGreen, _CX, _CY, SPI_SETDESKWALLPAPER, SPI_SETDESKWALLPAPER)
+                    _G.FillEllipse(Brushes.SpringGreen, _CX, _CY, 20, 20)
             End Select
             Using _PN As New Pen(Color.Black, 2)
-                _G.DrawEllipse(_PN, _CX, _CY, SPI_SETDESKWALLPAPER, SPI_SETDESKWALLPAPER)
+                _G.DrawEllipse(_PN, _CX, _CY, 20, 20)
             End Using
         Catch ex As Exception
             _LogOut(ex)
@@ -337,32 +337,32 @@ Partial Module Module1
             _Y = 60
 
             _Deg = _Min2Deg(_IntTimeS2Min(_Time))
-            _CX = CInt(Int(_X + _IR + (_IR + 17) * Math.Sin(_Deg / 180 * Math.PI))) - VERTRES
-            _CY = CInt(Int(_Y + _IR - (_IR + 17) * Math.Cos(_Deg / 180 * Math.PI))) - VERTRES
+            _CX = CInt(Int(_X + _IR + (_IR + 17) * Math.Sin(_Deg / 180 * Math.PI))) - 10
+            _CY = CInt(Int(_Y + _IR - (_IR + 17) * Math.Cos(_Deg / 180 * Math.PI))) - 10
 
             Using _PN As New Pen(Color.DimGray, 2)
-                _G.DrawEllipse(_PN, _CX, _CY, SPI_SETDESKWALLPAPER, SPI_SETDESKWALLPAPER)
+                _G.DrawEllipse(_PN, _CX, _CY, 20, 20)
             End Using
 
             Select Case _Type
                 Case 1
-                    _G.FillEllipse(Brushes.RoyalBlue, _CX, _CY, SPI_SETDESKWALLPAPER, SPI_SETDESKWALLPAPER)
+                    _G.FillEllipse(Brushes.RoyalBlue, _CX, _CY, 20, 20)
                 Case 2
-                    _G.FillEllipse(Brushes.Black, _CX, _CY, SPI_SETDESKWALLPAPER, SPI_SETDESKWALLPAPER)
+                    _G.FillEllipse(Brushes.Black, _CX, _CY, 20, 20)
                 Case 3
-                    _G.FillEllipse(Brushes.Yellow, _CX, _CY, SPI_SETDESKWALLPAPER, SPI_SETDESKWALLPAPER)
+                    _G.FillEllipse(Brushes.Yellow, _CX, _CY, 20, 20)
                 Case 4
-                    _G.FillEllipse(Brushes.White, _CX, _CY, SPI_SETDESKWALLPAPER, SPI_SETDESKWALLPAPER)
+                    _G.FillEllipse(Brushes.White, _CX, _CY, 20, 20)
                 Case 5
-                    _G.FillEllipse(Brushes.Violet, _CX, _CY, SPI_SETDESKWALLPAPER, SPI_SETDESKWALLPAPER)
+                    _G.FillEllipse(Brushes.Violet, _CX, _CY, 20, 20)
                 Case 6
-                    _G.FillEllipse(Brushes.Tomato, _CX, _CY, SPI_SETDESKWALLPAPER, SPI_SETDESKWALLPAPER)
+                    _G.FillEllipse(Brushes.Tomato, _CX, _CY, 20, 20)
                 Case 7
-                    _G.FillEllipse(Brushes.Tan, _CX, _CY, SPI_SETDESKWALLPAPER, SPI_SETDESKWALLPAPER)
+                    _G.FillEllipse(Brushes.Tan, _CX, _CY, 20, 20)
                 Case 8
-                    _G.FillEllipse(Brushes.SpringGreen, _CX, _CY, SPI_SETDESKWALLPAPER, SPI_SETDESKWALLPAPER)
+                    _G.FillEllipse(Brushes.SpringGreen, _CX, _CY, 20, 20)
                 Case 9
-                    _G.FillEllipse(Brushes.Red, _CX, _CY, SPI_SETDESKWALLPAPER, SPI_SETDESKWALLPAPER)
+                    _G.FillEllipse(Brushes.Red, _CX, _CY, 20, 20)
             End Select
 
         Catch ex As Exception
