@@ -88,66 +88,63 @@ Partial Module Module1
                 ' Every row is inserted through one shared transaction. An exception midway
                 ' rolls back the earlier rows and skips the status text and screen refresh
                 ' below.
-                Using _Cnct As New SQLiteConnection(_DBStr)
-                    Using _Cmd As New SQLiteCommand
+                Using _Cmd As New SQLiteCommand
 
-                        _Cmd.Connection = _TrCnct
-                        _Cmd.Transaction = _Tr
+                    _Cmd.Connection = _TrCnct
+                    _Cmd.Transaction = _Tr
 
-                        If _DBVer > 5 Then
-                            _Cmd.CommandText = "Insert Into 予定データ (開始日時,終了日時,アイテムNo,開始時動作,開始時動作データ,予告時間,終了時動作,終了時動作データ,コメント) Values(@_dttm1,@_dttm2,@_item,@_bgn,@_bgndata,@_ntim,@_end,@_enddata,@_cmnt)"
-                            Dim _Wk As DateTime = _SelDt.Date()
-                            ' Template times are HHMM integers: 1345 gives 13 hours plus 45
-                            ' minutes on the selected day. 2400 gives 00:00 of the following day.
-                            Dim _Wk2 As DateTime = _Wk.AddHours(_ChgInt(_Dr("開始時刻")) \ 100)
-                            Dim _dttm1 As DateTime = _Wk2.AddMinutes(_ChgInt(_Dr("開始時刻")) Mod 100)
-                            _Cmd.Parameters.Add("@_dttm1", DbType.DateTime).Value = _dttm1
-                            _Wk = _SelDt.Date()
-                            _Wk2 = _Wk.AddHours(_ChgInt(_Dr("終了時刻")) \ 100)
-                            Dim _dttm2 As DateTime = _Wk2.AddMinutes(_ChgInt(_Dr("終了時刻")) Mod 100)
+                    If _DBVer > 5 Then
+                        _Cmd.CommandText = "Insert Into 予定データ (開始日時,終了日時,アイテムNo,開始時動作,開始時動作データ,予告時間,終了時動作,終了時動作データ,コメント) Values(@_dttm1,@_dttm2,@_item,@_bgn,@_bgndata,@_ntim,@_end,@_enddata,@_cmnt)"
+                        Dim _Wk As DateTime = _SelDt.Date()
+                        ' Template times are HHMM integers: 1345 gives 13 hours plus 45
+                        ' minutes on the selected day. 2400 gives 00:00 of the following day.
+                        Dim _Wk2 As DateTime = _Wk.AddHours(_ChgInt(_Dr("開始時刻")) \ 100)
+                        Dim _dttm1 As DateTime = _Wk2.AddMinutes(_ChgInt(_Dr("開始時刻")) Mod 100)
+                        _Cmd.Parameters.Add("@_dttm1", DbType.DateTime).Value = _dttm1
+                        _Wk = _SelDt.Date()
+                        _Wk2 = _Wk.AddHours(_ChgInt(_Dr("終了時刻")) \ 100)
+                        Dim _dttm2 As DateTime = _Wk2.AddMinutes(_ChgInt(_Dr("終了時刻")) Mod 100)
 
-                            _Cmd.Parameters.Add("@_dttm2", DbType.DateTime).Value = _dttm2
-                            _Cmd.Parameters.Add("@_item", DbType.Int32).Value = _ChgInt(_Dr("アイテムNo"))
-                            _Cmd.Parameters.Add("@_bgn", DbType.Int32).Value = _ChgInt(_Dr("開始時動作"))
-                            _Cmd.Parameters.Add("@_bgndata", DbType.String).Value = _ChgStr(_Dr("開始時動作データ"))
-                            _Cmd.Parameters.Add("@_ntim", DbType.Int32).Value = _ChgInt(_Dr("予告時間"))
-                            _Cmd.Parameters.Add("@_end", DbType.Int32).Value = _ChgInt(_Dr("終了時動作"))
-                            _Cmd.Parameters.Add("@_enddata", DbType.String).Value = _ChgStr(_Dr("終了時動作データ"))
-                            _Cmd.Parameters.Add("@_cmnt", DbType.String).Value = _ChgStr(_Dr("コメント"))
-                            ' The exported text doubles single quotes so the literals stay valid
-                            ' SQL. It is written only for the newer tables, never for the older
-                            ' branch.
-                            If _RqOutSQL Then
-                                _WrtSQLScd("Insert Into 予定データ (開始日時,終了日時,アイテムNo,開始時動作,開始時動作データ,予告時間,終了時動作,終了時動作データ,コメント) Values('" & _
-                                           _dttm1.ToString("yyyy-MM-dd HH:mm:ss") & "','" & _
-                                           _dttm2.ToString("yyyy-MM-dd HH:mm:ss") & "'," & _
-                                           _ChgInt(_Dr("アイテムNo")).ToString & "," & _
-                                           _ChgInt(_Dr("開始時動作")).ToString & ",'" & _
-                                           _ChgStr(_Dr("開始時動作データ")).Replace("'", "''") & "'," & _
-                                           _ChgInt(_Dr("予告時間")).ToString & "," & _
-                                           _ChgInt(_Dr("終了時動作")).ToString & ",'" & _
-                                           _ChgStr(_Dr("終了時動作データ")).Replace("'", "''") & "','" & _
-                                           _ChgStr(_Dr("コメント")).Replace("'", "''") & "')")
-
-                            End If
-
-                        Else
-                            _Cmd.CommandText = "Insert Into ScheData (YMD,Time1,Time2,Itemcd,BeginScd,EndScd,Remark) Values(@_dt,@_tm1,@_tm2,@_item,@_bgn,@_end,@_cmnt)"
-                            _Cmd.Parameters.Add("@_dt", DbType.Date).Value = _SelDt.Date()
-                            _Cmd.Parameters.Add("@_tm1", DbType.Int32).Value = _ChgInt(_Dr("Time1"))
-                            _Cmd.Parameters.Add("@_tm2", DbType.Int32).Value = _ChgInt(_Dr("Time2"))
-                            _Cmd.Parameters.Add("@_item", DbType.Int32).Value = _ChgInt(_Dr("ItemCd"))
-                            _Cmd.Parameters.Add("@_bgn", DbType.Int32).Value = _ChgInt(_Dr("BeginScd"))
-                            _Cmd.Parameters.Add("@_end", DbType.Int32).Value = _ChgInt(_Dr("EndScd"))
-                            _Cmd.Parameters.Add("@_cmnt", DbType.String).Value = _ChgStr(_Dr("Remark"))
+                        _Cmd.Parameters.Add("@_dttm2", DbType.DateTime).Value = _dttm2
+                        _Cmd.Parameters.Add("@_item", DbType.Int32).Value = _ChgInt(_Dr("アイテムNo"))
+                        _Cmd.Parameters.Add("@_bgn", DbType.Int32).Value = _ChgInt(_Dr("開始時動作"))
+                        _Cmd.Parameters.Add("@_bgndata", DbType.String).Value = _ChgStr(_Dr("開始時動作データ"))
+                        _Cmd.Parameters.Add("@_ntim", DbType.Int32).Value = _ChgInt(_Dr("予告時間"))
+                        _Cmd.Parameters.Add("@_end", DbType.Int32).Value = _ChgInt(_Dr("終了時動作"))
+                        _Cmd.Parameters.Add("@_enddata", DbType.String).Value = _ChgStr(_Dr("終了時動作データ"))
+                        _Cmd.Parameters.Add("@_cmnt", DbType.String).Value = _ChgStr(_Dr("コメント"))
+                        ' The exported text doubles single quotes so the literals stay valid
+                        ' SQL. It is written only for the newer tables, never for the older
+                        ' branch.
+                        If _RqOutSQL Then
+                            _WrtSQLScd("Insert Into 予定データ (開始日時,終了日時,アイテムNo,開始時動作,開始時動作データ,予告時間,終了時動作,終了時動作データ,コメント) Values('" & _
+                                       _dttm1.ToString("yyyy-MM-dd HH:mm:ss") & "','" & _
+                                       _dttm2.ToString("yyyy-MM-dd HH:mm:ss") & "'," & _
+                                       _ChgInt(_Dr("アイテムNo")).ToString & "," & _
+                                       _ChgInt(_Dr("開始時動作")).ToString & ",'" & _
+                                       _ChgStr(_Dr("開始時動作データ")).Replace("'", "''") & "'," & _
+                                       _ChgInt(_Dr("予告時間")).ToString & "," & _
+                                       _ChgInt(_Dr("終了時動作")).ToString & ",'" & _
+                                       _ChgStr(_Dr("終了時動作データ")).Replace("'", "''") & "','" & _
+                                       _ChgStr(_Dr("コメント")).Replace("'", "''") & "')")
 
                         End If
 
+                    Else
+                        _Cmd.CommandText = "Insert Into ScheData (YMD,Time1,Time2,Itemcd,BeginScd,EndScd,Remark) Values(@_dt,@_tm1,@_tm2,@_item,@_bgn,@_end,@_cmnt)"
+                        _Cmd.Parameters.Add("@_dt", DbType.Date).Value = _SelDt.Date()
+                        _Cmd.Parameters.Add("@_tm1", DbType.Int32).Value = _ChgInt(_Dr("Time1"))
+                        _Cmd.Parameters.Add("@_tm2", DbType.Int32).Value = _ChgInt(_Dr("Time2"))
+                        _Cmd.Parameters.Add("@_item", DbType.Int32).Value = _ChgInt(_Dr("ItemCd"))
+                        _Cmd.Parameters.Add("@_bgn", DbType.Int32).Value = _ChgInt(_Dr("BeginScd"))
+                        _Cmd.Parameters.Add("@_end", DbType.Int32).Value = _ChgInt(_Dr("EndScd"))
+                        _Cmd.Parameters.Add("@_cmnt", DbType.String).Value = _ChgStr(_Dr("Remark"))
 
-                        _Cmd.ExecuteNonQuery()
-                        _Cnct.Dispose()
+                    End If
 
-                    End Using
+
+                    _Cmd.ExecuteNonQuery()
+
                 End Using
             Next
 
@@ -182,42 +179,39 @@ Partial Module Module1
             Dim _Dr2 As DataRow
             For i As Integer = 0 To _WkDS.Tables(0).Rows.Count - 1
                 _Dr2 = _WkDS.Tables(0).Rows(i)
-                Using _Cnct As New SQLiteConnection(_DBStr)
-                    Using _Cmd As New SQLiteCommand
+                Using _Cmd As New SQLiteCommand
 
-                        _Cmd.Connection = _TrCnct
-                        _Cmd.Transaction = _Tr
+                    _Cmd.Connection = _TrCnct
+                    _Cmd.Transaction = _Tr
 
-                        If _DBVer > 5 Then
-                            _Cmd.CommandText = "Insert Into メモデータ (開始日,終了日,メモNo,メモ,データ) Values(@_dt1,@_dt2,@_no,@_memo,@_data)"
-                            ' A copied memo starts and ends on the selected day.
-                            _Cmd.Parameters.Add("@_dt1", DbType.Date).Value = _SelDt.Date
-                            _Cmd.Parameters.Add("@_dt2", DbType.Date).Value = _SelDt.Date
-                            _Cmd.Parameters.Add("@_no", DbType.Int32).Value = _ChgInt(_Dr2("メモNo"))
-                            _Cmd.Parameters.Add("@_memo", DbType.String).Value = _ChgStr(_Dr2("メモ"))
-                            _Cmd.Parameters.Add("@_data", DbType.String).Value = _ChgStr(_Dr2("データ"))
-                            If _RqOutSQL Then
-                                _WrtSQLMemo("Insert Into メモデータ (開始日,終了日,メモNo,メモ,データ) Values('" & _
-                                           _SelDt.ToString("yyyy-MM-dd HH:mm:ss") & "','" & _
-                                           _SelDt.ToString("yyyy-MM-dd HH:mm:ss") & "'," & _
-                                           _ChgInt(_Dr2("メモNo")).ToString & ",'" & _
-                                           _ChgStr(_Dr2("メモ")).Replace("'", "''") & "','" & _
-                                           _ChgStr(_Dr2("データ")).Replace("'", "''") & "')")
-                            End If
-
-                        Else
-                            _Cmd.CommandText = "Insert Into ScheData2 (YMD,Remark,RqsDt) Values(@_dt,@_memo,@_dt2)"
-                            _Cmd.Parameters.Add("@_dt", DbType.Date).Value = _SelDt
-                            _Cmd.Parameters.Add("@_memo", DbType.String).Value = _ChgStr(_Dr2("Remark"))
-                            ' The older table keeps the template's own RqsDt, not the selected
-                            ' day.
-                            _Cmd.Parameters.Add("@_dt2", DbType.Date).Value = CDate(_Dr2("RqsDt"))
+                    If _DBVer > 5 Then
+                        _Cmd.CommandText = "Insert Into メモデータ (開始日,終了日,メモNo,メモ,データ) Values(@_dt1,@_dt2,@_no,@_memo,@_data)"
+                        ' A copied memo starts and ends on the selected day.
+                        _Cmd.Parameters.Add("@_dt1", DbType.Date).Value = _SelDt.Date
+                        _Cmd.Parameters.Add("@_dt2", DbType.Date).Value = _SelDt.Date
+                        _Cmd.Parameters.Add("@_no", DbType.Int32).Value = _ChgInt(_Dr2("メモNo"))
+                        _Cmd.Parameters.Add("@_memo", DbType.String).Value = _ChgStr(_Dr2("メモ"))
+                        _Cmd.Parameters.Add("@_data", DbType.String).Value = _ChgStr(_Dr2("データ"))
+                        If _RqOutSQL Then
+                            _WrtSQLMemo("Insert Into メモデータ (開始日,終了日,メモNo,メモ,データ) Values('" & _
+                                       _SelDt.ToString("yyyy-MM-dd HH:mm:ss") & "','" & _
+                                       _SelDt.ToString("yyyy-MM-dd HH:mm:ss") & "'," & _
+                                       _ChgInt(_Dr2("メモNo")).ToString & ",'" & _
+                                       _ChgStr(_Dr2("メモ")).Replace("'", "''") & "','" & _
+                                       _ChgStr(_Dr2("データ")).Replace("'", "''") & "')")
                         End If
 
-                        _Cmd.ExecuteNonQuery()
-                        _Cnct.Dispose()
+                    Else
+                        _Cmd.CommandText = "Insert Into ScheData2 (YMD,Remark,RqsDt) Values(@_dt,@_memo,@_dt2)"
+                        _Cmd.Parameters.Add("@_dt", DbType.Date).Value = _SelDt
+                        _Cmd.Parameters.Add("@_memo", DbType.String).Value = _ChgStr(_Dr2("Remark"))
+                        ' The older table keeps the template's own RqsDt, not the selected
+                        ' day.
+                        _Cmd.Parameters.Add("@_dt2", DbType.Date).Value = CDate(_Dr2("RqsDt"))
+                    End If
 
-                    End Using
+                    _Cmd.ExecuteNonQuery()
+
                 End Using
             Next
 
@@ -244,21 +238,18 @@ Partial Module Module1
                 Dim _Dr3 As DataRow
                 For i As Integer = 0 To _WkDS.Tables(0).Rows.Count - 1
                     _Dr3 = _WkDS.Tables(0).Rows(i)
-                    Using _Cnct As New SQLiteConnection(_DBStr)
-                        Using _Cmd As New SQLiteCommand
+                    Using _Cmd As New SQLiteCommand
 
-                            _Cmd.Connection = _TrCnct
-                            _Cmd.Transaction = _Tr
+                        _Cmd.Connection = _TrCnct
+                        _Cmd.Transaction = _Tr
 
-                            _Cmd.CommandText = "Insert Into SpecialAction (YMD,Time1,Begin_End,ActData) Values(@_dt,@_tm1,@_b_e,@_data)"
-                            _Cmd.Parameters.Add("@_dt", DbType.Date).Value = _SelDt.Date
-                            _Cmd.Parameters.Add("@_tm1", DbType.Int32).Value = _ChgInt(_Dr3("Time1"))
-                            _Cmd.Parameters.Add("@_b_e", DbType.Int32).Value = _ChgInt(_Dr3("Begin_End"))
-                            _Cmd.Parameters.Add("@_data", DbType.String).Value = _ChgStr(_Dr3("ActData"))
+                        _Cmd.CommandText = "Insert Into SpecialAction (YMD,Time1,Begin_End,ActData) Values(@_dt,@_tm1,@_b_e,@_data)"
+                        _Cmd.Parameters.Add("@_dt", DbType.Date).Value = _SelDt.Date
+                        _Cmd.Parameters.Add("@_tm1", DbType.Int32).Value = _ChgInt(_Dr3("Time1"))
+                        _Cmd.Parameters.Add("@_b_e", DbType.Int32).Value = _ChgInt(_Dr3("Begin_End"))
+                        _Cmd.Parameters.Add("@_data", DbType.String).Value = _ChgStr(_Dr3("ActData"))
 
-                            _Cmd.ExecuteNonQuery()
-                            _Cnct.Dispose()
-                        End Using
+                        _Cmd.ExecuteNonQuery()
                     End Using
                 Next
 
@@ -320,7 +311,7 @@ Partial Module Module1
 
                         _Cmd.CommandText = "Insert Into 動作マスター (動作No,動作名称) Values(@_no,@_dttm)"
                         _Cmd.Parameters.Clear()
-                        _Cmd.Parameters.Add("@_no", DbType.Int32).Value = CInt(99)
+                        _Cmd.Parameters.Add("@_no", DbType.Int32).Value = 99
                         ' Same layout as _Wrt_Dirty writes and _Chk_Dirty parses by position.
                         _Cmd.Parameters.Add("@_dttm", DbType.String).Value = Now.ToString("yyyy/MM/dd HH:mm:ss")
 
