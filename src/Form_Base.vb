@@ -905,7 +905,7 @@ Public Class Form_Base
         Try
             ' One-shot timer that starts the player a moment after it was loaded.
             _Time_MP3Kick.Stop()
-            CType(_WMP_MP3, IWMPPlayer4).controls.play()
+            _WMP_MP3.controls.play()
         Catch ex As Exception
             _LogOut(ex)
         End Try

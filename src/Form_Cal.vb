@@ -50,7 +50,7 @@ Public Class Form_Cal
         Try
             If Visible = True Then
                 ' StartYM is built as year*100+month, e.g. 2024 and 3 give 202403.
-                _Cal.StartYM = CInt(Today.Year * 100) + CInt(Today.Month)
+                _Cal.StartYM = Today.Year * 100 + Today.Month
 
                 Call _DtChg()
                 Call _ReadMonth(True)
@@ -399,7 +399,7 @@ Public Class Form_Cal
             ' The memos are reloaded only when the clicked day is in a different month from the
             ' last one. Only the month number is compared.
             If _SelDt.Month <> _PrvMon Then
-                _Cal.StartYM = CInt(_SelDt.Year * 100) + CInt(_SelDt.Month)
+                _Cal.StartYM = _SelDt.Year * 100 + _SelDt.Month
 
                 Call _ReadMonth(True)
             End If
@@ -467,7 +467,7 @@ Public Class Form_Cal
             If _SelDt.Month = _PrvMon AndAlso _SelDt.Year = _PrvYear Then
                 Exit Sub
             End If
-            _Cal.StartYM = CInt(_SelDt.Year * 100) + CInt(_SelDt.Month)
+            _Cal.StartYM = _SelDt.Year * 100 + _SelDt.Month
 
             Call _DtChg()
             Call _ReadMonth(True)

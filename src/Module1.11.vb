@@ -336,7 +336,7 @@ Partial Module Module1
                                 Dim _X1 As Integer = (_Img.Width - _GH) / 2
                                 Dim _Y1 As Integer = (_Img.Height - _GW) / 2
 
-                                _g.DrawImage(_Img, _rect, CInt(_X1), CInt(_Y1), CInt(_GH), CInt(_GW), GraphicsUnit.Pixel)
+                                _g.DrawImage(_Img, _rect, _X1, _Y1, _GH, _GW, GraphicsUnit.Pixel)
                             End Using
                             ' Overwrites the single background file; _BackBMP stays in memory as
                             ' the current background.
@@ -351,9 +351,9 @@ Partial Module Module1
             Else                    'OK
                 If _RqChase = True Then
                     Dim _CurTime As Date = Now()
-                    _StTimeS1 = CDate(_CurTime).AddHours(_ChaseSplit * -1).ToString("HHmm")
+                    _StTimeS1 = _CurTime.AddHours(_ChaseSplit * -1).ToString("HHmm")
                     _CurTime = Now()
-                    _FnTimeS1 = CDate(_CurTime).AddHours(12 - _ChaseSplit).ToString("HHmm")
+                    _FnTimeS1 = _CurTime.AddHours(12 - _ChaseSplit).ToString("HHmm")
                 End If
                 ' Drops within 60 pixels of the centre do not select a block.
                 If _ScdCnt > 0 AndAlso _Dist >= 60 Then     'スケジュール有かつ時針円内

@@ -457,7 +457,6 @@ Partial Module Module1
                 ' The summary page is the last page.
                 e.HasMorePages = False
 
-                _Iniy = 10
                 _Gr.DrawString(_PrtTtlDt1.ToString("yyyy/MM/dd") & "～" & _PrtTtlDt2.ToString("MM/dd"), New Font("MS UI Gothic", 18), _Brsh, 10, _MgnT + 2)
                 _Gr.DrawString(Now.ToString("yy/MM/dd HH:mm:ss"), New Font("MS UI Gothic", 12), _Brsh, _PASz.Width - 40, _MgnT + 5)
 

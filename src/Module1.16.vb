@@ -344,7 +344,7 @@ Partial Module Module1
                         Do While dr.Read
                             With dr
                                 _wDate = CDate(.Item("日付"))
-                                _Str_H1 = CStr(_wDate.ToString("yyyy/MM/dd")) & " " & _ChgStr(.Item("名称"))
+                                _Str_H1 = _wDate.ToString("yyyy/MM/dd") & " " & _ChgStr(.Item("名称"))
                                 ' "0" shows every year; otherwise only dates in the entered year
                                 ' reach the text box. The lists always get all dates. Non-numeric
                                 ' year text makes CInt throw and ends the read.

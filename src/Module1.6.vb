@@ -276,7 +276,7 @@ Partial Friend Module Module1
             _VStartDtTm2 = _NullDate
             _VEndDtTm2 = _NullDate
             _SelIdx = -1
-            CType(_Form_Graf._PB, Control).Cursor = Cursors.Default
+            _Form_Graf._PB.Cursor = Cursors.Default
             _Form_Graf._UD_StartTime.BackColor = Color.White
             _Form_Graf._UD_EndTime.BackColor = Color.White
             _Form_Base._Sts.Text = ""

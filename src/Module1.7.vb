@@ -320,7 +320,6 @@ Partial Module Module1
 
     Sub _Graf2()
         Try
-            Dim Fc As Boolean = False
             Using _Pen4 As New Pen(Color.Cyan, 4),
                 _Pen As New Pen(Color.Aquamarine, 4),
                 _Pen5 As New Pen(Color.Cyan, 4)

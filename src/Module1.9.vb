@@ -137,13 +137,13 @@ Partial Module Module1
 
             If _UseBackImg = True Then
 
-                Dim _Col As Color = _BrshL(CInt(_Item - 1)).Color
+                Dim _Col As Color = _BrshL(_Item - 1).Color
                 ' _Alpha is read as a percentage of 256: 50 gives alpha 128.
                 Using _SBrsh As New SolidBrush(Color.FromArgb(Math.Min(255, CInt(_Alpha / 100 * 256)), _Col.R, _Col.G, _Col.B))
                     _G.FillPie(_SBrsh, _CX, _CY, _IR * 2, _IR * 2, _Deg1, _DegRng)
                 End Using
             Else
-                _G.FillPie(_BrshL(CInt(_Item - 1)), _CX, _CY, _IR * 2, _IR * 2, _Deg1, _DegRng)
+                _G.FillPie(_BrshL(_Item - 1), _CX, _CY, _IR * 2, _IR * 2, _Deg1, _DegRng)
             End If
 
             ' 57.29577951308232 is degrees per radian. Each edge gets a dashed line from radius 60
@@ -262,7 +262,7 @@ Partial Module Module1
                 _G.DrawString(_GK(0), _Fnt, _WBrsh, X1 - 2, Y1 + 2)
                 _G.DrawString(_GK(0), _Fnt, _WBrsh, X1 + 2, Y1 - 2)
                 _G.DrawString(_GK(0), _Fnt, _WBrsh, X1 + 2, Y1 + 2)
-                _G.DrawString(_GK(0), _Fnt, _BrshL2(CInt(_Item - 1)), X1, Y1)
+                _G.DrawString(_GK(0), _Fnt, _BrshL2(_Item - 1), X1, Y1)
             End Using
         Catch ex As Exception
             _LogOut(ex)
