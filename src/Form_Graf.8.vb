@@ -224,13 +224,13 @@ Partial Public Class Form_Graf
                     _DrwBdr = True
 
                 ElseIf _InBlock = True OrElse _AlwDrag = True OrElse _InTimeMove = True Then 'REDRAW MOVING BLOCK
-                    Dim _Quad As Integer
+                    Dim _Dist As Integer
                     If _AlwDrag = True AndAlso _InTimeMove = False Then
                         ' Distance from the press point; the move starts only beyond 6 px, so a
                         ' plain click inside a block does not shift it. For example, an offset of
                         ' (4,5) gives 6.4, which CInt rounds to 6, so there is no move yet.
-                        _Quad = CInt(Math.Sqrt((_WkPnt.X - _BtnDwnPnt.X) ^ 2 + (_WkPnt.Y - _BtnDwnPnt.Y) ^ 2))
-                        If _Quad > 6 Then _InTimeMove = True
+                        _Dist = CInt(Math.Sqrt((_WkPnt.X - _BtnDwnPnt.X) ^ 2 + (_WkPnt.Y - _BtnDwnPnt.Y) ^ 2))
+                        If _Dist > 6 Then _InTimeMove = True
                     End If
 
                     If _InTimeMove = True Then

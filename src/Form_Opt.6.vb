@@ -482,9 +482,9 @@ Partial Public Class Form_Opt
                 e.Graphics.FillRectangle(br, e.Bounds)
                 ' This is the plain average of R, G and B. Navy (0,0,128) gives 43, which draws
                 ' white text, while Yellow (255,255,0) gives 170, which draws black text.
-                Dim yiq As Integer = CInt((CInt(col.R) + CInt(col.G) + CInt(col.B)) / 3)
+                Dim avg As Integer = CInt((CInt(col.R) + CInt(col.G) + CInt(col.B)) / 3)
                 Dim txt As String = cb.Items(e.Index).ToString
-                If yiq < 128 Then
+                If avg < 128 Then
                     e.Graphics.DrawString(txt, e.Font, Brushes.White, e.Bounds.X, e.Bounds.Y)
                 Else
                     e.Graphics.DrawString(txt, e.Font, Brushes.Black, e.Bounds.X, e.Bounds.Y)

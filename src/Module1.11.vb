@@ -176,8 +176,8 @@ Partial Module Module1
             '音声発信       100%
             _SetVol(10, 10)
             ' Every item is spoken followed by "の/じかんです。".
-            Dim _Test As String = _Data & "の/じかんです。"
-            Dim _RtnCode As Integer = AquesTalkDa_PlaySync(_Test, 100)
+            Dim _SpkTxt As String = _Data & "の/じかんです。"
+            Dim _RtnCode As Integer = AquesTalkDa_PlaySync(_SpkTxt, 100)
         Catch ex As Exception
             _LogOut(ex)
         End Try

@@ -149,7 +149,7 @@ Partial Module Module1
         Public Top As Integer
         Public Left As Integer
         Public Right As Integer
-        Public Botton As Integer
+        Public Bottom As Integer
         Public PaperWidth As Integer
         Public PaperHeight As Integer
     End Structure
