@@ -1,4 +1,4 @@
-' Work on the day's blocks (jobs D5-D12, D15, D17): delete, item buttons, recent comments, the
+' Work on the day's blocks: delete, item buttons, recent comments, the
 ' comment and sub-data dialogs, copy and paste, merge/invert/fill/delete-all, selecting a block,
 ' the mix and chase views, and the CSV and SQL imports. Each goes through the program's own
 ' handlers; the dial's context menu is opened with the pointer over the dial, as a right-click
@@ -104,7 +104,7 @@ Public Class BlockTests
     <Theory>
     <InlineData("_B_Del_Click")>
     <InlineData("_MI_BlkDel_Click")>
-    Public Sub D5_DeleteTheSelectedBlock(ByVal handler As String)
+    Public Sub DeleteTheSelectedBlock(ByVal handler As String)
         Setup()
         Add(9, 11, 1, "a") : Add(12, 15, 2, "b")
         _ReadScd()
@@ -118,7 +118,7 @@ Public Class BlockTests
     End Sub
 
     <Fact>
-    Public Sub D6_ItemButtonSetsTheSelectedBlocksItem()
+    Public Sub ItemButtonSetsTheSelectedBlocksItem()
         Setup()
         Add(9, 11, 1, "a")
         _ReadScd()
@@ -132,7 +132,7 @@ Public Class BlockTests
 
     ' On a day with no blocks the button's item is taken for the next add, with no block to read.
     <Fact>
-    Public Sub D6_ItemButtonOnAnEmptyDayPicksTheItemForTheNextAdd()
+    Public Sub ItemButtonOnAnEmptyDayPicksTheItemForTheNextAdd()
         Dim dir As String = Setup()
         _DtChg()
         Dim e As New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)
@@ -144,7 +144,7 @@ Public Class BlockTests
     End Sub
 
     <Fact>
-    Public Sub D7_RecentCommentIsOfferedOnTheFirstOpeningAndSetsTheBlocksComment()
+    Public Sub RecentCommentIsOfferedOnTheFirstOpeningAndSetsTheBlocksComment()
         Setup()
         Add(9, 11, 1, "会議") : Add(12, 15, 1, "")
         _ReadScd()
@@ -164,7 +164,7 @@ Public Class BlockTests
     <InlineData(1, "Enter", "アイテム補助データ", "Yes")>
     <InlineData(2, "Enter", "アイテム補助データ", "7")>
     <InlineData(3, "Enter", "アイテム補助データ", "メモ")>
-    Public Sub D8_DoubleClickOpensTheDialogOfTheItemsSubDataType(ByVal kind As Integer, ByVal k As String, ByVal col As String, ByVal stored As String)
+    Public Sub DoubleClickOpensTheDialogOfTheItemsSubDataType(ByVal kind As Integer, ByVal k As String, ByVal col As String, ByVal stored As String)
         Setup()
         SetSubType(2, kind)
         Add(9, 11, 2, "元", "No")
@@ -189,7 +189,7 @@ Public Class BlockTests
     <Theory>
     <InlineData(Keys.Enter, "5")>
     <InlineData(Keys.Escape, "3")>
-    Public Sub D9_SubButtonOpensTheSameDialog(ByVal k As Keys, ByVal stored As String)
+    Public Sub SubButtonOpensTheSameDialog(ByVal k As Keys, ByVal stored As String)
         Setup()
         SetSubType(4, 2)
         Add(9, 11, 4, "", "3")
@@ -211,7 +211,7 @@ Public Class BlockTests
     ' After clicks on its buttons and digits typed, Esc: the number dialog reopens on the stored
     ' number with the keys in its box.
     <Fact>
-    Public Sub D9_NumberDialogReopensOnTheStoredNumberWithTheKeysInItsBox()
+    Public Sub NumberDialogReopensOnTheStoredNumberWithTheKeysInItsBox()
         Setup()
         SetSubType(4, 2)
         Add(9, 11, 4, "", "3")
@@ -246,7 +246,7 @@ Public Class BlockTests
     <Theory>
     <InlineData("_MI_BlkCopyTo_Click", "11 09:00-11 11:00/1/a 11 16:00-11 17:00/3/c", "0900_001.jpg")>
     <InlineData("_MI_DayCopy_Click", "11 09:00-11 11:00/1/a 11 12:00-11 15:00/2/b", "0900_001.jpg 1200_001.jpg")>
-    Public Sub D10_CopyAndPasteOntoAnotherDay(ByVal copy As String, ByVal target As String, ByVal pics As String)
+    Public Sub CopyAndPasteOntoAnotherDay(ByVal copy As String, ByVal target As String, ByVal pics As String)
         Dim dir As String = Path.Combine(Setup(), "Photos")
         Directory.CreateDirectory(Path.Combine(dir, "240510"))
         File.WriteAllText(Path.Combine(dir, "240510", "0900_001.jpg"), "")
@@ -279,7 +279,7 @@ Public Class BlockTests
     <InlineData("_MI_Reverse_Click", 17, "10 09:00-10 11:00/1/a 10 11:00-10 12:00/2/b 10 12:00-10 15:00/3/c 10 18:00-11 16:00/4/d")>
     <InlineData("_MI_FillGap_Click", 15.5, "10 09:00-10 11:00/1/a 10 11:00-10 12:00/2/b 10 12:00-10 15:00/3/c 10 15:00-10 16:00/5/ 10 16:00-10 18:00/4/d")>
     <InlineData("_MI_DelAll_Click", 20, "")>
-    Public Sub D11_MergeInvertFillAndDeleteAll(ByVal handler As String, ByVal hour As Double, ByVal expected As String)
+    Public Sub MergeInvertFillAndDeleteAll(ByVal handler As String, ByVal hour As Double, ByVal expected As String)
         Setup()
         Add(9, 11, 1, "a") : Add(11, 12, 2, "b") : Add(12, 15, 3, "c") : Add(16, 18, 4, "d")
         _ReadScd()
@@ -321,7 +321,7 @@ Public Class BlockTests
     End Sub
 
     <Fact>
-    Public Sub D12_BlockSelectedFromTheMenuOrTheList()
+    Public Sub BlockSelectedFromTheMenuOrTheList()
         Setup()
         Add(9, 11, 1, "a") : Add(12, 15, 2, "b") : Add(16, 18, 3, "c")
         _AdMemo("買い物", "", Day, Day)
@@ -338,7 +338,7 @@ Public Class BlockTests
         _ItemSel(0)
         _ItemSel(2)
         Dim shown As IntPtr = _Form_List._LV_Scd.Handle
-        ' The pane switch that follows (W2) is held off: the test's forms are not embedded in Form_Base.
+        ' The pane switch that follows is held off: the test's forms are not embedded in Form_Base.
         _DMCNop = True
         Raise(_Form_List, "_LV_Scd_IndexChanged")
         Assert.Equal(2, _SelIdx)
@@ -357,7 +357,7 @@ Public Class BlockTests
     <InlineData("_TglB_SftPrv", "前 今")>
     <InlineData("_TglB_SftNxt", "今 翌")>
     <InlineData("_TglB_Chase", "前 今 翌")>
-    Public Sub D15_MixThePreviousOrNextDayOrChase(ByVal toggle As String, ByVal shown As String)
+    Public Sub MixThePreviousOrNextDayOrChase(ByVal toggle As String, ByVal shown As String)
         Setup(Today)
         Add(-4, -1, 1, "前") : Add(9, 11, 1, "今") : Add(26, 28, 1, "翌")
         _ReadScd()
@@ -385,7 +385,7 @@ Public Class BlockTests
     <InlineData("2024/05/10,15:00,16:00", "10 15:00-10 16:00/1/from CSV")>
     <InlineData(";2024/05/10,08:00,09:00,1,x", "")>
     <InlineData("日付,開始,終了,アイテム,コメント", "")>
-    Public Sub D17_BlocksImportedFromCsv(ByVal line As String, ByVal expected As String)
+    Public Sub BlocksImportedFromCsv(ByVal line As String, ByVal expected As String)
         Dim csv As String = Path.Combine(Setup(), "data.csv")
         File.WriteAllText(csv, line & vbCrLf, Encoding.GetEncoding(932))
         Choose(csv)
@@ -396,7 +396,7 @@ Public Class BlockTests
     End Sub
 
     <Fact>
-    Public Sub D17_MemosImportedFromCsv()
+    Public Sub MemosImportedFromCsv()
         Dim csv As String = Path.Combine(Setup(), "data2.csv")
         File.WriteAllText(csv, "2024/05/11,買い物" & vbCrLf & "2024/05/12," & vbCrLf & "2024/05/13,電話" & vbCrLf, Encoding.GetEncoding(932))
         Choose(csv)
@@ -415,7 +415,7 @@ Public Class BlockTests
     End Sub
 
     <Fact>
-    Public Sub D17_LoggedSqlIsReplayedIntoAnotherDatabase()
+    Public Sub LoggedSqlIsReplayedIntoAnotherDatabase()
         Dim first As String = Setup()
         Dim log As String = Path.Combine(first, "SQL", "SQL_Scd.txt")
         Directory.CreateDirectory(Path.GetDirectoryName(log))
@@ -440,7 +440,7 @@ Public Class BlockTests
     End Sub
 
     <Fact>
-    Public Sub D17_LoggedMemoIsReplayedOnItsDayWithItsNumber()
+    Public Sub LoggedMemoIsReplayedOnItsDayWithItsNumber()
         Dim first As String = Setup()
         Directory.CreateDirectory(Path.Combine(first, "SQL"))
         _RqOutSQL = True

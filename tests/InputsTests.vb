@@ -26,7 +26,7 @@ Public Class InputsTests
     End Sub
 
     <Fact>
-    Public Sub D3_BlockAddedFromThePanelGoesToTheSelectedDayWithTheTimesEntered()
+    Public Sub BlockAddedFromThePanelGoesToTheSelectedDayWithTheTimesEntered()
         NewDay(Day)
         ' The panel held another day (its designer value, or an earlier block) before the day came up empty.
         _Form_Graf._UD_StartTime.IntDate = 20201123
@@ -50,7 +50,7 @@ Public Class InputsTests
     <InlineData(93000, 103000, 2)>
     <InlineData(103000, 93000, 2)>
     <InlineData(110000, 120000, 0)>
-    Public Sub D3_RefusedBlockLeavesTheDayAsItWas(ByVal start As Integer, ByVal finish As Integer, ByVal item As Integer)
+    Public Sub RefusedBlockLeavesTheDayAsItWas(ByVal start As Integer, ByVal finish As Integer, ByVal item As Integer)
         NewDay(Day)
         _AdScdNew(Day.AddHours(9.5), Day.AddHours(10.5), 2, 0, 0, "", "", "会議", 0, "")
         _ReadScd()
@@ -65,7 +65,7 @@ Public Class InputsTests
     End Sub
 
     <Fact>
-    Public Sub D4_BlockChangedFromThePanelKeepsItsDayAndTakesTheNewTimes()
+    Public Sub BlockChangedFromThePanelKeepsItsDayAndTakesTheNewTimes()
         NewDay(Day)
         _AdScdNew(Day.AddHours(15), Day.AddHours(18), 3, 0, 0, "", "", "作業", 0, "")
         _ReadScd()
@@ -94,7 +94,7 @@ Public Class InputsTests
     End Sub
 
     <Fact>
-    Public Sub M1_MemoKeepsTheDateRangeEntered()
+    Public Sub MemoKeepsTheDateRangeEntered()
         NewDay(Day)
         _Form_Memo._TB_Memo.Text = "出張"
         _Form_Memo._ChkB_Rng.Checked = True
@@ -115,7 +115,7 @@ Public Class InputsTests
     <Theory>
     <InlineData(0, "", "0")>
     <InlineData(-1, "d", "-1,0,m0")>
-    Public Sub D18_SearchByPeriodTakesInWholeDays(ByVal first As Integer, ByVal words As String, ByVal expected As String)
+    Public Sub SearchByPeriodTakesInWholeDays(ByVal first As Integer, ByVal words As String, ByVal expected As String)
         NewDay(Today)
         For i As Integer = -1 To 1
             _AdScdNew(Today.AddDays(i).AddHours(9), Today.AddDays(i).AddHours(10), 1, 0, 0, "", "", "d" & i, 0, "")
@@ -139,7 +139,7 @@ Public Class InputsTests
     ' Words: a leading "+" joins with And, the others with Or; the item box keeps one item; an empty
     ' search leaves the last results; a hit clicked in the list selects its day and block.
     <Fact>
-    Public Sub D18_WordsAndItemThenAHitSelectsItsDayAndBlock()
+    Public Sub WordsAndItemThenAHitSelectsItsDayAndBlock()
         NewDay(Today)
         Dim d As Date = Today.AddDays(-3)
         _AdScdNew(d.AddHours(9), d.AddHours(10), 1, 0, 0, "", "", "会議 東京", 0, "")
@@ -170,7 +170,7 @@ Public Class InputsTests
     End Sub
 
     <Fact>
-    Public Sub O3_O8_NumberSettingsTakeEffectWhenTheirValueChanges()
+    Public Sub NumberSettingsTakeEffectWhenTheirValueChanges()
         NewDay(Day)
         _Form_Opt._UD_PlayTime.Value = 30
         _Form_Opt._UD_AlmTime.Value = 2
@@ -184,7 +184,7 @@ Public Class InputsTests
     End Sub
 
     <Fact>
-    Public Sub O10_ItemGridEditsAreSavedAndTheItemButtonsFollow()
+    Public Sub ItemGridEditsAreSavedAndTheItemButtonsFollow()
         NewDay(Day)
         With _Form_Opt._DGV_Item
             .Item(1, 0).Value = "仕事"

@@ -1,4 +1,4 @@
-' Memos and templates (M1-M10): the memo editor, recent memos, quick memos and drops on the item
+' Memos and templates: the memo editor, recent memos, quick memos and drops on the item
 ' buttons, running a memo's file, a memo made a block, and a day saved to, filled from or copied
 ' like a template. Each runs the program's own handlers and reads the database back.
 Imports System.Data.SQLite
@@ -26,6 +26,8 @@ Public Class MemoTests
         _InzItem()
         _ChkTmplt()
         _DtChg()
+        ' The memo editor is one form for all tests: no data left from an earlier drop.
+        _Form_Memo._TB_Data.Text = ""
     End Sub
 
     ' Calls a private handler with the control that raised the event as sender.
@@ -92,7 +94,7 @@ Public Class MemoTests
     End Sub
 
     <Fact>
-    Public Sub M1_MemoEditorAddsChangesDeletesAndClears()
+    Public Sub MemoEditorAddsChangesDeletesAndClears()
         NewDay()
         With _Form_Memo
             ._UD_Start.IntDate = 20240510 : ._UD_End.IntDate = 20240510
@@ -112,7 +114,7 @@ Public Class MemoTests
     <Theory>
     <InlineData(False, "", "File|/tmp/docs/plan.txt")>
     <InlineData(True, "Site", "Site|https://example.com/")>
-    Public Sub M1_DroppedFileOrUrlIsStoredWithTheMemo(ByVal url As Boolean, ByVal title As String, ByVal expected As String)
+    Public Sub DroppedFileOrUrlIsStoredWithTheMemo(ByVal url As Boolean, ByVal title As String, ByVal expected As String)
         NewDay()
         _Form_Memo._UD_Start.IntDate = 20240510 : _Form_Memo._UD_End.IntDate = 20240510
         _Form_Memo._TB_Memo.Text = title : _Form_Memo._TB_Data.Text = ""
@@ -127,7 +129,7 @@ Public Class MemoTests
 
     ' Under Mono a modal form that is only hidden leaves the other windows disabled.
     <Fact>
-    Public Sub M1_ClosingTheMemoEditorLeavesTheOtherWindowsUsable()
+    Public Sub ClosingTheMemoEditorLeavesTheOtherWindowsUsable()
         NewDay()
         Using owner As New Form, t As Timer = WhenShown(Function(f) f Is _Form_Memo, Sub(f) Raise(f, "_B_Close_Click"))
             owner.Show()
@@ -138,7 +140,7 @@ Public Class MemoTests
     End Sub
 
     <Fact>
-    Public Sub M2_RecentMemoIsAddedOnceToTheSelectedDay()
+    Public Sub RecentMemoIsAddedOnceToTheSelectedDay()
         NewDay()
         _AdMemo("Call Bob", "", Day.AddDays(-1), Day.AddDays(-1))
         _UsedMemoList()
@@ -154,7 +156,7 @@ Public Class MemoTests
     <Theory>
     <InlineData(Keys.Enter, "2024-05-10|Bob|", "Bob")>
     <InlineData(Keys.Escape, "", "")>
-    Public Sub M3_ClickOnAnEmptyItemButtonAddsAQuickMemo(ByVal key As Keys, ByVal expected As String, ByVal button As String)
+    Public Sub ClickOnAnEmptyItemButtonAddsAQuickMemo(ByVal key As Keys, ByVal expected As String, ByVal button As String)
         NewDay()
         Using t As Timer = QuickMemo("Bob", key)
             Click(_Form_Graf._TglB_11)
@@ -168,7 +170,7 @@ Public Class MemoTests
     <Theory>
     <InlineData(False, "/tmp/docs/plan.txt", "File:plan")>
     <InlineData(True, "https://example.com/", "URL")>
-    Public Sub M4_FileOrUrlDroppedOnAnItemButtonBecomesAMemo(ByVal url As Boolean, ByVal value As String, ByVal title As String)
+    Public Sub FileOrUrlDroppedOnAnItemButtonBecomesAMemo(ByVal url As Boolean, ByVal value As String, ByVal title As String)
         NewDay()
         Dim e As DragEventArgs = Drop(url, value)
         Fire("_Item_DragEnter", _Form_Graf._TglB_12, e)
@@ -185,7 +187,7 @@ Public Class MemoTests
     <Theory>
     <InlineData(True)>
     <InlineData(False)>
-    Public Sub M5_MemoExecRunsTheMemosFile(ByVal exists As Boolean)
+    Public Sub MemoExecRunsTheMemosFile(ByVal exists As Boolean)
         NewDay()
         Dim dir As String = _MyPath
         Dim script As String = Path.Combine(dir, "run.sh")
@@ -209,7 +211,7 @@ Public Class MemoTests
     End Sub
 
     <Fact>
-    Public Sub M6_MemoButtonThenAddMakesABlockAndRemovesTheMemo()
+    Public Sub MemoButtonThenAddMakesABlockAndRemovesTheMemo()
         NewDay()
         _AdMemo("A", "", Day, Day)
         _AdMemo("Meeting", "", Day, Day)
@@ -228,7 +230,7 @@ Public Class MemoTests
 
     ' The first template saved becomes the default; the day's blocks keep their HHmm times.
     <Fact>
-    Public Sub M7_DaySavedAsTemplateFirstOneDefault()
+    Public Sub DaySavedAsTemplateFirstOneDefault()
         NewDay()
         _AdScdNew(Day.AddHours(9), Day.AddHours(10.5), 2, 0, 0, "", "", "会議", 0, "")
         _AdMemo("弁当", "", Day, Day)
@@ -245,7 +247,7 @@ Public Class MemoTests
     End Sub
 
     <Fact>
-    Public Sub M8_TemplateOverwritesTheDay()
+    Public Sub TemplateOverwritesTheDay()
         NewDay()
         TwoTemplates()
         _AdScdNew(Day.AddHours(13), Day.AddHours(14), 1, 0, 0, "", "", "old", 0, "")
@@ -264,7 +266,7 @@ Public Class MemoTests
     <InlineData(False, False, 0, "")>
     <InlineData(True, True, -1, "2024-05-10 09:00|10:00|5|軽め")>
     <InlineData(True, False, -1, "")>
-    Public Sub M9_EmptyDayTakesTheChosenOrDefaultTemplate(ByVal noAsk As Boolean, ByVal frcWrt As Boolean, ByVal pick As Integer, ByVal expected As String)
+    Public Sub EmptyDayTakesTheChosenOrDefaultTemplate(ByVal noAsk As Boolean, ByVal frcWrt As Boolean, ByVal pick As Integer, ByVal expected As String)
         NewDay()
         TwoTemplates()
         _RqNoAskTmplt = noAsk : _RqFrcWrt = frcWrt
@@ -282,7 +284,7 @@ Public Class MemoTests
     End Sub
 
     <Fact>
-    Public Sub M10_PreviousDayReplacesTheDay()
+    Public Sub PreviousDayReplacesTheDay()
         NewDay()
         _AdScdNew(Day.AddHours(-15), Day.AddHours(-14), 4, 0, 0, "", "", "昨日", 0, "")
         _AdMemo("昨日メモ", "", Day.AddDays(-1), Day.AddDays(-1))

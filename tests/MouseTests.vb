@@ -1,4 +1,4 @@
-' Mouse work on the dial (jobs D13, D14): the dial's MouseDown/MouseMove/MouseUp feed the pointer
+' Mouse work on the dial: the dial's MouseDown/MouseMove/MouseUp feed the pointer
 ' worker _BGW_Pnt, whose results land in 予定データ; and the rules the gestures rest on.
 Imports System.Reflection
 Imports System.Threading
@@ -107,7 +107,7 @@ Public Class MouseTests
     End Sub
 
     <Fact>
-    Public Sub D13_AddResizeMoveAndHoverWithTheMouseOnTheDial()
+    Public Sub AddResizeMoveAndHoverWithTheMouseOnTheDial()
         Setup()
         ' Add: a press at the start and one at the end of an empty part of the dial.
         Click(9) : Mouse("Move", Pt(10), MouseButtons.None) : Click(11)
@@ -134,7 +134,7 @@ Public Class MouseTests
 
     ' A drag held still starts no hover, whose tick would end it: the release still moves the edge.
     <Fact>
-    Public Sub D13_ADragHeldStillIsKept()
+    Public Sub ADragHeldStillIsKept()
         Setup()
         _AdScd(Day.AddHours(9), Day.AddHours(11), 1, 0, 0, "", "", "", 0, "")
         Mouse("Down", Pt(11))
@@ -199,7 +199,7 @@ Public Class MouseTests
     End Sub
 
     <Fact>
-    Public Sub D14_ItemButtonDroppedOnTheDialSetsTheSelectedBlocksItem()
+    Public Sub ItemButtonDroppedOnTheDialSetsTheSelectedBlocksItem()
         Setup()
         _AdScd(Day.AddHours(7), Day.AddHours(10), 1, 0, 0, "", "", "", 0, "")
         ' A click in the block selects it.

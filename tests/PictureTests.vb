@@ -1,4 +1,4 @@
-' Pictures (P1-P5): picking in the folder tree and thumbnail list, drops on the dial, previews,
+' Pictures: picking in the folder tree and thumbnail list, drops on the dial, previews,
 ' rotate and delete, copies and shortcuts. The pictures are made by each test.
 Imports System.IO
 
@@ -56,11 +56,11 @@ Public Class PictureTests
         Return _Scd.FindIndex(Function(s) s._TimeS1 = time)
     End Function
 
-    ' P1: 現在のブロックの画像を選択 (even after the day's pictures were shown), the tree picks the
+    ' 現在のブロックの画像を選択 (even after the day's pictures were shown), the tree picks the
     ' folder, the list shows its pictures, 選択 attaches the chosen ones to the selected block; the
     ' block's preview then lists them and the block list counts them.
     <Fact>
-    Public Sub P1_PickedPicturesAttachToTheBlock()
+    Public Sub PickedPicturesAttachToTheBlock()
         Dim dir As String = Nothing
         Dim src As String = Setup(dir)
         _DayPreview = True
@@ -87,10 +87,10 @@ Public Class PictureTests
         Assert.Equal("2枚", _Form_List._LV_Scd.Items(Idx(900)).SubItems(8).Text)
     End Sub
 
-    ' P2: a picture dropped inside a block's slice of the dial is stored for that block and shown
+    ' A picture dropped inside a block's slice of the dial is stored for that block and shown
     ' in the floating preview.
     <Fact>
-    Public Sub P2_DropOnTheDialAttachesToTheBlockUnderThePoint()
+    Public Sub DropOnTheDialAttachesToTheBlockUnderThePoint()
         Dim dir As String = Nothing
         Dim src As String = Setup(dir)
         ' 00:25 on the 24-hour dial (as _ReadIni places it), at 80% of the radius.
@@ -123,10 +123,10 @@ Public Class PictureTests
         Assert.Empty(Photos(dir))
     End Sub
 
-    ' P3: the day's pictures (dropped on a calendar day or an item button) preview in the right
+    ' The day's pictures (dropped on a calendar day or an item button) preview in the right
     ' pane; → and ← step through them in name order; all pictures include the blocks' too.
     <Fact>
-    Public Sub P3_DayPicturesPreviewInTheRightPaneWithArrows()
+    Public Sub DayPicturesPreviewInTheRightPaneWithArrows()
         Dim dir As String = Nothing
         Dim src As String = Setup(dir)
         _DayPreview = True
@@ -150,9 +150,9 @@ Public Class PictureTests
         Assert.EndsWith("9999_002.png", _SelImg)
     End Sub
 
-    ' P3: the floating window is dragged, and hidden by a double-click, by its picture, which fills it.
+    ' The floating window is dragged, and hidden by a double-click, by its picture, which fills it.
     <Fact>
-    Public Sub P3_TheFloatingWindowIsDraggedAndHiddenByItsPicture()
+    Public Sub TheFloatingWindowIsDraggedAndHiddenByItsPicture()
         _Form_Pic.Location = New Point(100, 100)
         _Form_Pic.Show()
         For Each m As String In {"Down", "Move", "Up"}
@@ -164,12 +164,12 @@ Public Class PictureTests
         Assert.False(_Form_Pic.Visible)
     End Sub
 
-    ' P4: rotating renames the previewed picture with _R or _L, or back; the preview turns it.
+    ' Rotating renames the previewed picture with _R or _L, or back; the preview turns it.
     <Theory>
     <InlineData("0900_001.jpg", "R", "0900_001_R.jpg")>
     <InlineData("0900_001.jpg", "L", "0900_001_L.jpg")>
     <InlineData("0900_001_R.jpg", "N", "0900_001.jpg")>
-    Public Sub P4_RotateRenamesWithTheSuffix(ByVal name As String, ByVal orient As String, ByVal renamed As String)
+    Public Sub RotateRenamesWithTheSuffix(ByVal name As String, ByVal orient As String, ByVal renamed As String)
         Dim dir As String = Nothing
         Dim src As String = Setup(dir)
         Directory.CreateDirectory(dir & "/Photos/240510")
@@ -181,9 +181,9 @@ Public Class PictureTests
         Assert.Equal(If(orient = "N", New Size(300, 225), New Size(225, 300)), _Form_Pic._PB.OzSrcBitmap.Size)
     End Sub
 
-    ' P4: deleting the previewed picture removes the file and the block's count.
+    ' Deleting the previewed picture removes the file and the block's count.
     <Fact>
-    Public Sub P4_DeleteRemovesThePicture()
+    Public Sub DeleteRemovesThePicture()
         Dim dir As String = Nothing
         Dim src As String = Setup(dir)
         _DropFile(src & "/wide.jpg", Idx(900))
@@ -196,10 +196,10 @@ Public Class PictureTests
         Assert.Equal("1枚", _Form_List._LV_Scd.Items(Idx(900)).SubItems(8).Text)
     End Sub
 
-    ' P5: with Drop Pic Link a shortcut is stored instead of a copy; the right pane's preview shows
+    ' With Drop Pic Link a shortcut is stored instead of a copy; the right pane's preview shows
     ' the picture through it.
     <Fact>
-    Public Sub P5_LinkedPictureIsPreviewedThroughItsShortcut()
+    Public Sub LinkedPictureIsPreviewedThroughItsShortcut()
         Dim dir As String = Nothing
         Dim src As String = Setup(dir)
         _RqCopy = False : _RqLink = True

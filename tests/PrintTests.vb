@@ -1,7 +1,7 @@
-' Printing and export: the day chart (C2), the days marked 印 (C3), the month list (C4), search
-' results (C5), the day as an image file (D16), and the margins they all rest on.
+' Printing and export: the day chart, the days marked 印, the month list, search
+' results, the day as an image file, and the margins they all rest on.
 ' Pages are drawn by the program's own _PD_PrintPage and caught with a PreviewPrintController,
-' except C3's, which go to the printer. All need the default CUPS-PDF queue that .ci/run sets up
+' except those of the days marked 印, which go to the printer. All need the default CUPS-PDF queue that .ci/run sets up
 ' (its printer and paper list fill Form_Prt).
 Imports System.Drawing.Imaging
 Imports System.Drawing.Printing

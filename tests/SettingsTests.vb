@@ -56,13 +56,13 @@ Public Class SettingsTests
         Return dir
     End Function
 
-    ' O1: the folder chosen becomes the database place; the newest file in it wins, an unnumbered
+    ' The folder chosen becomes the database place; the newest file in it wins, an unnumbered
     ' file is renamed to the version 5 name, and a folder without one leaves version 0.
     <Theory>
     <InlineData("OzScheduler7.sqlite", 7, "OzScheduler7.sqlite")>
     <InlineData("OzScheduler.sqlite", 5, "OzScheduler5.sqlite")>
     <InlineData("", 0, "")>
-    Public Sub O1_ChosenDbFolderSwitchesTheConnection(ByVal file As String, ByVal ver As Integer, ByVal after As String)
+    Public Sub ChosenDbFolderSwitchesTheConnection(ByVal file As String, ByVal ver As Integer, ByVal after As String)
         Dim other As String = Path.Combine(Fresh(), "other")
         Directory.CreateDirectory(other)
         If file <> "" Then IO.File.Copy(Path.Combine(_MyPath, "OzScheduler7.sqlite"), Path.Combine(other, file))
@@ -77,9 +77,9 @@ Public Class SettingsTests
         If after <> "" Then Assert.Equal({after}, Directory.GetFiles(other).Select(Function(f) Path.GetFileName(f)).ToArray())
     End Sub
 
-    ' O2: the views picked in the pane are written at exit and shown at the next start.
+    ' The views picked in the pane are written at exit and shown at the next start.
     <Fact>
-    Public Sub O2_PaneLayoutIsWrittenAtExitAndReadAtStart()
+    Public Sub PaneLayoutIsWrittenAtExitAndReadAtStart()
         Fresh()
         _Form_Opt._RB_2P.Checked = True
         _Form_Opt._RB_Opt2P.Checked = True
@@ -93,11 +93,11 @@ Public Class SettingsTests
         Assert.False(_Form_Base._TgrB_Graf.Checked Or _Form_Base._TgrB_Cal.Checked)
     End Sub
 
-    ' O6: the start keeps the wallpaper in force (read from the registry where user32 is missing);
+    ' The start keeps the wallpaper in force (read from the registry where user32 is missing);
     ' ticking WallPaper draws the day into Kabegami.bmp and sets it with style 6, tile 0, and unticking
     ' puts the old values back. The user32 call itself is missing under Mono and is only logged.
     <Fact>
-    Public Sub O6_WallpaperIsMadeFromTheDayAndTheOldOneRestored()
+    Public Sub WallpaperIsMadeFromTheDayAndTheOldOneRestored()
         Dim dir As String = Day()
         Dim ini As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "OzScheduler.txt")
         File.WriteAllText(ini, "DB Place=" & dir & vbCrLf, Sjis)
@@ -120,9 +120,9 @@ Public Class SettingsTests
         End Try
     End Sub
 
-    ' O7: an item's icon (Icon\NN.png) is drawn on its block once "use icons" is ticked.
+    ' An item's icon (Icon\NN.png) is drawn on its block once "use icons" is ticked.
     <Fact>
-    Public Sub O7_IconsTickedAreDrawnOnTheDial()
+    Public Sub IconsTickedAreDrawnOnTheDial()
         Dim dir As String = Day()
         Dim mark As Color = Color.FromArgb(255, 10, 200, 30)
         Directory.CreateDirectory(Path.Combine(dir, "Icon"))
@@ -140,9 +140,9 @@ Public Class SettingsTests
         _Form_Opt._ChkB_ItemIcon.Checked = False
     End Sub
 
-    ' O7: the chase split, set on leaving its box, moves the chase window (now - split .. +12h).
+    ' The chase split, set on leaving its box, moves the chase window (now - split .. +12h).
     <Fact>
-    Public Sub O7_ChaseSplitMovesTheChaseWindow()
+    Public Sub ChaseSplitMovesTheChaseWindow()
         Fresh()
         _ReadIni()
         _InzItem()
@@ -158,11 +158,11 @@ Public Class SettingsTests
         _RqChase = False
     End Sub
 
-    ' O7: the adjust mode truncates a time picked on the dial (here 4 degrees = 00:16).
+    ' The adjust mode truncates a time picked on the dial (here 4 degrees = 00:16).
     <Theory>
     <InlineData("_RB_E10", 10, 10)>
     <InlineData("_RB_None", 0, 16)>
-    Public Sub O7_AdjustModeTruncatesDialTimes(ByVal rb As String, ByVal align As Integer, ByVal hhmm As Integer)
+    Public Sub AdjustModeTruncatesDialTimes(ByVal rb As String, ByVal align As Integer, ByVal hhmm As Integer)
         Fresh()
         _ReadIni()
         _Form_Opt._RB_E5.Checked = True
@@ -171,12 +171,12 @@ Public Class SettingsTests
         Assert.Equal(hhmm, _Pnt2IntTimeS(_Gx + _R + 7, _GY + _R - 100))
     End Sub
 
-    ' O7: auto shift mixes the previous/next day in the first/last _MixTime hours of today.
+    ' Auto shift mixes the previous/next day in the first/last _MixTime hours of today.
     <Theory>
     <InlineData(True, 24, True)>
     <InlineData(True, 0, False)>
     <InlineData(False, 24, False)>
-    Public Sub O7_AutoShiftMarksTheShiftedSides(ByVal tick As Boolean, ByVal mix As Integer, ByVal shifted As Boolean)
+    Public Sub AutoShiftMarksTheShiftedSides(ByVal tick As Boolean, ByVal mix As Integer, ByVal shifted As Boolean)
         Fresh()
         _SelDt = Today
         _FrcShiftPrv = False : _FrcShiftNxt = False
@@ -189,12 +189,12 @@ Public Class SettingsTests
         _Form_Opt._ChkB_AutoShift.Checked = False
     End Sub
 
-    ' O9: an empty day of the month takes the default template when "force" is ticked and stays
-    ' empty with "no ask" (unticked, Form_Tmplt asks: M9).
+    ' An empty day of the month takes the default template when "force" is ticked and stays
+    ' empty with "no ask" (unticked, Form_Tmplt asks).
     <Theory>
     <InlineData(True, "09:00 朝会")>
     <InlineData(False, "")>
-    Public Sub O9_TemplatePolicyOnAnEmptyDay(ByVal force As Boolean, ByVal got As String)
+    Public Sub TemplatePolicyOnAnEmptyDay(ByVal force As Boolean, ByVal got As String)
         Day()
         Exec("Insert Into テンプレートマスター Values(0,1,'T1')")
         Exec("Insert Into 予定テンプレート Values(0,900,1030,1,0,'',0,0,'','朝会')")
@@ -207,10 +207,10 @@ Public Class SettingsTests
         _Form_Opt._ChkB_FrcDft.Checked = False
     End Sub
 
-    ' O13: masters are added from the day (the first one is the default), renamed and made the
+    ' Masters are added from the day (the first one is the default), renamed and made the
     ' default (the others lose it), and deleted with their blocks and memos.
     <Fact>
-    Public Sub O13_TemplateMastersAddUpdateDelete()
+    Public Sub TemplateMastersAddUpdateDelete()
         Day()
         Using AnswerOk()
             Raise(_Form_Opt, "_B_Add_TMst_Click")
@@ -234,9 +234,9 @@ Public Class SettingsTests
         Assert.Equal({"1"}, Rows("Select テンプレートNo From メモテンプレート"))
     End Sub
 
-    ' O14: a template's blocks are added, changed (a new start time moves the row) and deleted.
+    ' A template's blocks are added, changed (a new start time moves the row) and deleted.
     <Fact>
-    Public Sub O14_TemplateBlocksAddUpdateDelete()
+    Public Sub TemplateBlocksAddUpdateDelete()
         Day()
         Exec("Insert Into テンプレートマスター Values(0,1,'T1')")
         Exec("Insert Into 予定テンプレート Values(0,1300,1500,3,0,'',0,0,'','作業')")
@@ -262,9 +262,9 @@ Public Class SettingsTests
         End With
     End Sub
 
-    ' O15: template memos get the next number, so changing or deleting one leaves the others.
+    ' Template memos get the next number, so changing or deleting one leaves the others.
     <Fact>
-    Public Sub O15_TemplateMemosAddUpdateDelete()
+    Public Sub TemplateMemosAddUpdateDelete()
         Day()
         Exec("Insert Into テンプレートマスター Values(0,1,'T1')")
         _ChkTmplt()
@@ -285,10 +285,10 @@ Public Class SettingsTests
         End With
     End Sub
 
-    ' O16: the default memo list is saved to DefaultMemo.txt; the start takes the file into the
+    ' The default memo list is saved to DefaultMemo.txt; the start takes the file into the
     ' table (_Write_DftMemo) and later starts read it back from there.
     <Fact>
-    Public Sub O16_DefaultMemosSavedAndReadBack()
+    Public Sub DefaultMemosSavedAndReadBack()
         Fresh()
         _Form_Opt._TB_DftMemo.Text = "朝の体操" & vbCrLf & vbCrLf & " 買い物 "
         Raise(_Form_Opt, "_B_Upd_DftMemo_Click")
@@ -303,7 +303,7 @@ Public Class SettingsTests
     ' The start (its settings naming database version 7) takes a saved list into the table of the
     ' database it finds. The program's folder is the one the file is read from.
     <Fact>
-    Public Sub O16_TheStartTakesTheSavedListIntoTheDatabase()
+    Public Sub TheStartTakesTheSavedListIntoTheDatabase()
         Dim dir As String = Fresh()
         _MyPath = Application.StartupPath
         _DBStr = ""
@@ -323,17 +323,17 @@ Public Class SettingsTests
 
     ' Mono's TextBox ends its lines with LF alone: each line is still a recent memo of its own.
     <Fact>
-    Public Sub O16_EachLineOfTheListIsARecentMemo()
+    Public Sub EachLineOfTheListIsARecentMemo()
         Fresh()
         _Form_Opt._TB_DftMemo.Text = "朝の体操" & vbLf & "買い物"
         _UsedMemoList()
         Assert.Equal({"朝の体操", "買い物"}, _UseMemo.Take(2))
     End Sub
 
-    ' O17: holidays typed in the box go to 休日マスター; "next year" copies this year's lines; a
+    ' Holidays typed in the box go to 休日マスター; "next year" copies this year's lines; a
     ' year in the year box shows and replaces only that year.
     <Fact>
-    Public Sub O17_HolidaysEnteredSavedAndFilteredByYear()
+    Public Sub HolidaysEnteredSavedAndFilteredByYear()
         Fresh()
         Dim y As Integer = Today.Year
         With _Form_Opt
@@ -363,9 +363,9 @@ Public Class SettingsTests
         End With
     End Sub
 
-    ' O18: special days (MM/dd name|reading) go to 記念日マスター and come back in date order.
+    ' Special days (MM/dd name|reading) go to 記念日マスター and come back in date order.
     <Fact>
-    Public Sub O18_SpecialDaysSavedAndReadBack()
+    Public Sub SpecialDaysSavedAndReadBack()
         Fresh()
         _Form_Opt._TB_SplD.Text = "12/24 聖夜|せいや" & vbCrLf & vbCrLf & "01/15 誕生日"
         Raise(_Form_Opt, "_B_Upd_SplD_Click")
@@ -378,11 +378,11 @@ Public Class SettingsTests
         Assert.Equal({101, 203}, _SpecialDayList.ToArray())
     End Sub
 
-    ' O19: the Readme is read at the start; a search word marks every hit, then ▼/▲ step through
+    ' The Readme is read at the start; a search word marks every hit, then ▼/▲ step through
     ' them (the WM_SETREDRAW SendMessage lands on Mono's no-op stand-in). In the pane the search
     ' presses ▼ itself; off screen PerformClick does nothing, so the test presses it.
     <Fact>
-    Public Sub O19_ReadmeSearchStepsThroughHits()
+    Public Sub ReadmeSearchStepsThroughHits()
         Fresh()
         IO.File.WriteAllText(Path.Combine(_MyPath, "Readme.txt"), "OzScheduler 説明" & vbCrLf & "  使い方 Oz" & vbCrLf & "最後 Oz" & vbCrLf, Sjis)
         _ReadIni()
@@ -403,9 +403,9 @@ Public Class SettingsTests
         _Form_Opt._TB_Serch.Text = ""
     End Sub
 
-    ' O20: a double-click on the DB version label reloads everything; it toggles 7 -> 5 -> 7.
+    ' A double-click on the DB version label reloads everything; it toggles 7 -> 5 -> 7.
     <Fact>
-    Public Sub O20_DbVersionDoubleClickReloadsAll()
+    Public Sub DbVersionDoubleClickReloadsAll()
         Day()
         Exec("Update アイテムマスター Set アイテム名 = '外から' Where アイテムNo = 2")
         Exec("Insert Into 休日マスター Values('2026-12-29 00:00:00','年末')")

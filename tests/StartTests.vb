@@ -29,7 +29,7 @@ Public Class StartTests
 
     ' With the list as the start-up pane the calendar stays hidden; the day is loaded all the same.
     <Fact>
-    Public Sub W1_TheDayIsLoadedWhateverTheStartUpPane()
+    Public Sub TheDayIsLoadedWhateverTheStartUpPane()
         Dim dir As String = TestDb.Fresh()
         Dim ini As String = Path.Combine(ProgramDir, "OzScheduler.txt")
         File.WriteAllText(ini, "DB Place=" & dir & vbCrLf & "Calendar at 2Pain=False" & vbCrLf & "List at 2Pain=True" & vbCrLf, Encoding.GetEncoding(932))
@@ -56,7 +56,7 @@ Public Class StartTests
         Assert.False(_Form_Base._SC_Base.Panel2Collapsed)
     End Sub
 
-    ' W4: ShowInTaskbar is left alone (changing it re-creates the window, which Mono breaks).
+    ' ShowInTaskbar is left alone (changing it re-creates the window, which Mono breaks).
     <Fact>
     Public Sub Minimise_GoesToTrayAndBack()
         TestDb.Fresh()
@@ -69,7 +69,7 @@ Public Class StartTests
         Assert.False(_Form_Base._NI.Visible)
     End Sub
 
-    ' W1/O5: with Start to Tray the window goes to the tray once it is first active (Mono shows it
+    ' With Start to Tray the window goes to the tray once it is first active (Mono shows it
     ' normal whatever the start set); a later activation leaves it alone.
     <Fact>
     Public Sub StartToTray_MinimisesWhenFirstActive()

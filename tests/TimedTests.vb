@@ -58,7 +58,7 @@ Public Class TimedTests
         End Using
     End Sub
 
-    ' T3 + T5: a fixed task added in the settings pane for this minute plays the MP3 folder; at the
+    ' A fixed task added in the settings pane for this minute plays the MP3 folder; at the
     ' end of a file the next one starts; the stop button stops it.
     <Fact>
     Public Sub FixedMp3TaskDueNow_PlaysTheListInTurn_AndStopButtonStopsIt()
@@ -90,7 +90,7 @@ Public Class TimedTests
         Assert.Equal(WMPPlayState.wmppsStopped, _WMP_MP3.playState)
     End Sub
 
-    ' T3 + T4: a message task due now, with the window in the tray and no block starting or ending,
+    ' A message task due now, with the window in the tray and no block starting or ending,
     ' shows the balloon, or brings the window back with "Back From Tray".
     <Theory>
     <InlineData(False, False)>
@@ -115,7 +115,7 @@ Public Class TimedTests
         _Form_Msg.Hide() : _Form_Base.WindowState = FormWindowState.Normal : _RqSpeech = False
     End Sub
 
-    ' T4: with comment reading on, a message block starting now, the window in the tray, speaks
+    ' With comment reading on, a message block starting now, the window in the tray, speaks
     ' its comment's reading through the stand-in (libc's puts, on the console) and shows its text.
     <Fact>
     Public Sub MessageBlockDueNow_SpeaksTheCommentsReading_AndShowsItsText()
@@ -142,7 +142,7 @@ Public Class TimedTests
     Private Declare Function dup2 Lib "libc.so.6" (ByVal fd As Integer, ByVal fd2 As Integer) As Integer
     Private Declare Function fflush Lib "libc.so.6" (ByVal stream As IntPtr) As Integer
 
-    ' T3 + T5: an alarm task sounds the alarm, which its own timer (the alarm time) stops.
+    ' An alarm task sounds the alarm, which its own timer (the alarm time) stops.
     <Fact>
     Public Sub AlarmTaskDueNow_IsStoppedByTheAlarmTimer()
         Prepare()
@@ -162,7 +162,7 @@ Public Class TimedTests
         Assert.False(_Form_Base._B_StopMP3.Enabled)
     End Sub
 
-    ' T2 + T6: a block starting now with "shutdown" opens the countdown and leaves the main window
+    ' A block starting now with "shutdown" opens the countdown and leaves the main window
     ' open (it no longer closes itself at once); Cancel ends the countdown with nothing asked.
     <Fact>
     Public Sub BlockShutdownAtStart_ShowsCountdown_CancelAsksNothing()
@@ -182,7 +182,7 @@ Public Class TimedTests
         Assert.False(_Form_Down._TimeSD.Enabled)
     End Sub
 
-    ' T2 + T6: "sleep with wake-up" takes its wake-up time from the block; when the countdown runs
+    ' "sleep with wake-up" takes its wake-up time from the block; when the countdown runs
     ' out the sleep is asked for. Without kernel32's timers the request gives up instead of hanging.
     <Fact>
     Public Sub BlockSleepWithWakeUp_TimesOut_AndTheRequestReturns()
@@ -233,7 +233,7 @@ Public Class TimedTests
         Assert.Equal(warn, _WarnTime)
     End Sub
 
-    ' T3/O12: the day rules of a fixed task, with Monday to Friday as working days, the week
+    ' The day rules of a fixed task, with Monday to Friday as working days, the week
     ' starting on Monday and 2024/05/03 (Fri) and 2024/05/13 (Mon) as holidays.
     <Theory>
     <InlineData("last", "2024/05/31", True)>
@@ -275,7 +275,7 @@ Public Class TimedTests
         Assert.Equal(expected, _DtChk(CDate(day), tk))
     End Sub
 
-    ' T7: another copy of the program wrote a block and a task and marked the database changed;
+    ' Another copy of the program wrote a block and a task and marked the database changed;
     ' the next minute reloads both and says so.
     <Fact>
     Public Sub ExternalWrite_IsReloadedAtTheNextMinute()
@@ -295,7 +295,7 @@ Public Class TimedTests
         Assert.Contains(_Scd, Function(s) s._Comment = "外から")
     End Sub
 
-    ' T7: the minute work sets the automatic previous/next-day shift on today only, and in chase
+    ' The minute work sets the automatic previous/next-day shift on today only, and in chase
     ' mode rereads the blocks every minute.
     <Theory>
     <InlineData(24, 0, False, True, True)>
