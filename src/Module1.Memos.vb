@@ -225,13 +225,14 @@ Partial Module Module1
     Public Sub _DelMemo(ByVal _MemoStr As String)
 
         Dim _Cnt As Integer
-        Dim _Idx As Integer
+        Dim _Idx As Integer = -1
 
         Try
             'バージョン不明なら終わる
             If _DBVer = 0 OrElse _DBStr = "" Then Exit Sub
 
             ' Only an exact text match counts, and the first matching entry in _Memo is taken.
+            ' With no match nothing is deleted.
             For _Cnt = 0 To _Memo.Count - 1
                 With _Memo(_Cnt)
                     If ._Memo = _MemoStr Then
@@ -240,6 +241,7 @@ Partial Module Module1
                     End If
                 End With
             Next
+            If _Idx = -1 Then Exit Sub
 
             If _DBVer > 5 Then
                 _DelMemoNew(_Idx)

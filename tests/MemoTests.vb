@@ -226,6 +226,9 @@ Public Class MemoTests
         Assert.Equal({"2024-05-10 10:00|11:00|1|Meeting"}, Blocks())
         Assert.Equal({"2024-05-10|A|"}, Memos())
         Assert.Equal({"A", ""}, {_Form_Graf._TglB_20.Text, _Form_Graf._TglB_19.Text})
+        ' A text that no memo holds deletes none.
+        _DelMemo("Meeting")
+        Assert.Equal({"2024-05-10|A|"}, Memos())
     End Sub
 
     ' The first template saved becomes the default; the day's blocks keep their HHmm times.
