@@ -257,8 +257,8 @@ Partial Module Module1
             ' here does not roll it back.
             If _DBVer = 5 Then
 
-                ' An UPDATE inserts nothing, so this only changes a TemplateSA row that an earlier
-                ' add created for this action.
+                ' A TemplateSA row exists only where an earlier add or edit set the action, so an
+                ' action first set in this edit gets its row inserted.
                 If CType(_Form_Opt._CbBx_BgnAct_STmp.SelectedValue, Integer) > 0 Then
                     Using _Cn As New SQLiteConnection(_DBStr)
                         Using _Cm As New SQLiteCommand
@@ -280,7 +280,10 @@ Partial Module Module1
                             ' rows would no longer match their entry.
                             _Cm.Parameters.Add("@_otm1", DbType.Int32).Value = CType(_Form_Opt._LV_STmp.SelectedItems(0).SubItems(0).Text, Integer)  'テンプレートナンバリング
 
-                            _Cm.ExecuteNonQuery()
+                            If _Cm.ExecuteNonQuery() = 0 Then
+                                _Cm.CommandText = "Insert Into TemplateSA (YMD,Time1,Begin_End,ActData) Values(@_dt,@_tm1,1,@_data)"
+                                _Cm.ExecuteNonQuery()
+                            End If
                             _Cn.Dispose()
                         End Using
                     End Using
@@ -303,7 +306,10 @@ Partial Module Module1
                             _Cm.Parameters.Add("@_dt", DbType.Date).Value = _TmpltDt                     'テンプレートナンバリング
                             _Cm.Parameters.Add("@_otm1", DbType.Int32).Value = CType(_Form_Opt._LV_STmp.SelectedItems(0).SubItems(0).Text, Integer) 'テンプレートナンバリング
 
-                            _Cm.ExecuteNonQuery()
+                            If _Cm.ExecuteNonQuery() = 0 Then
+                                _Cm.CommandText = "Insert Into TemplateSA (YMD,Time1,Begin_End,ActData) Values(@_dt,@_tm1,2,@_data)"
+                                _Cm.ExecuteNonQuery()
+                            End If
                             _Cn.Dispose()
                         End Using
                     End Using

@@ -262,6 +262,34 @@ Public Class SettingsTests
         End With
     End Sub
 
+    ' Version 5 keeps a template block's action data in TemplateSA: an action first chosen in an
+    ' edit is stored with its data.
+    <Fact>
+    Public Sub Version5TemplateBlockTakesAnActionChosenInAnEdit()
+        Day()
+        _DBVer = 5
+        _DBStr = "Version=3;Data Source=" & _MyPath & "\OzScheduler5.sqlite;New=True;Compress=True;"
+        Exec("Create Table Template (TemplateID DATE,TemplateDefault BOOLEAN,TemplateName TEXT);" &
+             "Create Table TemplateData (YMD DATE,Time1 INTEGER,Time2 INTEGER,Itemcd INTEGER,BeginScd INTEGER,EndScd INTEGER,Remark TEXT);" &
+             "Create Table TemplateSA (YMD DATE,Time1 INTEGER,Begin_End INTEGER,ActData TEXT);" &
+             "Create Table TemplateData2 (YMD DATE,Remark TEXT);" &
+             "Insert Into Template Values('2000-01-01 00:00:00',1,'T1')")
+        _ChkTmplt()
+        Raise(_Form_Opt, "Me_Load")   ' fills the action lists
+        With _Form_Opt
+            ._CbBx_TMst.SelectedIndex = 0
+            ._UD_StartTime_STmp.IntTime = 90000 : ._UD_EndTime_STmp.IntTime = 103000
+            Raise(_Form_Opt, "_B_Add_STmp_Click")
+            Assert.NotEqual(IntPtr.Zero, ._LV_STmp.Handle)
+            ._LV_STmp.Items(0).Selected = True : Raise(_Form_Opt, "_LV_STmp_Changed")
+            ._CbBx_BgnAct_STmp.SelectedValue = CInt(_ActL.ファイル実行) : ._TB_BgnData_STmp.Text = "C:\a.exe"
+            Raise(_Form_Opt, "_B_Upd_STmp_Click")
+            Assert.Equal({"900|2"}, Rows("Select Time1,BeginScd From TemplateData"))
+            Assert.Equal({"900|1|C:\a.exe"}, Rows("Select Time1,Begin_End,ActData From TemplateSA"))
+            Assert.Equal("C:\a.exe", ._LV_STmp.Items(0).SubItems(2).Text)
+        End With
+    End Sub
+
     ' Template memos get the next number, so changing or deleting one leaves the others.
     <Fact>
     Public Sub TemplateMemosAddUpdateDelete()
