@@ -50,6 +50,7 @@ Partial Public Class Form_Opt
             _RTB_ReadMe.SelectionBackColor = Color.White
             _RTB_ReadMe.SelectionLength = 0
             If Trim(_TB_Serch.Text) = "" Then
+                EndControlUpdate(_RTB_ReadMe)
                 Return
             End If
             Dim msg As String = Trim(_TB_Serch.Text)
@@ -320,7 +321,7 @@ Partial Public Class Form_Opt
 
     Private Sub _LV_STmp_Changed(sender As Object, e As System.EventArgs) Handles _LV_STmp.SelectedIndexChanged
         Try
-            If (_LV_STmp.Items.Count = 0 OrElse _LV_STmp.SelectedIndices.Count = 0) Then
+            If _LV_STmp.Items.Count = 0 Then
                 Return
             End If
             _ClrTmpltDtlScd()

@@ -251,6 +251,10 @@ Public Class SettingsTests
             Assert.NotEqual(IntPtr.Zero, ._LV_STmp.Handle)   ' a selection counts once the list has its window
             ._LV_STmp.Items(1).Selected = True : Raise(_Form_Opt, "_LV_STmp_Changed")
             Assert.Equal("作業", ._TB_Comment_STmp.Text)
+            ' Deselected, the buttons go back to adding.
+            ._LV_STmp.Items(1).Selected = False : Raise(_Form_Opt, "_LV_STmp_Changed")
+            Assert.Equal({True, False, False}, {._B_Add_STmp.Enabled, ._B_Upd_STmp.Enabled, ._B_Del_STmp.Enabled})
+            ._LV_STmp.Items(1).Selected = True : Raise(_Form_Opt, "_LV_STmp_Changed")
             ._UD_StartTime_STmp.IntTime = 140000 : ._UD_EndTime_STmp.IntTime = 160000
             Raise(_Form_Opt, "_B_Upd_STmp_Click")
             Assert.Equal({"900|1030|2|朝会", "1400|1600|3|作業"}, Rows("Select 開始時刻,終了時刻,アイテムNo,コメント From 予定テンプレート Order By 開始時刻"))
