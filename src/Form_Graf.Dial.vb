@@ -261,7 +261,7 @@ Partial Public Class Form_Graf
         Try
 
 
-            If _ItemDrag AndAlso _SelItemCd > -1 AndAlso _SelItemCd < _Item.Count Then
+            If _ItemDrag AndAlso _SelItemCd > 0 AndAlso _SelItemCd <= _Item.Count Then
                 Dim BrushStyle As HatchStyle = HatchStyle.Percent80
                 Using BP As New Pen(Color.Red, 3), BB As New SolidBrush(Color.Black), BS As New HatchBrush(BrushStyle, Color.FromName(_Item(_SelItemCd - 1)._ItemBCol), Color.Transparent)
                     e.Graphics.FillRectangle(BS, New Rectangle(_ItemLoc.X, _ItemLoc.Y, 70, 22))

@@ -201,19 +201,28 @@ Public Class MouseTests
     <Fact>
     Public Sub ItemButtonDroppedOnTheDialSetsTheSelectedBlocksItem()
         Setup()
+        ' All 20 items are taken into use.
+        Using con As New SQLiteConnection(_DBStr), cmd As New SQLiteCommand("Update アイテムマスター Set アイテム名 = '項目' || アイテムNo, 有効 = 1", con)
+            con.Open() : cmd.ExecuteNonQuery()
+        End Using
+        _InzItem()
         _AdScd(Day.AddHours(7), Day.AddHours(10), 1, 0, 0, "", "", "", 0, "")
         ' A click in the block selects it.
         Click(8.5)
         WaitUntil(Function() _SelIdx = 0)
-        Dim btn As RadioButton = _Form_Graf._TglB_03
+        Dim btn As RadioButton = _Form_Graf._TglB_20
         Dim onMouse = Sub(kind As String) GetType(Control).GetMethod("OnMouse" & kind, Flags).Invoke(btn, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
         onMouse("Down")
         onMouse("Move")
-        ' The hatched box of item 3 is drawn on the dial while the button is dragged.
+        ' The hatched box of item 20, framed in red, is drawn on the dial while the button is dragged.
         Assert.True(_ItemDrag)
-        Assert.Equal(3, _SelItemCd)
+        Assert.Equal(20, _SelItemCd)
+        Using bmp As New Bitmap(_ItemLoc.X + 80, _ItemLoc.Y + 30), g As Graphics = Graphics.FromImage(bmp)
+            GetType(Form_Graf).GetMethod("_PB_Paint", Flags).Invoke(_Form_Graf, {_Form_Graf._PB, New PaintEventArgs(g, New Rectangle(Point.Empty, bmp.Size))})
+            Assert.Equal(Color.Red.ToArgb, bmp.GetPixel(_ItemLoc.X + 35, _ItemLoc.Y).ToArgb)
+        End Using
         onMouse("Up")
-        Assert.Equal("10 07:00-10 10:00/3", Rows())
+        Assert.Equal("10 07:00-10 10:00/20", Rows())
         Assert.False(_ItemDrag)
     End Sub
 
