@@ -193,6 +193,7 @@ Partial Module Module1
                             h = (_W * _wkBmp1.Height) / _wkBmp1.Width
                         End If
                         gr.DrawImage(_wkBmp1, _H, _V, t, h)
+                        _wkBmp1.Dispose()
                         ' The caption is the file name with a colon after the second character, so
                         ' "0930" prints as "09:30". A name shorter than two characters makes
                         ' Insert throw, which ends the page through the Catch.
@@ -392,6 +393,7 @@ Partial Module Module1
                                 h = (_W * _wkBmp.Height) / _wkBmp.Width
                             End If
                             _PrtGr.DrawImage(_wkBmp, _H, _V, t, h)
+                            _wkBmp.Dispose()
                             _PrtGr.DrawString(_FNam, New Font("MS UI Gothic", 9), Brushes.Black, _H, _V + h)
                         Next
                     End If
